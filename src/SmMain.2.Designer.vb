@@ -1,0 +1,57 @@
+Partial Class SmMain
+    Inherits ISH.PlugInLib.AbstractPlugInUC
+
+    Friend WithEvents colDelete As DataGridViewImageColumn
+    Friend WithEvents Label1 As Label
+    Friend WithEvents panTop As Panel
+    Friend WithEvents cmnuSM As ContextMenuStrip
+    Friend WithEvents HinzufuegenToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents cmnuSMZ As ContextMenuStrip
+    Friend WithEvents HinzufuegenToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents cbSchliessanlage As ComboBox
+    Friend WithEvents cmnuSMK As ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents cmnuSMF As ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem2 As ToolStripMenuItem
+    Friend WithEvents TabPagePersonal As TabPage
+    Friend WithEvents ckGruppieren As CheckBox
+    Friend WithEvents cmdBestDrucken As Button
+    Friend WithEvents ckPerson As CheckBox
+    Friend WithEvents TabPageFirmen As TabPage
+    Friend WithEvents Label2 As Label
+    Friend WithEvents ckLieferant As CheckBox
+    Friend WithEvents ckHersteller As CheckBox
+    Friend WithEvents dgFirma As ISH.ISH_DataGridView
+    Friend WithEvents TabPageSchluessel As TabPage
+    Friend WithEvents TabPageZylinder As TabPage
+    Friend WithEvents SplitContainer1 As SplitContainer
+    Friend WithEvents SplitContainer2 As SplitContainer
+    Friend WithEvents dgSelectedTueren As ISH.ISH_DataGridView
+    Friend WithEvents dgTuerZylinder As ISH.ISH_DataGridView
+    Friend WithEvents TabPageAnlage As TabPage
+    Friend WithEvents TabControl1 As TabControl
+    Friend WithEvents ckAusgabe As CheckBox
+    Friend WithEvents ckDefekt As CheckBox
+    Friend WithEvents ckRueckgabe As CheckBox
+    Friend WithEvents colKategorie As DataGridViewTextBoxColumn
+    Friend WithEvents colKatId As DataGridViewTextBoxColumn
+    Friend WithEvents colFirmenName As ISH.ISH_LinkColumn
+    Friend WithEvents colFirmenadresse As DataGridViewTextBoxColumn
+    Friend WithEvents colfirmenPLZ As DataGridViewTextBoxColumn
+    Friend WithEvents colFirmenOrt As DataGridViewTextBoxColumn
+    Friend WithEvents colEditFirma As DataGridViewImageColumn
+    Friend WithEvents colDelFirma As DataGridViewImageColumn
+    Friend WithEvents DataGridViewTextBoxColumn10 As DataGridViewTextBoxColumn
+    Friend WithEvents colFirmenAutoId As DataGridViewTextBoxColumn
+    Friend WithEvents ToolStripMenuItem4 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As ToolStripMenuItem
+    Friend WithEvents ToolStripTextBoxSA As ToolStripTextBox
+    Friend WithEvents ToolStripTextBoxZyl As ToolStripTextBox
+    Friend WithEvents SuchenToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripTextBoxKey As ToolStripTextBox
+    Friend WithEvents cmnuSMPer As ContextMenuStrip
+    Friend WithEvents SuchenToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents ToolStripTextBoxPer As ToolStripTextBox
+    Friend WithEvents cmdImpExp As Button
+    Friend WithEvents cmdKeine As Button
+End Class
