@@ -27,7 +27,7 @@ Partial Class FHistorie
         Dim DataGridViewCellStyle3 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle4 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FHistorie))
-        Me.dgZuweisungen = New ISH.ISH_DataGridView()
+        Me.dgZuweisungen = New TORTERIO.TORTERIO_DataGridView()
         Me.FlowLayoutPanel1 = New System.Windows.Forms.FlowLayoutPanel()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.cmbSA = New System.Windows.Forms.ComboBox()
@@ -264,7 +264,7 @@ Partial Class FHistorie
         '
         Me.Panel1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Panel1.BackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        Me.Panel1.BackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         Me.Panel1.Location = New System.Drawing.Point(15, 78)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(1113, 3)
@@ -289,7 +289,7 @@ Partial Class FHistorie
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents dgZuweisungen As ISH.ISH_DataGridView
+    Friend WithEvents dgZuweisungen As TORTERIO.TORTERIO_DataGridView
     Friend WithEvents FlowLayoutPanel1 As System.Windows.Forms.FlowLayoutPanel
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents cmbSA As System.Windows.Forms.ComboBox

@@ -1,10 +1,10 @@
 Public Class FHistorie
-    Private m_ds As ISH.XMLStructure.ISHDataSource
+    Private m_ds As TORTERIO.XMLStructure.TORTERIODataSource
     Private m_dt As DataTable
     Private m_SecPol As DRARALIOSecurityPolicy
-    Private m_PluginManager As ISH.PlugInLib.PlugInManager
+    Private m_PluginManager As TORTERIO.PlugInLib.PlugInManager
 
-    Public Sub New(ByVal ds As ISH.XMLStructure.ISHDataSource, ByVal SecPol As DRARALIOSecurityPolicy, ByVal pluginManager As ISH.PlugInLib.PlugInManager)
+    Public Sub New(ByVal ds As TORTERIO.XMLStructure.TORTERIODataSource, ByVal SecPol As DRARALIOSecurityPolicy, ByVal pluginManager As TORTERIO.PlugInLib.PlugInManager)
         InitializeComponent()
         m_ds = ds
         m_SecPol = SecPol
@@ -21,7 +21,7 @@ Public Class FHistorie
             ' and hides the key combo.
             cmbSuche.SelectedIndex = 0
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FHistorie), "Fehler beim Laden " & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FHistorie), "Fehler beim Laden " & ex.Message, ex)
         End Try
     End Sub
     Private Sub LoadComboSA()
@@ -30,7 +30,7 @@ Public Class FHistorie
             ' DBLayer.GetComboSA.
             cmbSA = DBLayer.GetComboSA(m_ds, cmbSA, "", m_SecPol, "Schluessel", "", False)
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FHistorie), " " & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FHistorie), " " & vbNewLine & ex.Message, ex)
         End Try
     End Sub
     Private Sub LoadComboPers()
@@ -42,7 +42,7 @@ Public Class FHistorie
             ' once; pnr is the value later sent as PERSONAL_ID.
             cmbPers.DataSource = patt
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FHistorie), "Fehler beim Füllen der Combo Person " & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FHistorie), "Fehler beim Füllen der Combo Person " & vbNewLine & ex.Message, ex)
         End Try
     End Sub
     Private Sub LoadComboSchluessel()
@@ -52,7 +52,7 @@ Public Class FHistorie
             cmbSchluessel.ValueMember = "schluessel_nr"
             cmbSchluessel.DataSource = patt
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FHistorie), "Fehler beim Füllen der Combo Person " & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FHistorie), "Fehler beim Füllen der Combo Person " & vbNewLine & ex.Message, ex)
         End Try
     End Sub
     ''' <summary>
@@ -61,16 +61,16 @@ Public Class FHistorie
     ''' </summary>
     Private Sub LoadStruktur()
         Try
-            ISH.BLL.FMCommon.AddTextboxColumnToDG(dgZuweisungen, "colSA", "SA", "SAName", 10, 100, DataGridViewAutoSizeColumnsMode.Fill, True, True)
-            ISH.BLL.FMCommon.AddTextboxColumnToDG(dgZuweisungen, "colIdent", "Personenname", "ident", 10, 150, DataGridViewAutoSizeColumnsMode.None, True, True)
-            ISH.BLL.FMCommon.AddTextboxColumnToDG(dgZuweisungen, "colSchluessel", "Schlüsselnr.", "schluessel_nr", 10, 120, DataGridViewAutoSizeColumnsMode.None, True, True)
-            ISH.BLL.FMCommon.AddTextboxColumnToDG(dgZuweisungen, "colzylinder", "Zylindernr.", "zylinder_nr", 10, 120, DataGridViewAutoSizeColumnsMode.None, True, True)
-            ISH.BLL.FMCommon.AddTextboxColumnToDG(dgZuweisungen, "colTuer", "Tür", "tuer", 10, 130, DataGridViewAutoSizeColumnsMode.None, True, True)
-            ISH.BLL.FMCommon.AddTextboxColumnToDG(dgZuweisungen, "colRaum", "Zu_Raum_Innen", "raumInnen", 10, 130, DataGridViewAutoSizeColumnsMode.None, True, True)
-            ISH.BLL.FMCommon.AddTextboxColumnToDG(dgZuweisungen, "colRaum", "Zu_Raum_Aussen", "raumAussen", 10, 130, DataGridViewAutoSizeColumnsMode.None, True, True)
+            TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(dgZuweisungen, "colSA", "SA", "SAName", 10, 100, DataGridViewAutoSizeColumnsMode.Fill, True, True)
+            TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(dgZuweisungen, "colIdent", "Personenname", "ident", 10, 150, DataGridViewAutoSizeColumnsMode.None, True, True)
+            TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(dgZuweisungen, "colSchluessel", "Schlüsselnr.", "schluessel_nr", 10, 120, DataGridViewAutoSizeColumnsMode.None, True, True)
+            TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(dgZuweisungen, "colzylinder", "Zylindernr.", "zylinder_nr", 10, 120, DataGridViewAutoSizeColumnsMode.None, True, True)
+            TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(dgZuweisungen, "colTuer", "Tür", "tuer", 10, 130, DataGridViewAutoSizeColumnsMode.None, True, True)
+            TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(dgZuweisungen, "colRaum", "Zu_Raum_Innen", "raumInnen", 10, 130, DataGridViewAutoSizeColumnsMode.None, True, True)
+            TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(dgZuweisungen, "colRaum", "Zu_Raum_Aussen", "raumAussen", 10, 130, DataGridViewAutoSizeColumnsMode.None, True, True)
 
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FHistorie), "Fehler beim Laden der Struktur " & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FHistorie), "Fehler beim Laden der Struktur " & ex.Message, ex)
         End Try
     End Sub
     Private Sub LoadDaten()
@@ -79,7 +79,7 @@ Public Class FHistorie
             m_dt = m_ds.RunQuery(stQuery)
             dgZuweisungen.DataSource = m_dt
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FHistorie), "Fehler beim Laden der Daten " & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FHistorie), "Fehler beim Laden der Daten " & ex.Message, ex)
         End Try
     End Sub
 
@@ -95,7 +95,7 @@ Public Class FHistorie
             LoadComboPers()
             LoadComboSchluessel()
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FHistorie), "Fehler " & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FHistorie), "Fehler " & vbNewLine & ex.Message, ex)
         End Try
     End Sub
     Private Sub cmdSuche_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbSuche.SelectedIndexChanged
@@ -114,7 +114,7 @@ Public Class FHistorie
                 lbSchluessel.Visible = True
             End If
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FHistorie), " " & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FHistorie), " " & vbNewLine & ex.Message, ex)
         End Try
     End Sub
 
@@ -275,7 +275,7 @@ Public Class FHistorie
             End If
             dgZuweisungen.DataSource = liste
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FHistorie), "Fehler " & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FHistorie), "Fehler " & vbNewLine & ex.Message, ex)
         End Try
     End Sub
 
@@ -285,8 +285,8 @@ Public Class FHistorie
 
     Private Sub cmdRaeumeHervorheben_Click(sender As Object, e As EventArgs) Handles cmdRaeumeHervorheben.Click
         Try
-            Dim Properties As New Dictionary(Of String, ISH.PropertyValue)
-            Dim prop As ISH.PropertyValue
+            Dim Properties As New Dictionary(Of String, TORTERIO.PropertyValue)
+            Dim prop As TORTERIO.PropertyValue
             Dim st As String = ""
 
             st &= "select  rkv.GetAttValue(ATTRIBUTES,'ZU_RAUM_INNEN:') as rauminnen from T_ITEMS_AREA" & vbNewLine
@@ -300,7 +300,7 @@ Public Class FHistorie
             For Each RowRäume As DataRow In Räume.Rows
                 m_PluginManager.PublishInformation("GarlaRen.DRARALIODataCollector", "Schlüsselzugang", RowRäume("rauminnen").ToString, Nothing)
                 'wenn kein gewerk (aller räume) mehr markiert sein soll, für diesen eine leere eigenschaftsliste publishen
-                Properties = New Dictionary(Of String, ISH.PropertyValue)
+                Properties = New Dictionary(Of String, TORTERIO.PropertyValue)
             Next
 
 
@@ -309,7 +309,7 @@ Public Class FHistorie
             ' Needs a report in the grid; a cleared grid has no DataSource, and the resulting
             ' exception ends in the error message.
             For Each row As DataRow In dt.Rows
-                prop = New ISH.PropertyValue("Schluesselmanagement", row("schluessel_nr"), "Schlüsselzugang", "Schlüsselzugang", "Schlüsselhervorhebung", GetType(String).FullName)
+                prop = New TORTERIO.PropertyValue("Schluesselmanagement", row("schluessel_nr"), "Schlüsselzugang", "Schlüsselzugang", "Schlüsselhervorhebung", GetType(String).FullName)
                 ' A new dictionary is made after each publish, so each call carries exactly this
                 ' one property and Add never sees a duplicate name.
                 Properties.Add(prop.Name, prop)
@@ -318,7 +318,7 @@ Public Class FHistorie
                 ' Only the inside room of each row is highlighted.
                 m_PluginManager.PublishInformation("GarlaRen.DRARALIODataCollector", "Schlüsselzugang", row("rauminnen"), Properties)
                 'wenn kein gewerk (aller räume) mehr markiert sein soll, für diesen eine leere eigenschaftsliste publishen
-                Properties = New Dictionary(Of String, ISH.PropertyValue)
+                Properties = New Dictionary(Of String, TORTERIO.PropertyValue)
 
             Next
 
@@ -327,7 +327,7 @@ Public Class FHistorie
             'mit diesem Event wird eine Neuzeichnung der Auswahl der aktiven Räume angestoßen ohne die Selectionchangehandler des RKV zu aktivieren(AreaID wird von null in einen leeren string verwurstet und geht dann im Globserver kaputt)
             m_PluginManager.PublishInformation("Eigenschaftenfärbung", "Schluesselmanagement", Nothing, Nothing)
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FHistorie), " " & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FHistorie), " " & vbNewLine & ex.Message, ex)
         End Try
 
     End Sub
@@ -335,8 +335,8 @@ Public Class FHistorie
     Private Sub cmdRemoveHervorhebung_Click(sender As Object, e As EventArgs) Handles cmdRemoveHervorhebung.Click
         Try
 
-            Dim Properties As New Dictionary(Of String, ISH.PropertyValue)
-            Dim prop As ISH.PropertyValue
+            Dim Properties As New Dictionary(Of String, TORTERIO.PropertyValue)
+            Dim prop As TORTERIO.PropertyValue
             Dim st As String = ""
 
             st &= "select  rkv.GetAttValue(ATTRIBUTES,'ZU_RAUM_INNEN:') as rauminnen from T_ITEMS_AREA" & vbNewLine
@@ -351,10 +351,10 @@ Public Class FHistorie
                 m_PluginManager.PublishInformation("GarlaRen.DRARALIODataCollector", "Schlüsselzugang", RowRäume("rauminnen").ToString, Nothing)
 
                 'wenn kein gewerk (aller räume) mehr markiert sein soll, für diesen eine leere eigenschaftsliste publishen
-                Properties = New Dictionary(Of String, ISH.PropertyValue)
+                Properties = New Dictionary(Of String, TORTERIO.PropertyValue)
             Next
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FHistorie), " " & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FHistorie), " " & vbNewLine & ex.Message, ex)
         End Try
 
     End Sub

@@ -22,13 +22,13 @@ Partial Class FKeysToPerson
     'Das Bearbeiten mit dem Code-Editor ist nicht möglich.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim AlternatingRowsDefaultCellStyle1 As ISH.ISH_AlternatingRowsDefaultCellStyleDG = New ISH.ISH_AlternatingRowsDefaultCellStyleDG()
-        Dim DefaultTheme1 As ISH.ISH_Theming.Themes.DefaultTheme = New ISH.ISH_Theming.Themes.DefaultTheme()
-        Dim ColumnHeadersDefaultCellStyle1 As ISH.ISH_ColumnHeadersDefaultCellStyleDG = New ISH.ISH_ColumnHeadersDefaultCellStyleDG()
+        Dim AlternatingRowsDefaultCellStyle1 As TORTERIO.TORTERIO_AlternatingRowsDefaultCellStyleDG = New TORTERIO.TORTERIO_AlternatingRowsDefaultCellStyleDG()
+        Dim DefaultTheme1 As TORTERIO.TORTERIO_Theming.Themes.DefaultTheme = New TORTERIO.TORTERIO_Theming.Themes.DefaultTheme()
+        Dim ColumnHeadersDefaultCellStyle1 As TORTERIO.TORTERIO_ColumnHeadersDefaultCellStyleDG = New TORTERIO.TORTERIO_ColumnHeadersDefaultCellStyleDG()
         Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
-        Dim RowHeadersDefaultCellStyle1 As ISH.ISH_RowHeadersDefaultCellStyleDG = New ISH.ISH_RowHeadersDefaultCellStyleDG()
+        Dim RowHeadersDefaultCellStyle1 As TORTERIO.TORTERIO_RowHeadersDefaultCellStyleDG = New TORTERIO.TORTERIO_RowHeadersDefaultCellStyleDG()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FKeysToPerson))
-        Me.dgZuweisungen = New ISH.ISH_DataGridView()
+        Me.dgZuweisungen = New TORTERIO.TORTERIO_DataGridView()
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.FlowLayoutPanel1 = New System.Windows.Forms.FlowLayoutPanel()
         Me.cmdClose = New System.Windows.Forms.Button()
@@ -37,7 +37,7 @@ Partial Class FKeysToPerson
         Me.chkReservierung = New System.Windows.Forms.CheckBox()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.lbPers = New System.Windows.Forms.Label()
-        Me.DataGridFilterBox1 = New ISH.DataGridFilterBox()
+        Me.DataGridFilterBox1 = New TORTERIO.DataGridFilterBox()
         Me.lbAnzahl = New System.Windows.Forms.Label()
         Me.FlowLayoutPanel2 = New System.Windows.Forms.FlowLayoutPanel()
         Me.cbSA = New System.Windows.Forms.ComboBox()
@@ -369,7 +369,7 @@ Partial Class FKeysToPerson
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents dgZuweisungen As ISH.ISH_DataGridView
+    Friend WithEvents dgZuweisungen As TORTERIO.TORTERIO_DataGridView
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents FlowLayoutPanel1 As System.Windows.Forms.FlowLayoutPanel
     Friend WithEvents cmdClose As System.Windows.Forms.Button
@@ -377,7 +377,7 @@ Partial Class FKeysToPerson
     Friend WithEvents chkBestaetigung As System.Windows.Forms.CheckBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents lbPers As System.Windows.Forms.Label
-    Friend WithEvents DataGridFilterBox1 As ISH.DataGridFilterBox
+    Friend WithEvents DataGridFilterBox1 As TORTERIO.DataGridFilterBox
     Friend WithEvents lbAnzahl As System.Windows.Forms.Label
     Friend WithEvents FlowLayoutPanel2 As System.Windows.Forms.FlowLayoutPanel
     Friend WithEvents cbSA As System.Windows.Forms.ComboBox

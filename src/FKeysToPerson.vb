@@ -1,17 +1,17 @@
 Imports System.Data.Common
-Imports ISH
-Imports ISH.BLL
-Imports ISH.LogHandler
-Imports ISH.XMLStructure
+Imports TORTERIO
+Imports TORTERIO.BLL
+Imports TORTERIO.LogHandler
+Imports TORTERIO.XMLStructure
 
 Public Class FKeysToPerson
-    Private m_ds As ISHDataSource
+    Private m_ds As TORTERIODataSource
     Private m_dt As DataTable
     Private m_persname As String
     Private m_PNR As String
     Private m_AnlagenID As Integer
     Private m_FirmenID As Integer
-    Private m_secPol As LROOESecurityPolicy
+    Private m_secPol As DRARALIOSecurityPolicy
     Private m_ShowAlleAnlagen As Boolean = False
 
     ''' <summary>
@@ -22,7 +22,7 @@ Public Class FKeysToPerson
     Private m_DicOFSelectedKeys As New Dictionary(Of String, DataRowView)
     Private m_DicKeyForUser As New Dictionary(Of String, String)
 
-    Public Sub New(ByVal ds As ISHDataSource, Persname As String, PNR As String, AnlagenID As Integer, ByVal SecPol As LROOESecurityPolicy, ShowAlleAnlagen As Boolean, FirmenID As Integer)
+    Public Sub New(ByVal ds As TORTERIODataSource, Persname As String, PNR As String, AnlagenID As Integer, ByVal SecPol As DRARALIOSecurityPolicy, ShowAlleAnlagen As Boolean, FirmenID As Integer)
 
         InitializeComponent()
 
@@ -54,7 +54,7 @@ Public Class FKeysToPerson
             LoadDaten()
 
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FKeysToPerson), "Fehler beim Laden " & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FKeysToPerson), "Fehler beim Laden " & ex.Message, ex)
 
         End Try
     End Sub
@@ -247,12 +247,12 @@ Public Class FKeysToPerson
                     Else
                         If m_PNR = "Firma" Then
                             'Historie
-                            DBLayer.InsertHistorie(m_FirmenID, LROOESecurityProvider.CurrentUser.Name, m_ds, zeile("schluessel_nr"), zeile("anlagen_id"), "Übergabe", Now, chkBestaetigung.Checked, Autoid, "", "", "")
+                            DBLayer.InsertHistorie(m_FirmenID, DRARALIOSecurityProvider.CurrentUser.Name, m_ds, zeile("schluessel_nr"), zeile("anlagen_id"), "Übergabe", Now, chkBestaetigung.Checked, Autoid, "", "", "")
                             'Erweiterte Historie
                             DBLayer.InsertHistorieErweitert(m_ds, zeile("anlagen_ID"), "Schlüssel", "Ausgabe", "", zeile("schluessel_nr"), "", m_FirmenID)
                         Else
                             'Historie
-                            DBLayer.InsertHistorie(m_PNR, LROOESecurityProvider.CurrentUser.Name, m_ds, zeile("schluessel_nr"), zeile("anlagen_id"), "Übergabe", Now, chkBestaetigung.Checked, Autoid, "", "", "")
+                            DBLayer.InsertHistorie(m_PNR, DRARALIOSecurityProvider.CurrentUser.Name, m_ds, zeile("schluessel_nr"), zeile("anlagen_id"), "Übergabe", Now, chkBestaetigung.Checked, Autoid, "", "", "")
                             'Erweiterte Historie
                             DBLayer.InsertHistorieErweitert(m_ds, zeile("anlagen_ID"), "Schlüssel", "Ausgabe", "", zeile("schluessel_nr"), "", m_PNR)
                         End If

@@ -32,8 +32,8 @@ Partial Class FSchliessanlageSuche
         Me.cmdClose = New System.Windows.Forms.Button()
         Me.TableLayoutPanel4 = New System.Windows.Forms.TableLayoutPanel()
         Me.FlowLayoutPanel3 = New System.Windows.Forms.FlowLayoutPanel()
-        Me.DataGridFilterBox1 = New ISH.DataGridFilterBox()
-        Me.dgAlleSchliessanlagen = New ISH.ADGV.AdvancedDataGridView()
+        Me.DataGridFilterBox1 = New TORTERIO.DataGridFilterBox()
+        Me.dgAlleSchliessanlagen = New TORTERIO.ADGV.AdvancedDataGridView()
         Me.lbAnzahl = New System.Windows.Forms.Label()
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.TableLayoutPanel3.SuspendLayout()
@@ -153,7 +153,7 @@ Partial Class FSchliessanlageSuche
         DataGridViewCellStyle5.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
         Me.dgAlleSchliessanlagen.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.TableLayoutPanel3.SetColumnSpan(Me.dgAlleSchliessanlagen, 2)
-        Me.dgAlleSchliessanlagen.DefaultCellBehavior = ISH.ADGV.ADGVColumnHeaderCellBehavior.Both
+        Me.dgAlleSchliessanlagen.DefaultCellBehavior = TORTERIO.ADGV.ADGVColumnHeaderCellBehavior.Both
         DataGridViewCellStyle6.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle6.BackColor = System.Drawing.SystemColors.Window
         DataGridViewCellStyle6.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -161,7 +161,7 @@ Partial Class FSchliessanlageSuche
         DataGridViewCellStyle6.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle6.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle6.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
-        Me.dgAlleSchliessanlagen.DefaultDateTimeGrouping = ISH.ADGV.ADGVFilterMenuDateTimeGrouping.MonthOverYear
+        Me.dgAlleSchliessanlagen.DefaultDateTimeGrouping = TORTERIO.ADGV.ADGVFilterMenuDateTimeGrouping.MonthOverYear
         Me.dgAlleSchliessanlagen.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgAlleSchliessanlagen.EnableHeadersVisualStyles = False
         Me.dgAlleSchliessanlagen.Location = New System.Drawing.Point(0, 50)
@@ -196,7 +196,7 @@ Partial Class FSchliessanlageSuche
         '
         Me.Panel2.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Panel2.BackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        Me.Panel2.BackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         Me.TableLayoutPanel4.SetColumnSpan(Me.Panel2, 2)
         Me.Panel2.Location = New System.Drawing.Point(3, 36)
         Me.Panel2.Margin = New System.Windows.Forms.Padding(3, 5, 3, 3)
@@ -226,8 +226,8 @@ Partial Class FSchliessanlageSuche
     Friend WithEvents cmdClose As System.Windows.Forms.Button
     Friend WithEvents TableLayoutPanel4 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents FlowLayoutPanel3 As System.Windows.Forms.FlowLayoutPanel
-    Friend WithEvents DataGridFilterBox1 As ISH.DataGridFilterBox
-    Friend WithEvents dgAlleSchliessanlagen As ISH.ADGV.AdvancedDataGridView
+    Friend WithEvents DataGridFilterBox1 As TORTERIO.DataGridFilterBox
+    Friend WithEvents dgAlleSchliessanlagen As TORTERIO.ADGV.AdvancedDataGridView
     Friend WithEvents lbAnzahl As System.Windows.Forms.Label
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
 End Class

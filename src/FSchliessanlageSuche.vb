@@ -1,12 +1,12 @@
 Imports Secure
-Imports ISH.XMLStructure
+Imports TORTERIO.XMLStructure
 
 Public Class FSchliessanlageSuche
-    Private m_datasource As ISHDataSource
-    Private m_SecPolicy As LROOESecurityPolicy
+    Private m_datasource As TORTERIODataSource
+    Private m_SecPolicy As DRARALIOSecurityPolicy
 
 
-    Public Sub New(ByVal ds As ISHDataSource, ByVal SecPol As LROOESecurityPolicy)
+    Public Sub New(ByVal ds As TORTERIODataSource, ByVal SecPol As DRARALIOSecurityPolicy)
         Me.InitializeComponent()
         Me.m_datasource = ds
         Me.m_SecPolicy = SecPol
@@ -21,10 +21,10 @@ Public Class FSchliessanlageSuche
         ' Only the four columns added below are shown, whatever else the table holds.
         dgAlleSchliessanlagen.AutoGenerateColumns = False
 
-        ISH.BLL.FMCommon.AddTextboxColumnToDG(dgAlleSchliessanlagen, "colNAME", "Anlage", "NAME", 100, 150, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
-        ISH.BLL.FMCommon.AddTextboxColumnToDG(dgAlleSchliessanlagen, "colSCHLUESSELNR", "Schlüssel Nr.", "SCHLUESSEL_NR", 100, 150, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
-        ISH.BLL.FMCommon.AddTextboxColumnToDG(dgAlleSchliessanlagen, "colSCHLNAME", "Schlüssel Name", "SCHL_NAME", 100, 150, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
-        ISH.BLL.FMCommon.AddTextboxColumnToDG(dgAlleSchliessanlagen, "colzugewiesenePerson", "Zugewiesene Person", "zugewiesenePerson", 100, 300, DataGridViewAutoSizeColumnsMode.Fill, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+        TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(dgAlleSchliessanlagen, "colNAME", "Anlage", "NAME", 100, 150, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+        TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(dgAlleSchliessanlagen, "colSCHLUESSELNR", "Schlüssel Nr.", "SCHLUESSEL_NR", 100, 150, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+        TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(dgAlleSchliessanlagen, "colSCHLNAME", "Schlüssel Name", "SCHL_NAME", 100, 150, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+        TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(dgAlleSchliessanlagen, "colzugewiesenePerson", "Zugewiesene Person", "zugewiesenePerson", 100, 300, DataGridViewAutoSizeColumnsMode.Fill, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
     End Sub
 
     Private Sub loadDaten()

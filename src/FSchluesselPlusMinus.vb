@@ -2,12 +2,12 @@
 ''' Dialog that changes the stored copy count of one key number in one locking system.
 ''' </summary>
 Public Class FSchluesselPlusMinus
-    Dim m_ds As ISH.XMLStructure.ISHDataSource
+    Dim m_ds As TORTERIO.XMLStructure.TORTERIODataSource
     Dim m_SAID As Integer
     Dim m_SchluesselAutoid As Integer
     Dim m_Schliessanlage As String
     Dim m_ZylinderNr As String
-    Public Sub New(ds As ISH.XMLStructure.ISHDataSource, SchluesselAutoid As Integer, SAID As Integer, SchluesselNr As String, Schliessanlage As String, ZylinderNr As String)
+    Public Sub New(ds As TORTERIO.XMLStructure.TORTERIODataSource, SchluesselAutoid As Integer, SAID As Integer, SchluesselNr As String, Schliessanlage As String, ZylinderNr As String)
 
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()
@@ -53,7 +53,7 @@ Public Class FSchluesselPlusMinus
                 tbAnzahl.Value = Val(r("schl_anzahl").ToString)
             End If
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FSchluesselPlusMinus), "Fehler " & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FSchluesselPlusMinus), "Fehler " & vbNewLine & ex.Message, ex)
         End Try
 
     End Sub
@@ -72,7 +72,7 @@ Public Class FSchluesselPlusMinus
 
             End If
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FSchluesselPlusMinus), "Fehler beim Speichern " & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FSchluesselPlusMinus), "Fehler beim Speichern " & vbNewLine & ex.Message, ex)
         End Try
 
     End Sub

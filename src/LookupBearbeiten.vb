@@ -4,7 +4,7 @@ Imports TORTERIO.XMLStructure
 Public Class LookupBearbeiten
 #Region "Declarations"
     Dim m_datasource As TORTERIODataSource
-    Dim m_SecPolicy As LROOESecurityPolicy
+    Dim m_SecPolicy As DRARALIOSecurityPolicy
     Dim m_WiType As String
     Dim m_LookupDatatable As Data.DataTable
 

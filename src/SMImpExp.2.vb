@@ -12,7 +12,7 @@ Partial Public Class SMImpExp
     ''' <summary>
     ''' AktuelleSAId must hold an integer, because Load parses it to look up the maker.
     ''' </summary>
-    Public Sub New(ByVal Datasource As ISH.XMLStructure.ISHDataSource, ByVal AktuelleSAId As String, ByVal SAName As String)
+    Public Sub New(ByVal Datasource As TORTERIO.XMLStructure.TORTERIODataSource, ByVal AktuelleSAId As String, ByVal SAName As String)
 
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()

@@ -1,7 +1,7 @@
-Imports ISH.XMLStructure
-Imports ISH.Tools
-Imports ISH.PlugInLib
-Imports ISHObjectLibrary
+Imports TORTERIO.XMLStructure
+Imports TORTERIO.Tools
+Imports TORTERIO.PlugInLib
+Imports TORTERIOObjectLibrary
 Imports System.Data.OleDb
 
 
@@ -150,7 +150,7 @@ Partial Public Class SMImpExp
             End If
 
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(SMImpExp), "Fehler beim Export der Schließanlage" & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(SMImpExp), "Fehler beim Export der Schließanlage" & vbNewLine & ex.Message, ex)
         Finally
             ' Runs after success, a missing template or an error, so the connection is closed on
             ' every path.

@@ -28,10 +28,10 @@ Partial Class SMKeySperrtWo
         Me.Panel3 = New System.Windows.Forms.Panel()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.cmdExit = New System.Windows.Forms.Button()
-        Me.TVTueren = New ISH.ISH_TreeView()
+        Me.TVTueren = New TORTERIO.TORTERIO_TreeView()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.cmdHelp = New System.Windows.Forms.Button()
-        Me.hlp = New ISH.BLL.ISHHelpProvider()
+        Me.hlp = New TORTERIO.BLL.TORTERIOHelpProvider()
         Me.TableLayoutPanel1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -75,7 +75,7 @@ Partial Class SMKeySperrtWo
         'Panel3
         '
         Me.Panel3.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Panel3.BackColor = Global.ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        Me.Panel3.BackColor = Global.TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         Me.TableLayoutPanel1.SetColumnSpan(Me.Panel3, 3)
         Me.Panel3.Location = New System.Drawing.Point(3, 33)
         Me.Panel3.Name = "Panel3"
@@ -119,7 +119,7 @@ Partial Class SMKeySperrtWo
         'Panel1
         '
         Me.Panel1.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Panel1.BackColor = Global.ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        Me.Panel1.BackColor = Global.TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         Me.TableLayoutPanel1.SetColumnSpan(Me.Panel1, 3)
         Me.Panel1.Location = New System.Drawing.Point(3, 371)
         Me.Panel1.Name = "Panel1"

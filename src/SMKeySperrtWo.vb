@@ -1,12 +1,12 @@
 Public Class SMKeySperrtWo
 
-    Private m_datasource As ISH.XMLStructure.ISHDataSource
-    Private m_SecPolicy As LROOESecurityPolicy
+    Private m_datasource As TORTERIO.XMLStructure.TORTERIODataSource
+    Private m_SecPolicy As DRARALIOSecurityPolicy
     Private m_AktuelleKNr As String
     Private m_AktuelleSAId As String
 
 
-    Public Sub New(ByVal Datasource As ISH.XMLStructure.ISHDataSource, _
+    Public Sub New(ByVal Datasource As TORTERIO.XMLStructure.TORTERIODataSource, _
                     ByVal SelectedKNr As String, _
                     ByVal AktuelleSAId As String)
         InitializeComponent()
@@ -15,7 +15,7 @@ Public Class SMKeySperrtWo
         m_AktuelleSAId = AktuelleSAId
         m_AktuelleKNr = SelectedKNr
 
-        DirectCast(hlp, ISH.BLL.ISHHelpProvider).InitializeHelpNamespaceFromType(GetType(SmMain))
+        DirectCast(hlp, TORTERIO.BLL.TORTERIOHelpProvider).InitializeHelpNamespaceFromType(GetType(SmMain))
 
     End Sub
 
@@ -54,7 +54,7 @@ Public Class SMKeySperrtWo
     End Sub
 
     Private Sub cmdHelp_Click(sender As Object, e As EventArgs) Handles cmdHelp.Click
-        ISH.PlugInLib.PlugInManager.ShowHelp(Me, "ms-its:hilfesystem.chm::/Schlüsselmanagement.chm::/Schlüsselmanagement.htm#KeyEdit")
+        TORTERIO.PlugInLib.PlugInManager.ShowHelp(Me, "ms-its:hilfesystem.chm::/Schlüsselmanagement.chm::/Schlüsselmanagement.htm#KeyEdit")
     End Sub
 
 End Class 'SMKeySperrtWo

@@ -1,12 +1,12 @@
-Imports ISH
-Imports ISH.Model
-Imports ISH.BLL
-Imports ISH.BLL.SM
-Imports ISH.BLL.Common
-Imports ISH.BLL.DRARALIO.Tasks
-Imports ISH.XMLStructure
+Imports TORTERIO
+Imports TORTERIO.Model
+Imports TORTERIO.BLL
+Imports TORTERIO.BLL.SM
+Imports TORTERIO.BLL.Common
+Imports TORTERIO.BLL.DRARALIO.Tasks
+Imports TORTERIO.XMLStructure
 Imports System.IO
-Imports ISH.PlugInLib
+Imports TORTERIO.PlugInLib
 
 
 Partial Public Class SmMain
@@ -511,16 +511,16 @@ Partial Public Class SmMain
             Dim roles() As String = {"000000-000-000"}
 
             Dim basepath As String = PlugInManager.ReportsPath
-            Dim report As ISH.BLL.DRARALIO.FReports = _
-                                    New ISH.BLL.DRARALIO.FReports(basepath, _
+            Dim report As TORTERIO.BLL.DRARALIO.FReports = _
+                                    New TORTERIO.BLL.DRARALIO.FReports(basepath, _
                                                     "SMDirekt",
                                                     roles,
                                                     m_datasource.Connection,
                                                     "",
                                                     DRARALIOSecurityProvider.CurrentUser.Name,
-                                                    ISH.BLL.DRARALIO.ReportWindowStyle.ParameterizeReports,
-                                                    ISH.BLL.DRARALIO.EnumReportAusgabe.directAusgabe)
-            report.Filter = ISH.BLL.DRARALIO.FReports.FilterScope.None
+                                                    TORTERIO.BLL.DRARALIO.ReportWindowStyle.ParameterizeReports,
+                                                    TORTERIO.BLL.DRARALIO.EnumReportAusgabe.directAusgabe)
+            report.Filter = TORTERIO.BLL.DRARALIO.FReports.FilterScope.None
 
             '@tuerID-Parameter überprüfen
 

@@ -1,16 +1,16 @@
-Imports ISH.Search
+Imports TORTERIO.Search
 Imports System.Data.Common
-Imports ISH.XMLStructure
+Imports TORTERIO.XMLStructure
 Imports Secure.Interface
 
 Public Class SMManSearchProvider
     Inherits SearchProviderBase
 
-    Dim m_ds As ISHDataSource
+    Dim m_ds As TORTERIODataSource
 
     Public Shared Property Instance As SMManSearchProvider
 
-    Public Sub New(ByVal ds As ISHDataSource)
+    Public Sub New(ByVal ds As TORTERIODataSource)
 
         MyBase.New()
         MyBase.m_Id = Guid.NewGuid
@@ -33,11 +33,11 @@ Public Class SMManSearchProvider
 
     End Sub
 
-    Public Overrides Function Search(ByVal Parameter As System.Collections.Generic.List(Of ISH.Search.ISearchParameter)) As ISH.Search.ISearchResultList
+    Public Overrides Function Search(ByVal Parameter As System.Collections.Generic.List(Of TORTERIO.Search.ISearchParameter)) As TORTERIO.Search.ISearchResultList
         Try
             ' Without read rights on keys the method skips the search and returns Nothing rather
             ' than an empty result.
-            Dim sec As ISecurityPolicy = LROOESecurityProvider.GetInheritedSecPolicy("Schluessel")
+            Dim sec As ISecurityPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicy("Schluessel")
             If sec.AllowRead Then
                 Dim sql As String = ""
 

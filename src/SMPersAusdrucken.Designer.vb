@@ -29,7 +29,7 @@ Partial Class SMPersAusdrucken
         Dim DataGridViewCellStyle17 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(SMPersAusdrucken))
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
-        Me.dgPersonal = New ISH.ISH_DataGridView()
+        Me.dgPersonal = New TORTERIO.TORTERIO_DataGridView()
         Me.colSAnr = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colSA = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colUnterscheidung = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -220,7 +220,7 @@ Partial Class SMPersAusdrucken
         'Panel3
         '
         Me.Panel3.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Panel3.BackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        Me.Panel3.BackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         Me.TableLayoutPanel1.SetColumnSpan(Me.Panel3, 2)
         Me.Panel3.Location = New System.Drawing.Point(3, 36)
         Me.Panel3.Name = "Panel3"
@@ -230,7 +230,7 @@ Partial Class SMPersAusdrucken
         'Panel1
         '
         Me.Panel1.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Panel1.BackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        Me.Panel1.BackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         Me.TableLayoutPanel1.SetColumnSpan(Me.Panel1, 3)
         Me.Panel1.Location = New System.Drawing.Point(3, 374)
         Me.Panel1.Name = "Panel1"
@@ -460,7 +460,7 @@ Partial Class SMPersAusdrucken
     Friend WithEvents Panel3 As Panel
     Friend WithEvents cmdExit As Button
     Friend WithEvents Panel1 As Panel
-    Friend WithEvents dgPersonal As ISH.ISH_DataGridView
+    Friend WithEvents dgPersonal As TORTERIO.TORTERIO_DataGridView
     Friend WithEvents cmdAusgabe As Button
     Friend WithEvents cmdRueckgabe As Button
     Friend WithEvents cmdDefekt As Button

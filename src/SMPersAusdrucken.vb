@@ -1,7 +1,7 @@
 Option Strict Off
 
-Imports ISH
-Imports ISH.XMLStructure
+Imports TORTERIO
+Imports TORTERIO.XMLStructure
 Imports System.Windows.Forms
 
 ''' <summary>
@@ -14,14 +14,14 @@ Public Class SMPersAusdrucken
     Private m_aktuelleSAId As String = ""
     Private m_pnrListe As String = ""
     Private m_Firmenliste As String = ""
-    Private m_datasource As ISHDataSource
+    Private m_datasource As TORTERIODataSource
     Private m_dt As DataTable
 
     ''' <summary>
     ''' Konstruktor
     ''' </summary>
     ''' <remarks></remarks>
-    Public Sub New(ByVal Datasource As ISHDataSource, ByVal pnrList As String, AktuelleSAId As String, Firmenliste As String)
+    Public Sub New(ByVal Datasource As TORTERIODataSource, ByVal pnrList As String, AktuelleSAId As String, Firmenliste As String)
 
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()
@@ -198,7 +198,7 @@ Public Class SMPersAusdrucken
             End If
         Catch ex As Exception
             ' Errors are only logged; the user sees no message.
-            ISH.LogHandler.LogError(GetType(SMPersAusdrucken), "Fehler beim Ausgeben", ex)
+            TORTERIO.LogHandler.LogError(GetType(SMPersAusdrucken), "Fehler beim Ausgeben", ex)
         End Try
     End Sub
 
@@ -260,7 +260,7 @@ Public Class SMPersAusdrucken
 
             End If
         Catch ex As Exception
-            ISH.LogHandler.LogError(GetType(SMPersAusdrucken), "Fehler bei der Rückgabe", ex)
+            TORTERIO.LogHandler.LogError(GetType(SMPersAusdrucken), "Fehler bei der Rückgabe", ex)
         End Try
 
 
@@ -327,7 +327,7 @@ Public Class SMPersAusdrucken
             End If
 
         Catch ex As Exception
-            ISH.LogHandler.LogError(GetType(SMPersAusdrucken), "Fehler bei der Rückgabe(Defekt)", ex)
+            TORTERIO.LogHandler.LogError(GetType(SMPersAusdrucken), "Fehler bei der Rückgabe(Defekt)", ex)
         End Try
     End Sub
 
@@ -389,7 +389,7 @@ Public Class SMPersAusdrucken
                 Next
             End If
         Catch ex As Exception
-            ISH.LogHandler.LogError(GetType(SMPersAusdrucken), "Fehler bei Verlust", ex)
+            TORTERIO.LogHandler.LogError(GetType(SMPersAusdrucken), "Fehler bei Verlust", ex)
         End Try
     End Sub
 

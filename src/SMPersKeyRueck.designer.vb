@@ -29,7 +29,7 @@ Partial Class SMPersKeyRueck
         Me.Panel3 = New System.Windows.Forms.Panel()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label4 = New System.Windows.Forms.Label()
-        Me.TVPersKeyRueck = New ISH.ISH_TreeView()
+        Me.TVPersKeyRueck = New TORTERIO.TORTERIO_TreeView()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.TableLayoutPanel2 = New System.Windows.Forms.TableLayoutPanel()
         Me.Label2 = New System.Windows.Forms.Label()
@@ -48,7 +48,7 @@ Partial Class SMPersKeyRueck
         Me.cmdExit = New System.Windows.Forms.Button()
         Me.cmdSave = New System.Windows.Forms.Button()
         Me.cmbSA = New System.Windows.Forms.ComboBox()
-        Me.hlp = New ISH.BLL.ISHHelpProvider()
+        Me.hlp = New TORTERIO.BLL.TORTERIOHelpProvider()
         Me.TableLayoutPanel1.SuspendLayout()
         Me.TableLayoutPanel2.SuspendLayout()
         Me.FlowLayoutPanel1.SuspendLayout()
@@ -101,7 +101,7 @@ Partial Class SMPersKeyRueck
         'Panel1
         '
         Me.Panel1.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Panel1.BackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        Me.Panel1.BackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         Me.TableLayoutPanel1.SetColumnSpan(Me.Panel1, 3)
         Me.Panel1.Location = New System.Drawing.Point(3, 413)
         Me.Panel1.Name = "Panel1"
@@ -111,7 +111,7 @@ Partial Class SMPersKeyRueck
         'Panel2
         '
         Me.Panel2.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Panel2.BackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        Me.Panel2.BackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         Me.TableLayoutPanel1.SetColumnSpan(Me.Panel2, 3)
         Me.Panel2.Location = New System.Drawing.Point(3, 278)
         Me.Panel2.Name = "Panel2"
@@ -121,7 +121,7 @@ Partial Class SMPersKeyRueck
         'Panel3
         '
         Me.Panel3.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Panel3.BackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        Me.Panel3.BackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         Me.TableLayoutPanel1.SetColumnSpan(Me.Panel3, 3)
         Me.Panel3.Location = New System.Drawing.Point(3, 33)
         Me.Panel3.Name = "Panel3"

@@ -1,15 +1,15 @@
-Imports ISH
-Imports ISH.XMLStructure
+Imports TORTERIO
+Imports TORTERIO.XMLStructure
 Imports Microsoft.VisualBasic.CompilerServices
-Imports ISH.PlugInLib.PlugInManager
+Imports TORTERIO.PlugInLib.PlugInManager
 
 ''' <summary>
 ''' Panel for returning keys. Ticked assignment ids are collected across every lock system shown, so
 ''' switching the combo box does not lose earlier ticks.
 ''' </summary>
 Public Class SMPersKeyRueck
-    Private m_ds As ISHDataSource
-    Private m_SecPolicy As LROOESecurityPolicy
+    Private m_ds As TORTERIODataSource
+    Private m_SecPolicy As DRARALIOSecurityPolicy
     Private m_AktuellePnr As String
     Private m_AktuellePName As String
     Private m_AktuelleSAId As String
@@ -28,7 +28,7 @@ Public Class SMPersKeyRueck
     ''' </summary>
     Private m_ListSAIDFuerAusgabe As New List(Of String)
 
-    Public Sub New(Datasource As ISHDataSource, SelectedPnr As String, AktuelleSAId As String, IsFirma As Boolean, ShowAlleSA As Boolean, SecPol As LROOESecurityPolicy)
+    Public Sub New(Datasource As TORTERIODataSource, SelectedPnr As String, AktuelleSAId As String, IsFirma As Boolean, ShowAlleSA As Boolean, SecPol As DRARALIOSecurityPolicy)
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()
 
@@ -46,7 +46,7 @@ Public Class SMPersKeyRueck
         ' The combo box must be filled before LoadBerechtigung sets its selected value.
         LoadComboSA()
 
-        CType(hlp, ISH.BLL.ISHHelpProvider).InitializeHelpNamespaceFromType(GetType(SmMain))
+        CType(hlp, TORTERIO.BLL.TORTERIOHelpProvider).InitializeHelpNamespaceFromType(GetType(SmMain))
         LoadDaten()
         LoadBerechtigung()
 
@@ -65,7 +65,7 @@ Public Class SMPersKeyRueck
                 If Me.m_ISFirma Then
                     ' CInt throws if the number is not numeric. The Catch below then shows the
                     ' error, and the key list is not loaded.
-                    m_AktuellePName = ISH.BLL.FMFirmen.SelectFirma(m_ds, CInt(m_AktuellePnr))("Firma")
+                    m_AktuellePName = TORTERIO.BLL.FMFirmen.SelectFirma(m_ds, CInt(m_AktuellePnr))("Firma")
                 Else
                     m_AktuellePName = "Person ist nicht mehr in der IPA Datenbank!"
                 End If
@@ -74,7 +74,7 @@ Public Class SMPersKeyRueck
                 m_AktuellePName = drPers!ident.ToString.TrimEnd(CType(" ", Char))
             End If
             Label4.Text = m_AktuellePName
-            lbAngenommenVon2.Text = LROOESecurityProvider.CurrentUser.Name
+            lbAngenommenVon2.Text = DRARALIOSecurityProvider.CurrentUser.Name
             Dim dtKey As DataTable = New DataTable
             sqlPers = ""
             If Me.m_ISFirma Then

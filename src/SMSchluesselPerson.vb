@@ -1,11 +1,11 @@
 Imports System.ComponentModel
-Imports ISH
-Imports ISH.BLL
-Imports ISH.ISH_Library
-Imports ISH.ISH_Theming
-Imports ISH.PlugInLib
-Imports ISH.WindowsAPI.User32
-Imports ISH.XMLStructure
+Imports TORTERIO
+Imports TORTERIO.BLL
+Imports TORTERIO.TORTERIO_Library
+Imports TORTERIO.TORTERIO_Theming
+Imports TORTERIO.PlugInLib
+Imports TORTERIO.WindowsAPI.User32
+Imports TORTERIO.XMLStructure
 Imports RKVView.BLL
 Imports Secure
 ''' <summary>
@@ -13,7 +13,7 @@ Imports Secure
 ''' person and copy, with history and an optional reminder.
 ''' </summary>
 Public Class SMSchluesselPerson
-    Private m_datasource As ISHDataSource
+    Private m_datasource As TORTERIODataSource
     Private ReadOnly m_SecPolicyDoppelVergabePerson As DRARALIOSecurityPolicy
     Private m_SecPolicy As DRARALIOSecurityPolicy
 
@@ -26,7 +26,7 @@ Public Class SMSchluesselPerson
 
     Private m_LastSAidMemoryPerson As String
 
-    Public Sub New(Datasource As ISHDataSource, SelectedKautoId As String, AktuelleSAId As String, freieSchluessel As Integer)
+    Public Sub New(Datasource As TORTERIODataSource, SelectedKautoId As String, AktuelleSAId As String, freieSchluessel As Integer)
         InitializeComponent()
 
         m_SecPolicyDoppelVergabePerson = DRARALIOSecurityProvider.GetInheritedSecPolicy("SchluesselmanagementDoppelVergabePerson")
@@ -59,7 +59,7 @@ Public Class SMSchluesselPerson
             tbAnzahl.Value = 1
             tbName.Tag = ""
 
-            If ISH.PropertyService.Get(Of Boolean)("RKVView.Documents.Signing.EnableSigning", False) = True Then
+            If TORTERIO.PropertyService.Get(Of Boolean)("RKVView.Documents.Signing.EnableSigning", False) = True Then
                 ' The sign button only shows when signing is enabled, and then only while this
                 ' control is visible.
                 cmdSaveAndSigne.Visible = Me.Visible
@@ -235,7 +235,7 @@ Public Class SMSchluesselPerson
 
     Private Sub cmdObjManInt_Click(sender As Object, e As EventArgs) Handles cmdObjManInt.Click
         ' The selector opens with the current selection and is capped at the free key count.
-        Dim personselector As New ISH.BLL.Persons.PersonSelector(tbName.Tag, m_freieSchluessel, m_datasource)
+        Dim personselector As New TORTERIO.BLL.Persons.PersonSelector(tbName.Tag, m_freieSchluessel, m_datasource)
         If personselector.ShowSelector(Me) = DialogResult.OK Then
             tbName.Tag = personselector.PNRs
             tbName.Text = personselector.Names
@@ -316,7 +316,7 @@ Public Class SMSchluesselPerson
     End Sub
 
     Private Sub CmdVerantwortlicher_Click(sender As Object, e As EventArgs) Handles cmdErinnerungsPerson.Click
-        Dim personselector As New ISH.BLL.Persons.PersonSelector(tbErinnerungsPerson.Tag, m_freieSchluessel, m_datasource)
+        Dim personselector As New TORTERIO.BLL.Persons.PersonSelector(tbErinnerungsPerson.Tag, m_freieSchluessel, m_datasource)
         If personselector.ShowSelector(Me) = DialogResult.OK Then
             tbErinnerungsPerson.Tag = personselector.PNRs
             ' Remembers the new pick so that re-checking the date restores it.

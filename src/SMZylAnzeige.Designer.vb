@@ -40,26 +40,26 @@ Partial Class SMZylAnzeige
         Me.TabControl1 = New System.Windows.Forms.TabControl()
         Me.TabPage1 = New System.Windows.Forms.TabPage()
         Me.FlowLayoutPanel1 = New System.Windows.Forms.FlowLayoutPanel()
-        Me.DataGridFilterBox1 = New ISH.DataGridFilterBox()
-        Me.dgTuerZyl = New ISH.ISH_DataGridView()
+        Me.DataGridFilterBox1 = New TORTERIO.DataGridFilterBox()
+        Me.dgTuerZyl = New TORTERIO.TORTERIO_DataGridView()
         Me.ContextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.GeheZumTuerFensterToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.lbAnzahlTuerZyl = New System.Windows.Forms.Label()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.TabPage2 = New System.Windows.Forms.TabPage()
-        Me.dgKeyZyl = New ISH.ISH_DataGridView()
+        Me.dgKeyZyl = New TORTERIO.TORTERIO_DataGridView()
         Me.FlowLayoutPanel3 = New System.Windows.Forms.FlowLayoutPanel()
-        Me.DataGridFilterBox3 = New ISH.DataGridFilterBox()
+        Me.DataGridFilterBox3 = New TORTERIO.DataGridFilterBox()
         Me.lbAnzahlkeyZyl = New System.Windows.Forms.Label()
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.lbZyl = New System.Windows.Forms.Label()
-        Me.hlp = New ISH.BLL.ISHHelpProvider()
+        Me.hlp = New TORTERIO.BLL.TORTERIOHelpProvider()
         Me.TabPage3 = New System.Windows.Forms.TabPage()
-        Me.dgPersZyl = New ISH.ISH_DataGridView()
+        Me.dgPersZyl = New TORTERIO.TORTERIO_DataGridView()
         Me.FlowLayoutPanel2 = New System.Windows.Forms.FlowLayoutPanel()
-        Me.DataGridFilterBox2 = New ISH.DataGridFilterBox()
+        Me.DataGridFilterBox2 = New TORTERIO.DataGridFilterBox()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Panel4 = New System.Windows.Forms.Panel()
         Me.Label3 = New System.Windows.Forms.Label()
@@ -107,7 +107,7 @@ Partial Class SMZylAnzeige
         'Panel3
         '
         Me.Panel3.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Panel3.BackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        Me.Panel3.BackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         Me.TableLayoutPanel1.SetColumnSpan(Me.Panel3, 3)
         Me.Panel3.Location = New System.Drawing.Point(3, 33)
         Me.Panel3.Name = "Panel3"
@@ -257,7 +257,7 @@ Partial Class SMZylAnzeige
         '
         Me.Panel1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Panel1.BackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        Me.Panel1.BackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         Me.Panel1.Location = New System.Drawing.Point(10, 35)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(812, 4)
@@ -367,7 +367,7 @@ Partial Class SMZylAnzeige
         '
         Me.Panel2.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Panel2.BackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        Me.Panel2.BackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         Me.Panel2.Location = New System.Drawing.Point(10, 35)
         Me.Panel2.Name = "Panel2"
         Me.Panel2.Size = New System.Drawing.Size(812, 4)
@@ -489,7 +489,7 @@ Partial Class SMZylAnzeige
         '
         Me.Panel4.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Panel4.BackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        Me.Panel4.BackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         Me.Panel4.Location = New System.Drawing.Point(10, 35)
         Me.Panel4.Name = "Panel4"
         Me.Panel4.Size = New System.Drawing.Size(812, 4)
@@ -554,18 +554,18 @@ Partial Class SMZylAnzeige
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents GeheZumTuerFensterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents dgTuerZyl As ISH.ISH_DataGridView
+    Friend WithEvents dgTuerZyl As TORTERIO.TORTERIO_DataGridView
     Friend WithEvents FlowLayoutPanel1 As System.Windows.Forms.FlowLayoutPanel
-    Friend WithEvents DataGridFilterBox1 As ISH.DataGridFilterBox
+    Friend WithEvents DataGridFilterBox1 As TORTERIO.DataGridFilterBox
     Friend WithEvents lbAnzahlTuerZyl As System.Windows.Forms.Label
-    Friend WithEvents dgKeyZyl As ISH.ISH_DataGridView
+    Friend WithEvents dgKeyZyl As TORTERIO.TORTERIO_DataGridView
     Friend WithEvents FlowLayoutPanel3 As System.Windows.Forms.FlowLayoutPanel
-    Friend WithEvents DataGridFilterBox3 As ISH.DataGridFilterBox
+    Friend WithEvents DataGridFilterBox3 As TORTERIO.DataGridFilterBox
     Friend WithEvents lbAnzahlkeyZyl As System.Windows.Forms.Label
     Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
-    Friend WithEvents dgPersZyl As ISH.ISH_DataGridView
+    Friend WithEvents dgPersZyl As TORTERIO.TORTERIO_DataGridView
     Friend WithEvents FlowLayoutPanel2 As System.Windows.Forms.FlowLayoutPanel
-    Friend WithEvents DataGridFilterBox2 As ISH.DataGridFilterBox
+    Friend WithEvents DataGridFilterBox2 As TORTERIO.DataGridFilterBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Panel4 As System.Windows.Forms.Panel
     Friend WithEvents Label3 As System.Windows.Forms.Label

@@ -1,19 +1,19 @@
-Imports ISH
-Imports ISH.XMLStructure
-Imports ISH.BLL
-Imports ISH.PlugInLib
+Imports TORTERIO
+Imports TORTERIO.XMLStructure
+Imports TORTERIO.BLL
+Imports TORTERIO.PlugInLib
 Imports System.Data
-Imports ISH.RKVView
+Imports TORTERIO.RKVView
 
 Public Class SMZylAnzeige
     Private m_aktuelleSAId As String = ""
     Private m_aktuelleZylNr As String = ""
-    Private m_datasource As ISH.XMLStructure.ISHDataSource
+    Private m_datasource As TORTERIO.XMLStructure.TORTERIODataSource
     Public Event SetTuerID(ByVal sender As Object, ByVal e As System.EventArgs)
     Public pTuerID As String = ""
 
 
-    Public Sub New(ByVal Datasource As ISHDataSource, ByVal SelectedZylNr As String, ByVal AktuelleSAId As String)
+    Public Sub New(ByVal Datasource As TORTERIODataSource, ByVal SelectedZylNr As String, ByVal AktuelleSAId As String)
 
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()
@@ -28,13 +28,13 @@ Public Class SMZylAnzeige
         dgKeyZyl.AutoGenerateColumns = False
         dgPersZyl.AutoGenerateColumns = False
 
-        ISH.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider.Register(dgTuerZyl)
-        ISH.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider.Register(dgKeyZyl)
-        ISH.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider.Register(dgPersZyl)
+        TORTERIO.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider.Register(dgTuerZyl)
+        TORTERIO.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider.Register(dgKeyZyl)
+        TORTERIO.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider.Register(dgPersZyl)
         ' Columns must exist before LoadDaten fills the grids.
         LoadStrukturen()
         LoadDaten()
-        CType(hlp, ISHHelpProvider).InitializeHelpNamespaceFromType(GetType(SmMain))
+        CType(hlp, TORTERIOHelpProvider).InitializeHelpNamespaceFromType(GetType(SmMain))
     End Sub
 
     Public Sub onload_zylanzeigen(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -122,7 +122,7 @@ Public Class SMZylAnzeige
                 Next
 
 
-                Call ISH.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider.Fill(dgTuerZyl, TuerHey)
+                Call TORTERIO.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider.Fill(dgTuerZyl, TuerHey)
 
 
                 Dim KeyTab As New DataTable
@@ -135,11 +135,11 @@ Public Class SMZylAnzeige
                 KeyTab = m_datasource.RunQuery(strKeySQL)
 
 
-                Call ISH.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider.Fill(dgKeyZyl, KeyTab)
+                Call TORTERIO.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider.Fill(dgKeyZyl, KeyTab)
 
                 Dim PersZylTab As DataTable
                 PersZylTab = DBLayer.GetPeopleForCylinder(m_datasource, m_aktuelleZylNr, m_aktuelleSAId)
-                Call ISH.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider.Fill(dgPersZyl, PersZylTab)
+                Call TORTERIO.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider.Fill(dgPersZyl, PersZylTab)
             Catch ex As Exception
                 MsgBox("Fehler beim Laden der Liste " & ex.Message.ToString, MsgBoxStyle.Critical)
             Finally

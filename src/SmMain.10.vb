@@ -1,16 +1,16 @@
-Imports ISH
-Imports ISH.PlugInLib
-Imports ISH.XMLStructure
-Imports ISH.BLL.Exceptions
-Imports ISH.BLL
+Imports TORTERIO
+Imports TORTERIO.PlugInLib
+Imports TORTERIO.XMLStructure
+Imports TORTERIO.BLL.Exceptions
+Imports TORTERIO.BLL
 
-Imports ISH.BLL.LROOE
-Imports ISH.XMLStructure.XMLStruct
-Imports ISH.BLL.Histories
+Imports TORTERIO.BLL.DRARALIO
+Imports TORTERIO.XMLStructure.XMLStruct
+Imports TORTERIO.BLL.Histories
 Imports System.Data.SqlClient
 
 Partial Public Class SmMain
-    Inherits ISH.PlugInLib.AbstractPlugInUC
+    Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
     'für Veröffentlichung
 
@@ -155,7 +155,7 @@ Partial Public Class SmMain
             Dim arrNumbers() As String = {"000000-000-000"}
             Dim strLayoutPath As String = PlugInManager.ReportsPath
 
-            Dim frmReport As FReports = New FReports(strLayoutPath, "SMDirekt", arrNumbers, m_datasource.Connection, "", LROOESecurityProvider.CurrentUser.Name, ReportWindowStyle.All, EnumReportAusgabe.PDF)
+            Dim frmReport As FReports = New FReports(strLayoutPath, "SMDirekt", arrNumbers, m_datasource.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, ReportWindowStyle.All, EnumReportAusgabe.PDF)
 
             ' The handler is attached to each new report window, since every click creates a fresh
             ' FReports.
@@ -195,7 +195,7 @@ Partial Public Class SmMain
 
             Dim arrNumbers() As String = {"000000-000-000"}
             Dim strLayoutPath As String = PlugInManager.ReportsPath
-            Dim frmReport As FReports = New FReports(strLayoutPath, "SMDirekt", arrNumbers, m_datasource.Connection, "", LROOESecurityProvider.CurrentUser.Name, ReportWindowStyle.All, EnumReportAusgabe.PDF)
+            Dim frmReport As FReports = New FReports(strLayoutPath, "SMDirekt", arrNumbers, m_datasource.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, ReportWindowStyle.All, EnumReportAusgabe.PDF)
 
             AddHandler frmReport.UpdateReportDataSetEvent, AddressOf UpdateReportDataset
             frmReport.SQLParameters.Add("@PNR", AWahl.AuswahlString)
@@ -269,7 +269,7 @@ Partial Public Class SmMain
                 sSQL = sSQL + "and replace(rkv.GetAttValue(ATTRIBUTES,'TUERNUMMER:'),'.','') = '" + strZylnr.ToString.Replace("'", "''") + "'" & vbNewLine
                 sSQL = sSQL + "and ATTRIBUTES is not null" & vbNewLine
                 Dim roomInfo As DataTable = m_datasource.RunQuery(sSQL)
-                ISH.Utilites.Clipboard.SetText(sSQL)
+                TORTERIO.Utilites.Clipboard.SetText(sSQL)
                 ' Only the first matching room is used. A door number that matches no current room
                 ' skips the row silently.
                 If roomInfo.Rows.Count > 0 Then
@@ -318,7 +318,7 @@ Partial Public Class SmMain
         End Try
     End Sub
 
-    Private Sub ZuweisungIKT_Click(sender As System.Object, e As System.EventArgs) Handles ZuweisungIKG.Click
+    Private Sub ZuweisungIKT_Click(sender As System.Object, e As System.EventArgs) Handles SchlüsselimportZuweisungZylinderTürIKValsazaToolStripMenuItem.Click
         Dim xlApp = Nothing
         Try
 

@@ -1,5 +1,5 @@
 Partial Public Class SmMain
-    Inherits ISH.PlugInLib.AbstractPlugInUC
+    Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
     Friend WithEvents ZuweisungLANSAFEN As System.Windows.Forms.ToolStripMenuItem
 End Class

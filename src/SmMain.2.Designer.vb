@@ -1,5 +1,5 @@
 Partial Class SmMain
-    Inherits ISH.PlugInLib.AbstractPlugInUC
+    Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
     Friend WithEvents colDelete As DataGridViewImageColumn
     Friend WithEvents Label1 As Label
@@ -21,13 +21,13 @@ Partial Class SmMain
     Friend WithEvents Label2 As Label
     Friend WithEvents ckLieferant As CheckBox
     Friend WithEvents ckHersteller As CheckBox
-    Friend WithEvents dgFirma As ISH.ISH_DataGridView
+    Friend WithEvents dgFirma As TORTERIO.TORTERIO_DataGridView
     Friend WithEvents TabPageSchluessel As TabPage
     Friend WithEvents TabPageZylinder As TabPage
     Friend WithEvents SplitContainer1 As SplitContainer
     Friend WithEvents SplitContainer2 As SplitContainer
-    Friend WithEvents dgSelectedTueren As ISH.ISH_DataGridView
-    Friend WithEvents dgTuerZylinder As ISH.ISH_DataGridView
+    Friend WithEvents dgSelectedTueren As TORTERIO.TORTERIO_DataGridView
+    Friend WithEvents dgTuerZylinder As TORTERIO.TORTERIO_DataGridView
     Friend WithEvents TabPageAnlage As TabPage
     Friend WithEvents TabControl1 As TabControl
     Friend WithEvents ckAusgabe As CheckBox
@@ -35,7 +35,7 @@ Partial Class SmMain
     Friend WithEvents ckRueckgabe As CheckBox
     Friend WithEvents colKategorie As DataGridViewTextBoxColumn
     Friend WithEvents colKatId As DataGridViewTextBoxColumn
-    Friend WithEvents colFirmenName As ISH.ISH_LinkColumn
+    Friend WithEvents colFirmenName As TORTERIO.TORTERIO_LinkColumn
     Friend WithEvents colFirmenadresse As DataGridViewTextBoxColumn
     Friend WithEvents colfirmenPLZ As DataGridViewTextBoxColumn
     Friend WithEvents colFirmenOrt As DataGridViewTextBoxColumn

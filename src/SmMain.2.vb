@@ -2,15 +2,15 @@ Imports System.ComponentModel.Design
 Imports System.Runtime.CompilerServices
 Imports System.Windows.Forms.VisualStyles.VisualStyleElement
 
-Imports ISH.BLL
-Imports ISH.XMLStructure
-Imports ISH.PlugInLib
-Imports ISH.Interfaces
+Imports TORTERIO.BLL
+Imports TORTERIO.XMLStructure
+Imports TORTERIO.PlugInLib
+Imports TORTERIO.Interfaces
 Imports System.Data.Common
-Imports ISH.BLL.Exceptions
-Imports ISH.RKVView.CommonUIControls
+Imports TORTERIO.BLL.Exceptions
+Imports TORTERIO.RKVView.CommonUIControls
 
-Imports ISH.BLL.LROOE.FReports
+Imports TORTERIO.BLL.DRARALIO.FReports
 
 Partial Public Class SmMain
     Inherits AbstractPlugInUC
@@ -31,7 +31,7 @@ Partial Public Class SmMain
     Private m_RkvIDTuer As String = ""
     Private m_rkvid As String = ""
     Private m_UnterscheidungZoom As String = ""
-    Private m_ReportWindows As New Dictionary(Of Guid, ISH.BLL.LROOE.FReports)
+    Private m_ReportWindows As New Dictionary(Of Guid, TORTERIO.BLL.DRARALIO.FReports)
     Private m_PublishMaxAnzahl As Integer = 0
     Private m_TuerIDSReport As String = ""
     Private m_CountZylTuer As Integer = 0
@@ -42,10 +42,10 @@ Partial Public Class SmMain
         InitializeComponent()
         ' The policies are read in the constructor because the load handler and the list fills
         ' depend on them.
-        m_SecPolicy = LROOESecurityProvider.GetInheritedSecPolicy(ProvidedName) ' Schluessel
-        m_SecPolicySAAusRueckgabe = LROOESecurityProvider.GetInheritedSecPolicy(ProvidedNameSAAusgabeRueckgabe)
-        m_SecPolicyZylSchlnrAendern = LROOESecurityProvider.GetInheritedSecPolicy(ProvidedNameZylSchlnrAendern)
-        m_SecPolicyBerichtPerson = LROOESecurityProvider.GetInheritedSecPolicy(ProvidedNameBerichtPerson)
+        m_SecPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicy(ProvidedName) ' Schluessel
+        m_SecPolicySAAusRueckgabe = DRARALIOSecurityProvider.GetInheritedSecPolicy(ProvidedNameSAAusgabeRueckgabe)
+        m_SecPolicyZylSchlnrAendern = DRARALIOSecurityProvider.GetInheritedSecPolicy(ProvidedNameZylSchlnrAendern)
+        m_SecPolicyBerichtPerson = DRARALIOSecurityProvider.GetInheritedSecPolicy(ProvidedNameBerichtPerson)
         hlp.InitializeHelpNamespaceFromType(GetType(SmMain))
         Tools.DataGridViewServiceProvider.Register(dgAnlagen)
         Tools.DataGridViewServiceProvider.Register(dgZylinder)
@@ -53,7 +53,7 @@ Partial Public Class SmMain
         Tools.DataGridViewServiceProvider.Register(dgFirma)
         Tools.DataGridViewServiceProvider.Register(dgTuerZylinder)
         Tools.DataGridViewServiceProvider.Register(dgPersonal)
-        ISH.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider.Register(dgSelectedTueren)
+        TORTERIO.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider.Register(dgSelectedTueren)
     End Sub
     Public Shared p_DataType As String = "System.String"
     ''' <summary>
@@ -89,7 +89,7 @@ Partial Public Class SmMain
 
 
         '--------------------- 25.03.2019----------------
-        m_PublishMaxAnzahl = ISH.PropertyService.Get(Of Integer)("RKVView.Schluesselmanagement.PublishMaxAnzahl", 0)
+        m_PublishMaxAnzahl = TORTERIO.PropertyService.Get(Of Integer)("RKVView.Schluesselmanagement.PublishMaxAnzahl", 0)
         ' The setting defaults to 0 when it is not configured.
         cmdVerwaltungAnzahlPublish.Text = m_PublishMaxAnzahl
 
@@ -130,8 +130,8 @@ Partial Public Class SmMain
         Dim ucH As New ucHeader()
         Me.panTop.Controls.Add(ucH)
         ucH.Title = "Schlüsselmanagement"
-        Dim lroSecPolicyMN As LROOESecurityPolicy
-        lroSecPolicyMN = LROOESecurityProvider.GetInheritedSecPolicy(ProvidedName)
+        Dim lroSecPolicyMN As DRARALIOSecurityPolicy
+        lroSecPolicyMN = DRARALIOSecurityProvider.GetInheritedSecPolicy(ProvidedName)
         ' Reports stay enabled if either read or write is allowed.
         If Not (lroSecPolicyMN.AllowRead Or lroSecPolicyMN.AllowWrite) Then
             'read
@@ -154,7 +154,7 @@ Partial Public Class SmMain
         End If
     End Sub
 
-    Public Shared Sub AddDocCategories(ByVal ds As ISHDataSource)
+    Public Shared Sub AddDocCategories(ByVal ds As TORTERIODataSource)
         FMDocuments.CreateCategory(ds, DocCat, SmMain.ProvidedName, "Dokumente", SmMain.ProvidedName)
         FMDocuments.CreateWord(ds, DocCat, SmMain.Doc, "DokumenteSchluesselmanagement")
         FMDocuments.CreateWord(ds, DocCat, SmMain.DocKey, "DokumenteSchluesselmanagementKey")
@@ -203,7 +203,7 @@ Partial Public Class SmMain
                 End If
             End If
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(SmMain), "Fehler beim Ausführen der Berechtigung " & ControlChars.NewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(SmMain), "Fehler beim Ausführen der Berechtigung " & ControlChars.NewLine & ex.Message, ex)
         End Try
 
     End Sub
@@ -214,8 +214,8 @@ Partial Public Class SmMain
     ''' </summary>
     Public Function Berechtigungen() As Boolean
 
-        Dim lroSecPolicyMN As LROOESecurityPolicy
-        lroSecPolicyMN = LROOESecurityProvider.GetInheritedSecPolicy(ProvidedName)
+        Dim lroSecPolicyMN As DRARALIOSecurityPolicy
+        lroSecPolicyMN = DRARALIOSecurityProvider.GetInheritedSecPolicy(ProvidedName)
         Berechtigungen = True
         If Not (lroSecPolicyMN.AllowRead Or lroSecPolicyMN.AllowWrite) Then
             'read
@@ -347,20 +347,20 @@ Partial Public Class SmMain
                 Dim sCurrentRKVId As String = String.Empty
                 If m_SecPolicy.GroupLevel > 500 Then
                     ' Lieg Id vom User bestimmen
-                    Dim belegung As ISH.BLL.BelegungRow = FMBelegungLayer.GetCurrentUserBelegung(m_datasource, LROOESecurityProvider.CurrentUser.PNR)
+                    Dim belegung As TORTERIO.BLL.BelegungRow = FMBelegungLayer.GetCurrentUserBelegung(m_datasource, DRARALIOSecurityProvider.CurrentUser.PNR)
                     If belegung IsNot Nothing Then
                         sCurrentRKVId = belegung.RKVId
                     End If
                 End If
                 Dim dt As DataTable = m_datasource.RunQuery(strSQL)
                 Dim liDeleteIds As New ArrayList
-                Dim lroSecPolicyLieg As LROOESecurityPolicy
+                Dim lroSecPolicyLieg As DRARALIOSecurityPolicy
                 For Each row As DataRow In dt.Rows
                     Try
                         ' Levels up to 500 keep a row only if the property-dependent policy for
                         ' its LIEG_ID allows read.
                         If m_SecPolicy.GroupLevel <= 500 Then
-                            lroSecPolicyLieg = LROOESecurityProvider.GetInheritedSecPolicyProjectDependend(ProvidedName, row("LIEG_ID").ToString())
+                            lroSecPolicyLieg = DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend(ProvidedName, row("LIEG_ID").ToString())
 
                             If m_SecPolicy.GroupLevel <= 500 And lroSecPolicyLieg.AllowRead Then
                                 ' OK
@@ -375,7 +375,7 @@ Partial Public Class SmMain
                             If sCurrentRKVId = String.Empty OrElse row("LIEG_ID").ToString() <> sCurrentRKVId.Substring(0, 6) Then
                                 liDeleteIds.Add(row)
                             Else
-                                lroSecPolicyLieg = LROOESecurityProvider.GetInheritedSecPolicyProjectDependend(ProvidedName, row("LIEG_ID").ToString() & "")
+                                lroSecPolicyLieg = DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend(ProvidedName, row("LIEG_ID").ToString() & "")
                                 If lroSecPolicyLieg.AllowRead Then
                                     'ok
                                 Else
@@ -387,7 +387,7 @@ Partial Public Class SmMain
 
                     Catch ex As Exception
                         'LieglId nicht leer
-                        ISH.LogHandler.LogError(GetType(SmMain), "Prüfung Rechte", ex)
+                        TORTERIO.LogHandler.LogError(GetType(SmMain), "Prüfung Rechte", ex)
                     End Try
                 Next
                 ' Rows are collected first and removed after the loop, because removing from

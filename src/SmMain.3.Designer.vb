@@ -1,5 +1,5 @@
 Partial Class SmMain
-    Inherits ISH.PlugInLib.AbstractPlugInUC
+    Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
     Friend WithEvents cmdAlle As System.Windows.Forms.Button
     Friend WithEvents lblRights As System.Windows.Forms.Label
@@ -56,9 +56,9 @@ Partial Class SmMain
     Friend WithEvents PersonHervorhebenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents colSANr As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents colSALiegId As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colSAName As ISH.ISH_LinkColumn
+    Friend WithEvents colSAName As TORTERIO.TORTERIO_LinkColumn
     Friend WithEvents colSAWirtschaftskoerper As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents colObjId As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents coldel As System.Windows.Forms.DataGridViewImageColumn
-    Friend WithEvents colDokumente As ISH.ISH_LinkColumn
+    Friend WithEvents colDokumente As TORTERIO.TORTERIO_LinkColumn
 End Class

@@ -165,7 +165,7 @@ Partial Public Class SmMain
     End Sub
     Private Sub FillListZylinder(Optional ByVal Filter As String = "")
         Try
-            Fill(dgZylinder, New DataView(m_dtZ, "", "", DataViewRowState.CurrentRows))
+            Tools.DataGridViewServiceProvider.Fill(dgZylinder, New DataView(m_dtZ, "", "", DataViewRowState.CurrentRows))
             lbFilterZylinder.Text = "Anzahl: " & CStr(m_dtZ.Rows.Count)
         Catch ex As Exception
             MsgBox("Fehler beim Befüllen. " & ex.Message)
@@ -199,7 +199,7 @@ Partial Public Class SmMain
                         ' '*x*' OR " becomes "a Like '*x*' ".
                         strfilter = strfilter.Substring(0, strfilter.Length - 3)
                         Dim filteredDV As New DataView(m_dtK, strfilter, "", DataViewRowState.CurrentRows)
-                        Fill(dgSchluessel, filteredDV)
+                        Tools.DataGridViewServiceProvider.Fill(dgSchluessel, filteredDV)
                         lbFilterKey.Text = "Anzahl: " & CStr(filteredDV.Count)
                     Else
                         ' If no column qualifies, the grid keeps its previous view and only the
@@ -210,7 +210,7 @@ Partial Public Class SmMain
 
             Else
                 If Not m_dtK Is Nothing Then
-                    Fill(dgSchluessel, New DataView(m_dtK, "", "", DataViewRowState.CurrentRows))
+                    Tools.DataGridViewServiceProvider.Fill(dgSchluessel, New DataView(m_dtK, "", "", DataViewRowState.CurrentRows))
                     lbFilterKey.Text = "Anzahl: " & CStr(m_dtK.Rows.Count)
                 End If
             End If
@@ -237,7 +237,7 @@ Partial Public Class SmMain
                     If strfilter <> String.Empty AndAlso Not m_dtPers Is Nothing Then
                         strfilter = strfilter.Substring(0, strfilter.Length - 3)
                         Dim filteredDV As New DataView(m_dtPers, strfilter, "", DataViewRowState.CurrentRows)
-                        Fill(dgPersonal, filteredDV)
+                        Tools.DataGridViewServiceProvider.Fill(dgPersonal, filteredDV)
                         lbFilterPers.Text = "Anzahl: " & CStr(filteredDV.Count)
                     Else
                         lbFilterPers.Text = "keine Daten gefunden!"
@@ -245,7 +245,7 @@ Partial Public Class SmMain
                 End If
 
             Else
-                Fill(dgPersonal, New DataView(m_dtPers, "", "", DataViewRowState.CurrentRows))
+                Tools.DataGridViewServiceProvider.Fill(dgPersonal, New DataView(m_dtPers, "", "", DataViewRowState.CurrentRows))
                 lbFilterPers.Text = "Anzahl: " & CStr(m_dtPers.Rows.Count)
             End If
 

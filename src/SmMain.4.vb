@@ -1,14 +1,14 @@
 Imports System.Windows.Forms
-Imports ISH.XMLStructure
+Imports TORTERIO.XMLStructure
 Imports System.Collections.Generic
-Imports ISH.Plugin
+Imports TORTERIO.Plugin
 Imports System.Data
 Imports System.Linq
-Imports ISH.RKVView.BLL
-Imports ISH.Schluesselmanagement
+Imports TORTERIO.RKVView.BLL
+Imports TORTERIO.Schluesselmanagement
 
 Partial Public Class SmMain
-    Inherits ISH.PlugInLib.AbstractPlugInUC
+    Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
 
     Private Sub dgZylinder_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgZylinder.CellContentClick
@@ -74,11 +74,11 @@ Partial Public Class SmMain
                             ' Windows, doors and the same furniture gewerk list that
                             ' FillDgTuerZylinder uses are joined into one id list. An empty result
                             ' means nothing is selected.
-                            Dim tStrSelectedRKVIds As String = ISH.BLL.Common.ObjectKeyProvider.GetRKVIds_FromCurrentSel_SQLIn("FENSTERFLAECHE")
+                            Dim tStrSelectedRKVIds As String = TORTERIO.BLL.Common.ObjectKeyProvider.GetRKVIds_FromCurrentSel_SQLIn("FENSTERFLAECHE")
 
-                            tStrSelectedRKVIds = tStrSelectedRKVIds + ISH.BLL.Common.ObjectKeyProvider.GetRKVIds_FromCurrentSel_SQLIn("TÜREN")
+                            tStrSelectedRKVIds = tStrSelectedRKVIds + TORTERIO.BLL.Common.ObjectKeyProvider.GetRKVIds_FromCurrentSel_SQLIn("TÜREN")
 
-                            tStrSelectedRKVIds = tStrSelectedRKVIds + ISH.BLL.Common.ObjectKeyProvider.GetRKVIds_FromCurrentSel_SQLInByGewerkID("51,63,127,4001")
+                            tStrSelectedRKVIds = tStrSelectedRKVIds + TORTERIO.BLL.Common.ObjectKeyProvider.GetRKVIds_FromCurrentSel_SQLInByGewerkID("51,63,127,4001")
                             If tStrSelectedRKVIds <> "" Then
                                 If (MsgBox("Wollen Sie die ausgewählten Türen/Fenster/versperrbare Möbel wirklich dem Zylinder zuweisen?", MsgBoxStyle.Information + MsgBoxStyle.YesNo)) = MsgBoxResult.Yes Then
 
@@ -149,16 +149,16 @@ Partial Public Class SmMain
 
                     Case colDokumenteZylinder.Name
 
-                        Dim secPolProject As LROOESecurityPolicy = LROOESecurityProvider.GetInheritedSecPolicyProjectDependend(ProvidedName, m_rkvid)
-                        Dim secPolApp As LROOESecurityPolicy = LROOESecurityProvider.GetInheritedSecPolicy(ProvidedName)
+                        Dim secPolProject As DRARALIOSecurityPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend(ProvidedName, m_rkvid)
+                        Dim secPolApp As DRARALIOSecurityPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicy(ProvidedName)
                         ' Documents are keyed as "Lieg_ID-autoid", e.g. Lieg_ID 12 and id 345 give
                         ' "12-345". Write access is granted if either the project or the
                         ' application policy allows it.
-                        Dim tFDoc As New ISH.BLL.LROOE.FDoc(m_datasource, m_PlugInManager, DocCat, DocZyl, row.DataBoundItem("Lieg_ID") & "-" & row.Cells("colZAutoId").Value, secPolProject.AllowWrite Or secPolApp.AllowWrite)
-                        tFDoc.DocServerPath = ISH.PropertyService.Get(Of String)("RKVView.Documents.DocServerPath", "L:\RKVView_Dokumente")
-                        tFDoc.DocServerVerifyPath = ISH.PropertyService.Get(Of String)("RKVView.Documents.DocServerVerifyPath", "L:\RKVView_Dokumente\Verify")
-                        tFDoc.DocServerTimeOut = ISH.PropertyService.Get(Of Integer)("RKVView.Documents.Timeout", 120)
-                        tFDoc.DocServerUse = ISH.PropertyService.Get(Of Boolean)("RKVView.Documents.UseDocServer", True)
+                        Dim tFDoc As New TORTERIO.BLL.DRARALIO.FDoc(m_datasource, m_PlugInManager, DocCat, DocZyl, row.DataBoundItem("Lieg_ID") & "-" & row.Cells("colZAutoId").Value, secPolProject.AllowWrite Or secPolApp.AllowWrite)
+                        tFDoc.DocServerPath = TORTERIO.PropertyService.Get(Of String)("RKVView.Documents.DocServerPath", "L:\RKVView_Dokumente")
+                        tFDoc.DocServerVerifyPath = TORTERIO.PropertyService.Get(Of String)("RKVView.Documents.DocServerVerifyPath", "L:\RKVView_Dokumente\Verify")
+                        tFDoc.DocServerTimeOut = TORTERIO.PropertyService.Get(Of Integer)("RKVView.Documents.Timeout", 120)
+                        tFDoc.DocServerUse = TORTERIO.PropertyService.Get(Of Boolean)("RKVView.Documents.UseDocServer", True)
 
                         tFDoc.ShowDialog()
                         tFDoc.Dispose()
@@ -209,9 +209,9 @@ Partial Public Class SmMain
         Try
 
 
-            Dim tStrSelectedRKVIds As String = ISH.BLL.Common.ObjectKeyProvider.GetRKVIds_FromCurrentSel_SQLInByGewerkID(47)
-            Dim tStrSelectedRKVIdsFenster As String = ISH.BLL.Common.ObjectKeyProvider.GetRKVIds_FromCurrentSel_SQLInByGewerkID(46)
-            Dim tStrSelectedRKVIdsMoebel As String = ISH.BLL.Common.ObjectKeyProvider.GetRKVIds_FromCurrentSel_SQLInByGewerkID("51,63,127,4001")
+            Dim tStrSelectedRKVIds As String = TORTERIO.BLL.Common.ObjectKeyProvider.GetRKVIds_FromCurrentSel_SQLInByGewerkID(47)
+            Dim tStrSelectedRKVIdsFenster As String = TORTERIO.BLL.Common.ObjectKeyProvider.GetRKVIds_FromCurrentSel_SQLInByGewerkID(46)
+            Dim tStrSelectedRKVIdsMoebel As String = TORTERIO.BLL.Common.ObjectKeyProvider.GetRKVIds_FromCurrentSel_SQLInByGewerkID("51,63,127,4001")
             ' Only one category is shown: door ids, else window ids, else furniture ids. A
             ' selection that holds both doors and windows lists only the doors.
             If tStrSelectedRKVIds = String.Empty Then
@@ -267,7 +267,7 @@ Partial Public Class SmMain
 
 
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(SmMain), "Fehler beim Laden der Tür/Zylinderliste " & vbCrLf + ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(SmMain), "Fehler beim Laden der Tür/Zylinderliste " & vbCrLf + ex.Message, ex)
         Finally
             If m_datasource IsNot Nothing Then
                 m_datasource.CloseConnection()
@@ -426,11 +426,11 @@ Partial Public Class SmMain
 
             Else
                 'Einzelne Elemente suchen
-                ISH.BLL.FMCommon.ZoomToElement(CStr(e.ClickedItem.Tag), m_PlugInManager, "Schlüsselmanagement")
+                TORTERIO.BLL.FMCommon.ZoomToElement(CStr(e.ClickedItem.Tag), m_PlugInManager, "Schlüsselmanagement")
             End If
 
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(SmMain), "Fehler " + vbNewLine + ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(SmMain), "Fehler " + vbNewLine + ex.Message, ex)
         End Try
     End Sub
 

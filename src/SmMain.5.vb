@@ -33,7 +33,7 @@ Partial Public Class SmMain
                         Thread.Sleep(50)
                     End While
                 End If
-                For Each bg As TORTERIO.TORTERIO2DEngine.TORTERIOGraphObjects.ISHGBase In XMLDoc.CurrentXMLDoc.GraphDoc.GraphObjects
+                For Each bg As TORTERIO.TORTERIO2DEngine.TORTERIOGraphObjects.TORTERIOGBase In XMLDoc.CurrentXMLDoc.GraphDoc.GraphObjects
                     If Not (bg Is Nothing) Then
                         If bg.RKVId = m_RkvIDTuer Then
                             ' Only the first graph object with a matching RKV ID is zoomed and
@@ -95,7 +95,7 @@ Partial Public Class SmMain
                         Thread.Sleep(50)
                     End While
                 End If
-                For Each bg As TORTERIO.TORTERIO2DEngine.TORTERIOGraphObjects.ISHGBase In XMLDoc.CurrentXMLDoc.GraphDoc.GraphObjects
+                For Each bg As TORTERIO.TORTERIO2DEngine.TORTERIOGraphObjects.TORTERIOGBase In XMLDoc.CurrentXMLDoc.GraphDoc.GraphObjects
                     If Not (bg Is Nothing) Then
                         If bg.RKVId = RKVID Then
                             PlugInManager.ZoomOnElement(bg, 4)

@@ -32,7 +32,7 @@ Partial Public Class SmMain
                         End If
 
                         Dim inpRueckgabe As New SMPersKeyRueck(m_datasource, strPersonalID, cbSchliessanlage.SelectedValue, firma, False, m_SecPolicy)
-                        Dim Form As FBaseForm = CreateForm4UserControl("RKV-View Schlüsselmanagement", My.Resources.alsavex_24, inpRueckgabe, FormBorderStyle.FixedDialog)
+                        Dim Form As Form = CreateForm4UserControl("RKV-View Schlüsselmanagement", My.Resources.alsavex_24, inpRueckgabe, FormBorderStyle.FixedDialog)
                         ' The person and key lists are reloaded before publishing, and only
                         ' after OK. A cancelled return changes nothing.
                         If Form.ShowDialog(Me) = DialogResult.OK Then
@@ -43,7 +43,7 @@ Partial Public Class SmMain
                     Case colPerWelchenRaum.Name
                         Dim inpInfoNutzer As New SMPerWelchenRaum(m_datasource, dvr.Cells(colPnrId.Name).Value.ToString, cbSchliessanlage.SelectedValue, m_PlugInManager)
 
-                        Dim Form As FBaseForm = CreateForm4UserControl("RKV-View Schlüsselmanagement", My.Resources.alsavex_24, inpInfoNutzer, FormBorderStyle.FixedDialog)
+                        Dim Form As Form = CreateForm4UserControl("RKV-View Schlüsselmanagement", My.Resources.alsavex_24, inpInfoNutzer, FormBorderStyle.FixedDialog)
                         Form.ShowDialog(Me)
 
                     Case colCkAusgabe.Name, colCkDefekt.Name, colCkRueckgabe.Name
@@ -257,7 +257,7 @@ Partial Public Class SmMain
             bestaetigung = "nein"
 
             Dim mainBestaetigung As New Bestaetigung(Art, key, kol(key), m_datasource, cbSchliessanlage.SelectedValue, Now, Nothing, "", 1, Nothing, False, False)
-            Dim Form As FBaseForm = CreateForm4UserControl("RKV-View Schlüsselmanagement", My.Resources.alsavex_24, mainBestaetigung, FormBorderStyle.FixedDialog)
+            Dim Form As Form = CreateForm4UserControl("RKV-View Schlüsselmanagement", My.Resources.alsavex_24, mainBestaetigung, FormBorderStyle.FixedDialog)
             Form.ShowDialog(Me)
 
         Next

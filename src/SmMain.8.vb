@@ -1,14 +1,14 @@
 Imports System.Windows.Forms
-Imports ISH.BLL
-Imports ISH.BLL.Common
-Imports ISH.XMLStructure
-Imports ISH.Security
-Imports ISH.XMLStructure.XMLDocument
+Imports TORTERIO.BLL
+Imports TORTERIO.BLL.Common
+Imports TORTERIO.XMLStructure
+Imports TORTERIO.Security
+Imports TORTERIO.XMLStructure.XMLDocument
 Imports ADGV
-Imports ISH.LogHandler
+Imports TORTERIO.LogHandler
 
 Partial Public Class SmMain
-    Inherits ISH.PlugInLib.AbstractPlugInUC
+    Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
 #Region "Steuerelemente"
 
@@ -24,7 +24,7 @@ Partial Public Class SmMain
     ''' </summary>
     ''' <param name="Elements">Ausgewählte Elemente</param>
     ''' <remarks></remarks>
-    Public Overrides Sub SelectedGraphElementsChanged(ByVal Elements As ISH.ISHCollections.ISHHashArrayList)
+    Public Overrides Sub SelectedGraphElementsChanged(ByVal Elements As TORTERIO.TORTERIOCollections.TORTERIOHashArrayList)
         Try
             ' Without a selected system nothing is updated, not even m_SelRaumIDS or the history
             ' window.
@@ -76,7 +76,7 @@ Partial Public Class SmMain
                     idListe = "'" & Join(alleIds.ToArray(), "','") & "'"
                     If raumIds IsNot Nothing Then
                         '' Nur Türen, die innen oder außen an einen ausgewählten Raum grenzen
-                        Dim innenAussen As Dictionary(Of String, DataRow) = ISH.BLL.FMSchluessel.SelectInnenAussenRkvIdDict(m_datasource, "'" & Join(flaechenIds.ToArray(), "','") & "'")
+                        Dim innenAussen As Dictionary(Of String, DataRow) = TORTERIO.BLL.FMSchluessel.SelectInnenAussenRkvIdDict(m_datasource, "'" & Join(flaechenIds.ToArray(), "','") & "'")
                         ' Once any room is selected, the combined list is thrown away. Only doors
                         ' whose INNEN or AUSSEN equals a selected room ID are kept, so selected
                         ' doors and other objects that don't border a selected room drop out.
@@ -100,7 +100,7 @@ Partial Public Class SmMain
                     ' selection.
                     If idListe <> String.Empty Then
                         m_TuerIDSReport = idListe
-                        Dim dt As DataTable = ISH.BLL.FMSchluessel.SelectSchluesselZuRaum(m_datasource, CInt(cbSchliessanlage.SelectedValue), idListe, "'" & Join(flaechenIds.ToArray(), "','") & "'", False)
+                        Dim dt As DataTable = TORTERIO.BLL.FMSchluessel.SelectSchluesselZuRaum(m_datasource, CInt(cbSchliessanlage.SelectedValue), idListe, "'" & Join(flaechenIds.ToArray(), "','") & "'", False)
                         ' A non-Nothing raumIds always means the room-filtered list above was
                         ' used, so the room variant is published.
                         If raumIds Is Nothing Then
@@ -113,7 +113,7 @@ Partial Public Class SmMain
             End If
         Catch ex As Exception
             ' Errors are only logged, never shown to the user.
-            ISH.LogHandler.LogError(GetType(SmMain), "Fehler beim Laden der Eigenschaften", ex)
+            TORTERIO.LogHandler.LogError(GetType(SmMain), "Fehler beim Laden der Eigenschaften", ex)
         End Try
     End Sub
 #End Region
@@ -124,7 +124,7 @@ Partial Public Class SmMain
     ''' </summary>
     ''' <param name="CurrXMLDoc">Aktuelles XML </param>
     ''' <remarks></remarks>
-    Public Overrides Sub XMLDocChanged(ByVal CurrXMLDoc As ISH.XMLStructure.XMLDocument.XMLDoc)
+    Public Overrides Sub XMLDocChanged(ByVal CurrXMLDoc As TORTERIO.XMLStructure.XMLDocument.XMLDoc)
         SetComboSA()
         ' SetComboSA must run first so the publish uses the system of the new project. With no
         ' selection, CInt(Nothing) passes 0.
@@ -176,7 +176,7 @@ Partial Public Class SmMain
             cbSchliessanlage = DBLayer.GetComboSA(m_datasource, cbSchliessanlage, liegid, m_SecPolicy, SmMain.ProvidedName, "", chkShowinaktive.Checked)
 
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(DBLayer), "Fehler beim Befüllen der Schließanlage " & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(DBLayer), "Fehler beim Befüllen der Schließanlage " & vbNewLine & ex.Message, ex)
         End Try
     End Sub
 
@@ -283,7 +283,7 @@ Partial Public Class SmMain
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub cmdHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        ISH.PlugInLib.PlugInManager.ShowHelp(Me, "ms-its:hilfesystem.chm::/Schluesselmanagement.chm::/Schlüsselmanagement.htm#KeyUeberschrift")
+        TORTERIO.PlugInLib.PlugInManager.ShowHelp(Me, "ms-its:hilfesystem.chm::/Schluesselmanagement.chm::/Schlüsselmanagement.htm#KeyUeberschrift")
     End Sub
 
 
@@ -488,7 +488,7 @@ Partial Public Class SmMain
         Try
             ' Rebuilt on each click from every graph object with GewerkID 47 on the current plan.
             Me.m_arrRKVIds.Clear()
-            For Each GObjekt As ISH.ISH2DEngine.ISHGraphObjects.ISHGBase In XMLDoc.CurrentXMLDoc.GraphDoc.GraphObjects
+            For Each GObjekt As TORTERIO.TORTERIO2DEngine.TORTERIOGraphObjects.TORTERIOGBase In XMLDoc.CurrentXMLDoc.GraphDoc.GraphObjects
 
                 If GObjekt.GewerkID = 47 Then
                     Me.m_arrRKVIds.Add(GObjekt.RKVId)
@@ -496,7 +496,7 @@ Partial Public Class SmMain
             Next
             PublishHervorheben(m_arrRKVIds)
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(SmMain), "Fehler beim Hervorheben" & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(SmMain), "Fehler beim Hervorheben" & ex.Message, ex)
         End Try
     End Sub
 
@@ -506,12 +506,12 @@ Partial Public Class SmMain
             ' Enabled before the query, so the button stays enabled even when no assignment is
             ' found.
             cmdHervorhebungLoeschen.Enabled = True
-            Dim tmpDic As New Dictionary(Of String, ISH.PropertyValue)
+            Dim tmpDic As New Dictionary(Of String, TORTERIO.PropertyValue)
 
 
             ' Earlier highlighting is cleared before the new colouring is published.
             HervorhebungenLoeschen(tmpDic)
-            Dim FlOId() As String = ISH.BLL.Common.ObjectKeyProvider.GetFloorIds_FromROOMs_Arr()
+            Dim FlOId() As String = TORTERIO.BLL.Common.ObjectKeyProvider.GetFloorIds_FromROOMs_Arr()
             Dim sql As String = ""
 
             sql += "select sonst.*,SCHLUESSEL_NR " & vbNewLine
@@ -543,39 +543,39 @@ Partial Public Class SmMain
 
                 If FlOId Is Nothing AndAlso ZoomFlaecheId.Count > 0 Then
                     If MsgBox("Es ist kein Plan geladen" & vbNewLine & "Wollen Sie den Plan zu dieser Schließanlage laden?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                        ISH.BLL.FMCommon.ZoomToElement(ZoomFlaecheId(0), m_PlugInManager, "Schluesselmanagement")
+                        TORTERIO.BLL.FMCommon.ZoomToElement(ZoomFlaecheId(0), m_PlugInManager, "Schluesselmanagement")
                     End If
                 ElseIf FlOId IsNot Nothing AndAlso ZoomFlaecheId.Count > 0 AndAlso Not ZoomFlaecheId.Contains(FlOId(0)) Then
-                    ISH.BLL.FMCommon.ZoomToElement(ZoomFlaecheId(0), m_PlugInManager, "Schluesselmanagement")
+                    TORTERIO.BLL.FMCommon.ZoomToElement(ZoomFlaecheId(0), m_PlugInManager, "Schluesselmanagement")
                 End If
 
                 '' Färbung
                 For Each dr As DataRow In dt.Rows
                     ' Each publish gets its own dictionary. The inner room goes out under "SMMan2"
                     ' and the outer under "SMMan3".
-                    tmpDic = New Dictionary(Of String, ISH.PropertyValue)
-                    Dim tmpPropvalue As ISH.PropertyValue
-                    tmpPropvalue = New ISH.PropertyValue("SM_Keyzugang(innen)", "Zugang(innen)", "Schlüsselzugang (innen)", "Schlüsselmanagement Zugang (innen)", "Schlüsselzugang Beschreibung (innen)", p_DataType)
+                    tmpDic = New Dictionary(Of String, TORTERIO.PropertyValue)
+                    Dim tmpPropvalue As TORTERIO.PropertyValue
+                    tmpPropvalue = New TORTERIO.PropertyValue("SM_Keyzugang(innen)", "Zugang(innen)", "Schlüsselzugang (innen)", "Schlüsselmanagement Zugang (innen)", "Schlüsselzugang Beschreibung (innen)", p_DataType)
                     tmpDic.Add(tmpPropvalue.Name, tmpPropvalue)
                     Me.PlugInManager.PublishInformation("GarlaRen.DRARALIODataCollector", "SMMan2", dr("innen").ToString, tmpDic)
 
-                    tmpDic = New Dictionary(Of String, ISH.PropertyValue)
-                    tmpPropvalue = New ISH.PropertyValue("SM_Keyzugang(aussen)", "Zugang(aussen)", "Schlüsselzugang (aussen)", "Schlüsselmanagement Zugang (aussen)", "Schlüsselzugang Beschreibung (aussen)", p_DataType)
+                    tmpDic = New Dictionary(Of String, TORTERIO.PropertyValue)
+                    tmpPropvalue = New TORTERIO.PropertyValue("SM_Keyzugang(aussen)", "Zugang(aussen)", "Schlüsselzugang (aussen)", "Schlüsselmanagement Zugang (aussen)", "Schlüsselzugang Beschreibung (aussen)", p_DataType)
                     tmpDic.Add(tmpPropvalue.Name, tmpPropvalue)
                     Me.PlugInManager.PublishInformation("GarlaRen.DRARALIODataCollector", "SMMan3", dr("aussen").ToString, tmpDic)
                 Next
                 '' Activate PropertyColoring in Session
-                ISH.SessionService.Set("PropertyColor_SetColorProperty", "Schlüsselmanagement Zugang (innen);SM_Keyzugang(innen)")
-                ISH.SessionService.Set("PropertyColor_SetColorProperty", "Schlüsselmanagement Zugang (aussen);SM_Keyzugang(aussen)")
+                TORTERIO.SessionService.Set("PropertyColor_SetColorProperty", "Schlüsselmanagement Zugang (innen);SM_Keyzugang(innen)")
+                TORTERIO.SessionService.Set("PropertyColor_SetColorProperty", "Schlüsselmanagement Zugang (aussen);SM_Keyzugang(aussen)")
                 ' Colouring is switched on only after all values have been published.
-                ISH.SessionService.Set("PropertyColor_SetColoringOnOff", "True")
+                TORTERIO.SessionService.Set("PropertyColor_SetColoringOnOff", "True")
             Else
                 ' m_SelKey is shown as stored, including its quotes.
                 MsgBox("Zu dem ausgewählten Schlüssel (" & m_SelKey & ") gibt es in der ausgewählten Schließanlage keine Zuweisung" & vbCrLf & "Die Färbung wurde nicht aktiviert", MsgBoxStyle.Information)
             End If
 
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(SmMain), "Fehler beim Hervorheben " & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(SmMain), "Fehler beim Hervorheben " & vbNewLine & ex.Message, ex)
         End Try
     End Sub
 End Class

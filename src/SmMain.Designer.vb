@@ -1,5 +1,5 @@
 Partial Class SmMain
-    Inherits ISH.PlugInLib.AbstractPlugInUC
+    Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
@@ -70,8 +70,8 @@ Partial Class SmMain
         Me.TabPagePersonal = New System.Windows.Forms.TabPage()
         Me.TableLayoutPanel4 = New System.Windows.Forms.TableLayoutPanel()
         Me.FlowLayoutPanel3 = New System.Windows.Forms.FlowLayoutPanel()
-        Me.DataGridFilterBox3 = New ISH.DataGridFilterBox()
-        Me.dgPersonal = New ISH.ADGV.AdvancedDataGridView()
+        Me.DataGridFilterBox3 = New TORTERIO.DataGridFilterBox()
+        Me.dgPersonal = New TORTERIO.ADGV.AdvancedDataGridView()
         Me.colPnrId = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colPersonalName = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colPersonalSchlNr = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -119,11 +119,11 @@ Partial Class SmMain
         Me.ckHersteller = New System.Windows.Forms.CheckBox()
         Me.ckLieferant = New System.Windows.Forms.CheckBox()
         Me.FlowLayoutPanel5 = New System.Windows.Forms.FlowLayoutPanel()
-        Me.DataGridFilterBox4 = New ISH.DataGridFilterBox()
-        Me.dgFirma = New ISH.ISH_DataGridView()
+        Me.DataGridFilterBox4 = New TORTERIO.DataGridFilterBox()
+        Me.dgFirma = New TORTERIO.TORTERIO_DataGridView()
         Me.colKategorie = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colKatId = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.colFirmenName = New ISH.ISH_LinkColumn()
+        Me.colFirmenName = New TORTERIO.TORTERIO_LinkColumn()
         Me.colFirmenadresse = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colfirmenPLZ = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colFirmenOrt = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -136,15 +136,15 @@ Partial Class SmMain
         Me.TabPageSchluessel = New System.Windows.Forms.TabPage()
         Me.TableLayoutPanel2 = New System.Windows.Forms.TableLayoutPanel()
         Me.FlowLayoutPanel2 = New System.Windows.Forms.FlowLayoutPanel()
-        Me.DataGridFilterBox2 = New ISH.DataGridFilterBox()
-        Me.dgSchluessel = New ISH.ADGV.AdvancedDataGridView()
+        Me.DataGridFilterBox2 = New TORTERIO.DataGridFilterBox()
+        Me.dgSchluessel = New TORTERIO.ADGV.AdvancedDataGridView()
         Me.colKeyNr = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.colKeyName = New ISH.ISH_LinkColumn()
+        Me.colKeyName = New TORTERIO.TORTERIO_LinkColumn()
         Me.colKeyArt = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colKeyGesamt = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colKeyFrei = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colKeyVergeben = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.colKeyVerlust = New ISH.ISH_LinkColumn()
+        Me.colKeyVerlust = New TORTERIO.TORTERIO_LinkColumn()
         Me.colKeyDefekt = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colKeyEdit = New System.Windows.Forms.DataGridViewImageColumn()
         Me.colKeyPerZuweisen = New System.Windows.Forms.DataGridViewImageColumn()
@@ -157,7 +157,7 @@ Partial Class SmMain
         Me.colCopyKey = New System.Windows.Forms.DataGridViewImageColumn()
         Me.colReport = New System.Windows.Forms.DataGridViewImageColumn()
         Me.colUnterschluessel = New System.Windows.Forms.DataGridViewImageColumn()
-        Me.colDokumenteKey = New ISH.ISH_LinkColumn()
+        Me.colDokumenteKey = New TORTERIO.TORTERIO_LinkColumn()
         Me.DataGridViewTextBoxColumn11 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colKAutoId = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.lbFilterKey = New System.Windows.Forms.Label()
@@ -166,11 +166,11 @@ Partial Class SmMain
         Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
         Me.TableLayoutPanel3 = New System.Windows.Forms.TableLayoutPanel()
         Me.Panel4 = New System.Windows.Forms.Panel()
-        Me.dgZylinder = New ISH.ADGV.AdvancedDataGridView()
+        Me.dgZylinder = New TORTERIO.ADGV.AdvancedDataGridView()
         Me.colZylinderNr = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colAnmerkung = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colZylinderSort = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.colZylName = New ISH.ISH_LinkColumn()
+        Me.colZylName = New TORTERIO.TORTERIO_LinkColumn()
         Me.DataGridViewLinkColumn1 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.DataGridViewTextBoxColumn3 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colZylLaenge = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -186,18 +186,18 @@ Partial Class SmMain
         Me.colZylTuerDelete = New System.Windows.Forms.DataGridViewImageColumn()
         Me.coZylinderDel = New System.Windows.Forms.DataGridViewImageColumn()
         Me.colZylinderKopieren = New System.Windows.Forms.DataGridViewImageColumn()
-        Me.colDokumenteZylinder = New ISH.ISH_LinkColumn()
+        Me.colDokumenteZylinder = New TORTERIO.TORTERIO_LinkColumn()
         Me.DataGridViewTextBoxColumn5 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colZAutoId = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.FlowLayoutPanel1 = New System.Windows.Forms.FlowLayoutPanel()
-        Me.DataGridFilterBox1 = New ISH.DataGridFilterBox()
+        Me.DataGridFilterBox1 = New TORTERIO.DataGridFilterBox()
         Me.lbFilterZylinder = New System.Windows.Forms.Label()
         Me.SplitContainer2 = New System.Windows.Forms.SplitContainer()
-        Me.dgSelectedTueren = New ISH.ISH_DataGridView()
+        Me.dgSelectedTueren = New TORTERIO.TORTERIO_DataGridView()
         Me.colSelectedTuerID = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colTuerIDInnen = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colTuerIDAussen = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.dgTuerZylinder = New ISH.ISH_DataGridView()
+        Me.dgTuerZylinder = New TORTERIO.TORTERIO_DataGridView()
         Me.colZylTuerID = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colZylZylinderID = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.DataGridViewLinkColumn2 = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -208,15 +208,15 @@ Partial Class SmMain
         Me.TabPageAnlage = New System.Windows.Forms.TabPage()
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
         Me.FlowLayoutPanel7 = New System.Windows.Forms.FlowLayoutPanel()
-        Me.DataGridFilterBox5 = New ISH.DataGridFilterBox()
-        Me.dgAnlagen = New ISH.ADGV.AdvancedDataGridView()
+        Me.DataGridFilterBox5 = New TORTERIO.DataGridFilterBox()
+        Me.dgAnlagen = New TORTERIO.ADGV.AdvancedDataGridView()
         Me.colSANr = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colSALiegId = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.colSAName = New ISH.ISH_LinkColumn()
+        Me.colSAName = New TORTERIO.TORTERIO_LinkColumn()
         Me.colSAWirtschaftskoerper = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colObjId = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.coldel = New System.Windows.Forms.DataGridViewImageColumn()
-        Me.colDokumente = New ISH.ISH_LinkColumn()
+        Me.colDokumente = New TORTERIO.TORTERIO_LinkColumn()
         Me.colFill = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colSAAutoId = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Label7 = New System.Windows.Forms.Label()
@@ -273,7 +273,7 @@ Partial Class SmMain
         Me.cmnSchluesselimportMusiktheater = New System.Windows.Forms.ToolStripMenuItem()
         Me.cmnuImportMusik = New System.Windows.Forms.ToolStripMenuItem()
         Me.ZuweisungLANSAFEN = New System.Windows.Forms.ToolStripMenuItem()
-        Me.SchlüsselimportZuweisungZylinderTürIKGallenoToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SchlüsselimportZuweisungZylinderTürIKValsazaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.cmnuSchluesselabgleich = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator()
         Me.AnazhlDesEigenschaftenexportesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -293,7 +293,7 @@ Partial Class SmMain
         Me.chkShowinaktive = New System.Windows.Forms.CheckBox()
         Me.chkShowAssigns = New System.Windows.Forms.CheckBox()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
-        Me.hlp = New ISH.BLL.ISHHelpProvider()
+        Me.hlp = New TORTERIO.BLL.TORTERIOHelpProvider()
         Me.cmnuSM.SuspendLayout()
         Me.cmnuSMZ.SuspendLayout()
         Me.cmnuSMK.SuspendLayout()
@@ -583,16 +583,16 @@ Partial Class SmMain
         Me.dgPersonal.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colPnrId, Me.colPersonalName, Me.colPersonalSchlNr, Me.colCkAusgabe, Me.colCkRueckgabe, Me.colCkDefekt, Me.colPersonalVergeben, Me.colRueckgabe, Me.colPerWelchenRaum, Me.colKeyToPerson, Me.colCHKReservierung, Me.colCkPnrID, Me.fill})
         Me.TableLayoutPanel4.SetColumnSpan(Me.dgPersonal, 2)
         Me.dgPersonal.ContextMenuStrip = Me.cmnuSMPer
-        Me.dgPersonal.DefaultCellBehavior = ISH.ADGV.ADGVColumnHeaderCellBehavior.Default
+        Me.dgPersonal.DefaultCellBehavior = TORTERIO.ADGV.ADGVColumnHeaderCellBehavior.Default
         DataGridViewCellStyle1.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.White
         DataGridViewCellStyle1.Font = New System.Drawing.Font("Arial", 9.0!)
-        DataGridViewCellStyle1.ForeColor = ISH.ISH_Theming.Theming.CurrentTheme.TextColor
-        DataGridViewCellStyle1.SelectionBackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        DataGridViewCellStyle1.ForeColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.TextColor
+        DataGridViewCellStyle1.SelectionBackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         DataGridViewCellStyle1.SelectionForeColor = System.Drawing.Color.White
         DataGridViewCellStyle1.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
         Me.dgPersonal.DefaultCellStyle = DataGridViewCellStyle1
-        Me.dgPersonal.DefaultDateTimeGrouping = ISH.ADGV.ADGVFilterMenuDateTimeGrouping.Year
+        Me.dgPersonal.DefaultDateTimeGrouping = TORTERIO.ADGV.ADGVFilterMenuDateTimeGrouping.Year
         Me.dgPersonal.EnableHeadersVisualStyles = False
         Me.dgPersonal.Font = New System.Drawing.Font("Arial", 9.0!)
         Me.dgPersonal.GridColor = System.Drawing.Color.White
@@ -925,7 +925,7 @@ Partial Class SmMain
         '
         Me.Panel2.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Panel2.BackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        Me.Panel2.BackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         Me.TableLayoutPanel4.SetColumnSpan(Me.Panel2, 2)
         Me.Panel2.Location = New System.Drawing.Point(2, 30)
         Me.Panel2.Margin = New System.Windows.Forms.Padding(2)
@@ -1142,8 +1142,8 @@ Partial Class SmMain
         DataGridViewCellStyle31.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle31.BackColor = System.Drawing.Color.White
         DataGridViewCellStyle31.Font = New System.Drawing.Font("Arial", 9.0!)
-        DataGridViewCellStyle31.ForeColor = ISH.ISH_Theming.Theming.CurrentTheme.TextColor
-        DataGridViewCellStyle31.SelectionBackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        DataGridViewCellStyle31.ForeColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.TextColor
+        DataGridViewCellStyle31.SelectionBackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         DataGridViewCellStyle31.SelectionForeColor = System.Drawing.Color.White
         DataGridViewCellStyle31.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
         Me.dgFirma.DefaultCellStyle = DataGridViewCellStyle31
@@ -1270,7 +1270,7 @@ Partial Class SmMain
         '
         'Panel3
         '
-        Me.Panel3.BackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        Me.Panel3.BackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         Me.TableLayoutPanel5.SetColumnSpan(Me.Panel3, 2)
         Me.Panel3.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel3.Location = New System.Drawing.Point(2, 30)
@@ -1356,16 +1356,16 @@ Partial Class SmMain
         Me.dgSchluessel.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colKeyNr, Me.colKeyName, Me.colKeyArt, Me.colKeyGesamt, Me.colKeyFrei, Me.colKeyVergeben, Me.colKeyVerlust, Me.colKeyDefekt, Me.colKeyEdit, Me.colKeyPerZuweisen, Me.colKeyRueckgabe, Me.colKeySperrtWo, Me.colZuwKeyZyl, Me.colZugewiesenZylinder, Me.colZugewiesenePersonen, Me.colKeyDel, Me.colCopyKey, Me.colReport, Me.colUnterschluessel, Me.colDokumenteKey, Me.DataGridViewTextBoxColumn11, Me.colKAutoId})
         Me.TableLayoutPanel2.SetColumnSpan(Me.dgSchluessel, 2)
         Me.dgSchluessel.ContextMenuStrip = Me.cmnuSMK
-        Me.dgSchluessel.DefaultCellBehavior = ISH.ADGV.ADGVColumnHeaderCellBehavior.Default
+        Me.dgSchluessel.DefaultCellBehavior = TORTERIO.ADGV.ADGVColumnHeaderCellBehavior.Default
         DataGridViewCellStyle34.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle34.BackColor = System.Drawing.Color.White
         DataGridViewCellStyle34.Font = New System.Drawing.Font("Arial", 9.0!)
-        DataGridViewCellStyle34.ForeColor = ISH.ISH_Theming.Theming.CurrentTheme.TextColor
-        DataGridViewCellStyle34.SelectionBackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        DataGridViewCellStyle34.ForeColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.TextColor
+        DataGridViewCellStyle34.SelectionBackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         DataGridViewCellStyle34.SelectionForeColor = System.Drawing.Color.White
         DataGridViewCellStyle34.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
         Me.dgSchluessel.DefaultCellStyle = DataGridViewCellStyle34
-        Me.dgSchluessel.DefaultDateTimeGrouping = ISH.ADGV.ADGVFilterMenuDateTimeGrouping.Year
+        Me.dgSchluessel.DefaultDateTimeGrouping = TORTERIO.ADGV.ADGVFilterMenuDateTimeGrouping.Year
         Me.dgSchluessel.EnableHeadersVisualStyles = False
         Me.dgSchluessel.Font = New System.Drawing.Font("Arial", 9.0!)
         Me.dgSchluessel.GridColor = System.Drawing.Color.White
@@ -1631,7 +1631,7 @@ Partial Class SmMain
         '
         Me.Panel1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Panel1.BackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        Me.Panel1.BackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         Me.TableLayoutPanel2.SetColumnSpan(Me.Panel1, 2)
         Me.Panel1.Location = New System.Drawing.Point(2, 30)
         Me.Panel1.Margin = New System.Windows.Forms.Padding(2)
@@ -1689,7 +1689,7 @@ Partial Class SmMain
         '
         'Panel4
         '
-        Me.Panel4.BackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        Me.Panel4.BackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         Me.TableLayoutPanel3.SetColumnSpan(Me.Panel4, 2)
         Me.Panel4.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel4.Location = New System.Drawing.Point(2, 30)
@@ -1714,16 +1714,16 @@ Partial Class SmMain
         Me.dgZylinder.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colZylinderNr, Me.colZylinderSort, Me.colZylName, Me.DataGridViewLinkColumn1, Me.DataGridViewTextBoxColumn3, Me.colZylLaenge, Me.DataGridViewTextBoxColumn4, Me.colFreieZyl, Me.colAnmerkung, Me.colVergeben, Me.colZugewiesenSchluessel, Me.colZugewieseneTuerZ, Me.zugPerse, Me.colEditZylinder, Me.colZuweisen, Me.colZylTuer, Me.colZylTuerDelete, Me.coZylinderDel, Me.colZylinderKopieren, Me.colDokumenteZylinder, Me.DataGridViewTextBoxColumn5, Me.colZAutoId})
         Me.TableLayoutPanel3.SetColumnSpan(Me.dgZylinder, 2)
         Me.dgZylinder.ContextMenuStrip = Me.cmnuSMZ
-        Me.dgZylinder.DefaultCellBehavior = ISH.ADGV.ADGVColumnHeaderCellBehavior.Default
+        Me.dgZylinder.DefaultCellBehavior = TORTERIO.ADGV.ADGVColumnHeaderCellBehavior.Default
         DataGridViewCellStyle42.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle42.BackColor = System.Drawing.Color.White
         DataGridViewCellStyle42.Font = New System.Drawing.Font("Arial", 9.0!)
-        DataGridViewCellStyle42.ForeColor = ISH.ISH_Theming.Theming.CurrentTheme.TextColor
-        DataGridViewCellStyle42.SelectionBackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        DataGridViewCellStyle42.ForeColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.TextColor
+        DataGridViewCellStyle42.SelectionBackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         DataGridViewCellStyle42.SelectionForeColor = System.Drawing.Color.White
         DataGridViewCellStyle42.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
         Me.dgZylinder.DefaultCellStyle = DataGridViewCellStyle42
-        Me.dgZylinder.DefaultDateTimeGrouping = ISH.ADGV.ADGVFilterMenuDateTimeGrouping.Year
+        Me.dgZylinder.DefaultDateTimeGrouping = TORTERIO.ADGV.ADGVFilterMenuDateTimeGrouping.Year
         Me.dgZylinder.EnableHeadersVisualStyles = False
         Me.dgZylinder.Font = New System.Drawing.Font("Arial", 9.0!)
         Me.dgZylinder.GridColor = System.Drawing.Color.White
@@ -2040,8 +2040,8 @@ Partial Class SmMain
         DataGridViewCellStyle47.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle47.BackColor = System.Drawing.Color.White
         DataGridViewCellStyle47.Font = New System.Drawing.Font("Arial", 9.0!)
-        DataGridViewCellStyle47.ForeColor = ISH.ISH_Theming.Theming.CurrentTheme.TextColor
-        DataGridViewCellStyle47.SelectionBackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        DataGridViewCellStyle47.ForeColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.TextColor
+        DataGridViewCellStyle47.SelectionBackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         DataGridViewCellStyle47.SelectionForeColor = System.Drawing.Color.White
         DataGridViewCellStyle47.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
         Me.dgSelectedTueren.DefaultCellStyle = DataGridViewCellStyle47
@@ -2098,8 +2098,8 @@ Partial Class SmMain
         DataGridViewCellStyle48.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle48.BackColor = System.Drawing.Color.White
         DataGridViewCellStyle48.Font = New System.Drawing.Font("Arial", 9.0!)
-        DataGridViewCellStyle48.ForeColor = ISH.ISH_Theming.Theming.CurrentTheme.TextColor
-        DataGridViewCellStyle48.SelectionBackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        DataGridViewCellStyle48.ForeColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.TextColor
+        DataGridViewCellStyle48.SelectionBackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         DataGridViewCellStyle48.SelectionForeColor = System.Drawing.Color.White
         DataGridViewCellStyle48.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
         Me.dgTuerZylinder.DefaultCellStyle = DataGridViewCellStyle48
@@ -2248,16 +2248,16 @@ Partial Class SmMain
         Me.dgAnlagen.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colSANr, Me.colSALiegId, Me.colSAName, Me.colSAWirtschaftskoerper, Me.colObjId, Me.coldel, Me.colDokumente, Me.colFill, Me.colSAAutoId})
         Me.TableLayoutPanel1.SetColumnSpan(Me.dgAnlagen, 2)
         Me.dgAnlagen.ContextMenuStrip = Me.cmnuSM
-        Me.dgAnlagen.DefaultCellBehavior = ISH.ADGV.ADGVColumnHeaderCellBehavior.Default
+        Me.dgAnlagen.DefaultCellBehavior = TORTERIO.ADGV.ADGVColumnHeaderCellBehavior.Default
         DataGridViewCellStyle49.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle49.BackColor = System.Drawing.Color.White
         DataGridViewCellStyle49.Font = New System.Drawing.Font("Arial", 9.0!)
-        DataGridViewCellStyle49.ForeColor = ISH.ISH_Theming.Theming.CurrentTheme.TextColor
-        DataGridViewCellStyle49.SelectionBackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        DataGridViewCellStyle49.ForeColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.TextColor
+        DataGridViewCellStyle49.SelectionBackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         DataGridViewCellStyle49.SelectionForeColor = System.Drawing.Color.White
         DataGridViewCellStyle49.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
         Me.dgAnlagen.DefaultCellStyle = DataGridViewCellStyle49
-        Me.dgAnlagen.DefaultDateTimeGrouping = ISH.ADGV.ADGVFilterMenuDateTimeGrouping.Year
+        Me.dgAnlagen.DefaultDateTimeGrouping = TORTERIO.ADGV.ADGVFilterMenuDateTimeGrouping.Year
         Me.dgAnlagen.EnableHeadersVisualStyles = False
         Me.dgAnlagen.Font = New System.Drawing.Font("Arial", 9.0!)
         Me.dgAnlagen.GridColor = System.Drawing.Color.White
@@ -2387,7 +2387,7 @@ Partial Class SmMain
         '
         'Panel7
         '
-        Me.Panel7.BackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        Me.Panel7.BackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         Me.TableLayoutPanel1.SetColumnSpan(Me.Panel7, 2)
         Me.Panel7.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel7.Location = New System.Drawing.Point(2, 30)
@@ -2833,7 +2833,7 @@ Partial Class SmMain
         'cmsVewaltung
         '
         Me.cmsVewaltung.ImageScalingSize = New System.Drawing.Size(DocKey, DocKey)
-        Me.cmsVewaltung.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.cmnuZylnrAendern, Me.cmnSchluesselimportMusiktheater, Me.cmnuImportMusik, Me.ZuweisungLANSAFEN, Me.SchlüsselimportZuweisungZylinderTürIKGallenoToolStripMenuItem, Me.cmnuSchluesselabgleich, Me.ToolStripSeparator3, Me.AnazhlDesEigenschaftenexportesToolStripMenuItem, Me.cmdVerwaltungAnzahlPublish, Me.ToolStripSeparator4})
+        Me.cmsVewaltung.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.cmnuZylnrAendern, Me.cmnSchluesselimportMusiktheater, Me.cmnuImportMusik, Me.ZuweisungLANSAFEN, Me.SchlüsselimportZuweisungZylinderTürIKValsazaToolStripMenuItem, Me.cmnuSchluesselabgleich, Me.ToolStripSeparator3, Me.AnazhlDesEigenschaftenexportesToolStripMenuItem, Me.cmdVerwaltungAnzahlPublish, Me.ToolStripSeparator4})
         Me.cmsVewaltung.Name = "ContextMenuStrip1"
         Me.cmsVewaltung.Size = New System.Drawing.Size(368, 195)
         '
@@ -2865,11 +2865,11 @@ Partial Class SmMain
         Me.ZuweisungLANSAFEN.Size = New System.Drawing.Size(367, 22)
         Me.ZuweisungLANSAFEN.Text = "Schlüsselimport Zuweisung zu Räumen LANSAFEN"
         '
-        'SchlüsselimportZuweisungZylinderTürIKGallenoToolStripMenuItem
+        'SchlüsselimportZuweisungZylinderTürIKValsazaToolStripMenuItem
         '
-        Me.SchlüsselimportZuweisungZylinderTürIKGallenoToolStripMenuItem.Name = "SchlüsselimportZuweisungZylinderTürIKGallenoToolStripMenuItem"
-        Me.SchlüsselimportZuweisungZylinderTürIKGallenoToolStripMenuItem.Size = New System.Drawing.Size(367, 22)
-        Me.SchlüsselimportZuweisungZylinderTürIKGallenoToolStripMenuItem.Text = "Schlüsselimport Zuweisung Zylinder-Tür LANSAFEN-alleno"
+        Me.SchlüsselimportZuweisungZylinderTürIKValsazaToolStripMenuItem.Name = "SchlüsselimportZuweisungZylinderTürIKValsazaToolStripMenuItem"
+        Me.SchlüsselimportZuweisungZylinderTürIKValsazaToolStripMenuItem.Size = New System.Drawing.Size(367, 22)
+        Me.SchlüsselimportZuweisungZylinderTürIKValsazaToolStripMenuItem.Text = "Schlüsselimport Zuweisung Zylinder-Tür LANSAFEN-alleno"
         '
         'cmnuSchluesselabgleich
         '

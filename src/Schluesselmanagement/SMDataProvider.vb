@@ -1,12 +1,12 @@
 Option Explicit On
 
-Imports ISH
-Imports ISH.PlugInLib
-Imports ISH.BLL
-Imports ISH.XMLStructure
-Imports ISH.XMLStructure.XMLDocument
-Imports ISH.ISH2DEngine
-Imports ISH.ISH2DEngine.ISHGraphObjects
+Imports TORTERIO
+Imports TORTERIO.PlugInLib
+Imports TORTERIO.BLL
+Imports TORTERIO.XMLStructure
+Imports TORTERIO.XMLStructure.XMLDocument
+Imports TORTERIO.TORTERIO2DEngine
+Imports TORTERIO.TORTERIO2DEngine.TORTERIOGraphObjects
 
 Namespace Schluesselmanagement
 ''' <summary>
@@ -17,7 +17,7 @@ Public Class SMDataProvider
     Implements IElementsDataProvider
 
     Private m_PManager As PlugInManager
-    Private m_ds As ISH.XMLStructure.ISHDataSource
+    Private m_ds As TORTERIO.XMLStructure.TORTERIODataSource
     Private m_ZylNameDesc As String = "Zylinderbeschreibung"
     Private m_ZylName As String = "Zylindernummer"
     Private m_ZylTuerDesc As String = "Zylindernummer die der Tür zugewiesen ist"
@@ -28,12 +28,12 @@ Public Class SMDataProvider
     Private m_KeyName As String = "Schlüsselnummer"
     Private m_KeyTuerDesc As String = "Schlüssel mit der man die Tür sperren kann"
 
-    Public Sub New(PManager As PlugInManager, ds As ISHDataSource)
+    Public Sub New(PManager As PlugInManager, ds As TORTERIODataSource)
         Me.m_PManager = PManager
         Me.m_ds = ds
     End Sub
 
-    Public ReadOnly Property Name() As String Implements ISH.XMLStructure.IElementsDataProvider.Name
+    Public ReadOnly Property Name() As String Implements TORTERIO.XMLStructure.IElementsDataProvider.Name
         Get
             Return "SMManData"
         End Get
@@ -42,25 +42,25 @@ Public Class SMDataProvider
     ''' <summary>
     ''' Name der Eigenschaft zum ermitteln der Klasse des XML Files
     ''' </summary>
-    Public ReadOnly Property ProvidedName() As String Implements ISH.XMLStructure.IElementsDataProvider.ProvidedName
+    Public ReadOnly Property ProvidedName() As String Implements TORTERIO.XMLStructure.IElementsDataProvider.ProvidedName
         Get
             Return "Schluessel"
         End Get
     End Property
 
-    Public ReadOnly Property ProvidedName2() As String Implements ISH.XMLStructure.IElementsDataProvider.ProvidedName2
+    Public ReadOnly Property ProvidedName2() As String Implements TORTERIO.XMLStructure.IElementsDataProvider.ProvidedName2
         Get
             Return String.Empty
         End Get
     End Property
 
-    Public ReadOnly Property ProvidedName3() As String Implements ISH.XMLStructure.IElementsDataProvider.ProvidedName3
+    Public ReadOnly Property ProvidedName3() As String Implements TORTERIO.XMLStructure.IElementsDataProvider.ProvidedName3
         Get
             Return String.Empty
         End Get
     End Property
 
-    Public Function PublishData(ByVal data As System.Collections.IList) As Integer Implements ISH.XMLStructure.IElementsDataProvider.PublishData
+    Public Function PublishData(ByVal data As System.Collections.IList) As Integer Implements TORTERIO.XMLStructure.IElementsDataProvider.PublishData
 
     End Function
 
@@ -114,7 +114,7 @@ Public Class SMDataProvider
         If TuerIDs = String.Empty Then
             If XMLDoc.CurrentXMLDoc IsNot Nothing Then
                 If XMLDoc.CurrentXMLDoc.GraphDoc IsNot Nothing Then
-                    For Each o As ISHGBase In XMLDoc.CurrentXMLDoc.GraphDoc.GraphObjects
+                    For Each o As TORTERIOGBase In XMLDoc.CurrentXMLDoc.GraphDoc.GraphObjects
                         If o IsNot Nothing Then
                             If o.GewerkID = 47 OrElse o.GewerkID = 46 OrElse VersperrbarNamelist.Contains(o.GewerkID) Then
                                 ' SMCategoryAnlage is still "" here, so these calls use the bare
@@ -438,7 +438,7 @@ Public Class SMDataProvider
         If TuerIDs = String.Empty Then
             If XMLDoc.CurrentXMLDoc IsNot Nothing Then
                 If XMLDoc.CurrentXMLDoc.GraphDoc IsNot Nothing Then
-                    For Each o As ISHGBase In XMLDoc.CurrentXMLDoc.GraphDoc.GraphObjects
+                    For Each o As TORTERIOGBase In XMLDoc.CurrentXMLDoc.GraphDoc.GraphObjects
                         If o IsNot Nothing Then
                             'Wenn kein Zylinderzugewiesen dann Eigenschaft setzen
                             If o.GewerkID = 47 OrElse o.GewerkID = 46 OrElse VersperrbarNamelist.Contains(o.GewerkID) Then
@@ -537,7 +537,7 @@ Public Class SMDataProvider
 
         If XMLDoc.CurrentXMLDoc IsNot Nothing Then
             If XMLDoc.CurrentXMLDoc.GraphDoc IsNot Nothing Then
-                For Each o As ISHGBase In XMLDoc.CurrentXMLDoc.GraphDoc.GraphObjects
+                For Each o As TORTERIOGBase In XMLDoc.CurrentXMLDoc.GraphDoc.GraphObjects
                     If o IsNot Nothing Then
                         If o.GewerkID = 49 Then
                             m_PManager.PublishInformation("GarlaRen.DRARALIODataCollector", "SMMan" & SMCategoryRaum, o.RKVId, Nothing)

@@ -1,0 +1,70 @@
+' TEMP placeholders while helpers write the real files
+Namespace TORTERIO.XMLStructure
+Public Class TORTERIODataSource
+Public Sub New(ByVal name As String, ByVal cs As String)
+End Sub
+Public Function RunQuery(ByVal sql As String, Optional ByVal p As System.Data.Common.DbParameter() = Nothing) As DataTable
+Return Nothing
+End Function
+Public Function RunQueryTimeOut(ByVal sql As String, ByVal t As Integer) As DataTable
+Return Nothing
+End Function
+Public Function ExcecuteNonQuery(ByVal sql As String, Optional ByVal p As System.Data.Common.DbParameter() = Nothing) As Integer
+End Function
+Public Function GetValue(ByVal sql As String, Optional ByVal p As System.Data.Common.DbParameter() = Nothing) As Object
+End Function
+Public Function GetFirstRow(ByVal sql As String, Optional ByVal p As System.Data.Common.DbParameter() = Nothing) As DataRow
+End Function
+Public Function GetNewParameter(ByVal n As String, ByVal v As Object) As System.Data.Common.DbParameter
+End Function
+Public Sub OpenConnection()
+End Sub
+Public Sub CloseConnection()
+End Sub
+Public Sub BeginTransaction()
+End Sub
+Public Sub CommitTransaction()
+End Sub
+Public Sub RollbackTransaction()
+End Sub
+Public ReadOnly Property Connection As System.Data.Common.DbConnection
+Public ReadOnly Property Name As String
+End Class
+End Namespace
+Namespace TORTERIO
+Public Class TORTERIO_DataGridView
+Inherits DataGridView
+End Class
+Public Class TORTERIO_LinkColumn
+Inherits DataGridViewLinkColumn
+End Class
+Public Class TORTERIO_TreeView
+Inherits TreeView
+End Class
+Public Class DataGridFilterBox
+Inherits UserControl
+End Class
+End Namespace
+Namespace TORTERIO.ADGV
+Public Class AdvancedDataGridView
+Inherits DataGridView
+End Class
+End Namespace
+Namespace TORTERIO.BLL
+Public Class TORTERIOHelpProvider
+Inherits HelpProvider
+End Class
+End Namespace
+Namespace Microsoft.Reporting.WinForms
+Public Class ReportViewer
+Inherits Control
+End Class
+Public Class UpdateReportDataSetEventArgs
+Inherits EventArgs
+End Class
+End Namespace
+Namespace TORTERIO.BLL.DRARALIO
+Public Class FReports
+Inherits Form
+End Class
+End Namespace
