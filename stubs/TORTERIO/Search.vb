@@ -36,6 +36,9 @@ Namespace TORTERIO.Search
         Public ReadOnly Property Caption As String
         Public ReadOnly Property RKVId As String
         Public ReadOnly Property GewerkID As Integer
+        Public Overrides Function ToString() As String
+            Return "  → " & Caption
+        End Function
     End Class
 
     Public Class SearchResultEntryForDataRow

@@ -31,40 +31,8 @@ Public ReadOnly Property Connection As System.Data.Common.DbConnection
 Public ReadOnly Property Name As String
 End Class
 End Namespace
-Namespace TORTERIO
-Public Class TORTERIO_DataGridView
-Inherits DataGridView
-End Class
-Public Class TORTERIO_LinkColumn
-Inherits DataGridViewLinkColumn
-End Class
-Public Class TORTERIO_TreeView
-Inherits TreeView
-End Class
-Public Class DataGridFilterBox
-Inherits UserControl
-End Class
-End Namespace
-Namespace TORTERIO.ADGV
-Public Class AdvancedDataGridView
-Inherits DataGridView
-End Class
-End Namespace
-Namespace TORTERIO.BLL
-Public Class TORTERIOHelpProvider
-Inherits HelpProvider
-End Class
-End Namespace
 Namespace Microsoft.Reporting.WinForms
 Public Class ReportViewer
 Inherits Control
-End Class
-Public Class UpdateReportDataSetEventArgs
-Inherits EventArgs
-End Class
-End Namespace
-Namespace TORTERIO.BLL.DRARALIO
-Public Class FReports
-Inherits Form
 End Class
 End Namespace

@@ -1,0 +1,139 @@
+' Stand-in for the host's grid controls (TORTERIO.TORTERIO_DataGridView, TORTERIO.TORTERIO_LinkColumn,
+' TORTERIO.ADGV.AdvancedDataGridView, TORTERIO.CalendarColumn) and its tree view (TORTERIO.TORTERIO_TreeView):
+' the WinForms controls they extend, with the few extra settings the plug-in's designers give them.
+Namespace TORTERIO
+
+    Public Class TORTERIO_DataGridView
+        Inherits DataGridView
+        Public Property Theme As TORTERIO_Theming.Themes.DefaultTheme
+    End Class
+
+    Public Class TORTERIO_LinkColumn
+        Inherits DataGridViewLinkColumn
+    End Class
+
+    Public Class TORTERIO_TreeView
+        Inherits TreeView
+    End Class
+
+    ''' <summary>A date column: its cells are edited with a date picker and keep the short date text.</summary>
+    Public Class CalendarColumn
+        Inherits DataGridViewColumn
+        Public Sub New()
+            MyBase.New(New CalendarCell())
+        End Sub
+    End Class
+
+    Public Class CalendarCell
+        Inherits DataGridViewTextBoxCell
+
+        Public Overrides Sub InitializeEditingControl(rowIndex As Integer, initialFormattedValue As Object, dataGridViewCellStyle As DataGridViewCellStyle)
+            ' Mono's text-box cell would put its own text box in place of the date picker.
+            If Type.GetType("Mono.Runtime") Is Nothing Then MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+            Dim ctl = CType(DataGridView.EditingControl, CalendarEditingControl)
+            Dim grid = ctl.EditingControlDataGridView
+            ctl.EditingControlDataGridView = Nothing
+            Dim d As Date
+            If TypeOf Value Is Date Then
+                ctl.Value = CDate(Value)
+            ElseIf Date.TryParse(Convert.ToString(Value), d) Then
+                ctl.Value = d
+            Else
+                ctl.Value = Date.Today
+            End If
+            ctl.EditingControlDataGridView = grid
+            ctl.EditingControlValueChanged = False
+        End Sub
+
+        Public Overrides ReadOnly Property EditType As Type
+            Get
+                Return GetType(CalendarEditingControl)
+            End Get
+        End Property
+    End Class
+
+    Public Class CalendarEditingControl
+        Inherits DateTimePicker
+        Implements IDataGridViewEditingControl
+
+        Public Sub New()
+            Format = DateTimePickerFormat.Short
+        End Sub
+
+        Public Property EditingControlFormattedValue As Object Implements IDataGridViewEditingControl.EditingControlFormattedValue
+            Get
+                Return Value.ToShortDateString()
+            End Get
+            Set(v As Object)
+                If TypeOf v Is String Then Value = Date.Parse(CStr(v))
+            End Set
+        End Property
+
+        Public Function GetEditingControlFormattedValue(context As DataGridViewDataErrorContexts) As Object Implements IDataGridViewEditingControl.GetEditingControlFormattedValue
+            Return EditingControlFormattedValue
+        End Function
+
+        Public Sub ApplyCellStyleToEditingControl(style As DataGridViewCellStyle) Implements IDataGridViewEditingControl.ApplyCellStyleToEditingControl
+            Font = style.Font
+        End Sub
+
+        Public Property EditingControlRowIndex As Integer Implements IDataGridViewEditingControl.EditingControlRowIndex
+
+        Public Function EditingControlWantsInputKey(key As Keys, dataGridViewWantsInputKey As Boolean) As Boolean Implements IDataGridViewEditingControl.EditingControlWantsInputKey
+            Select Case key And Keys.KeyCode
+                Case Keys.Left, Keys.Up, Keys.Down, Keys.Right, Keys.Home, Keys.End, Keys.PageDown, Keys.PageUp
+                    Return True
+                Case Else
+                    Return Not dataGridViewWantsInputKey
+            End Select
+        End Function
+
+        Public Sub PrepareEditingControlForEdit(selectAll As Boolean) Implements IDataGridViewEditingControl.PrepareEditingControlForEdit
+        End Sub
+
+        Public ReadOnly Property RepositionEditingControlOnValueChange As Boolean Implements IDataGridViewEditingControl.RepositionEditingControlOnValueChange
+            Get
+                Return False
+            End Get
+        End Property
+
+        Public Property EditingControlDataGridView As DataGridView Implements IDataGridViewEditingControl.EditingControlDataGridView
+
+        Public Property EditingControlValueChanged As Boolean Implements IDataGridViewEditingControl.EditingControlValueChanged
+
+        Public ReadOnly Property EditingPanelCursor As Cursor Implements IDataGridViewEditingControl.EditingPanelCursor
+            Get
+                Return MyBase.Cursor
+            End Get
+        End Property
+
+        Protected Overrides Sub OnValueChanged(eventargs As EventArgs)
+            EditingControlValueChanged = True
+            If EditingControlDataGridView IsNot Nothing Then EditingControlDataGridView.NotifyCurrentCellDirty(True)
+            MyBase.OnValueChanged(eventargs)
+        End Sub
+    End Class
+
+End Namespace
+
+Namespace TORTERIO.ADGV
+
+    Public Enum ADGVColumnHeaderCellBehavior
+        [Default]
+        Both
+    End Enum
+
+    Public Enum ADGVFilterMenuDateTimeGrouping
+        Year
+        MonthOverYear
+    End Enum
+
+    ''' <summary>The host's filter-and-sort grid; the plug-in sets only its defaults, so it is a plain grid here.</summary>
+    Public Class AdvancedDataGridView
+        Inherits DataGridView
+        Public Property DefaultCellBehavior As ADGVColumnHeaderCellBehavior
+        Public Property DefaultDateTimeGrouping As ADGVFilterMenuDateTimeGrouping
+        Public Property SortDescription As Dictionary(Of String, String)
+    End Class
+
+End Namespace
