@@ -31,8 +31,3 @@ Public ReadOnly Property Connection As System.Data.Common.DbConnection
 Public ReadOnly Property Name As String
 End Class
 End Namespace
-Namespace Microsoft.Reporting.WinForms
-Public Class ReportViewer
-Inherits Control
-End Class
-End Namespace

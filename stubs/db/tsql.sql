@@ -4,18 +4,24 @@
 -- Text columns of the schemas are citext: they compare without regard to case, as SQL Server's collation does.
 create extension if not exists citext;
 
--- ISNULL(a, b). T-SQL converts to the type of higher precedence: bit stays bit, text against int becomes int;
--- text against '' stays text (citext stays citext).
+-- An empty string assigned to an int column is 0, as in SQL Server (values typed as text by the client).
+create or replace function tsql_int(text) returns integer
+    language sql immutable as 'select case when trim($1) = '''' then 0 else int4in(trim($1)::cstring) end';
+create cast (text as integer) with function tsql_int(text) as assignment;
+
+-- ISNULL(a, b) has the type of a; b is converted to it ('' into an int is 0).
 create or replace function isnull(anycompatible, anycompatible) returns anycompatible
     language sql immutable as 'select coalesce($1, $2)';
 create or replace function isnull(text, text) returns text
     language sql immutable as 'select coalesce($1, $2)';
 create or replace function isnull(citext, citext) returns citext
     language sql immutable as 'select coalesce($1, $2)';
+create or replace function isnull(text, integer) returns text
+    language sql immutable as 'select coalesce($1, $2::text)';
+create or replace function isnull(integer, text) returns integer
+    language sql immutable as 'select coalesce($1, tsql_int($2))';
 create or replace function isnull(boolean, integer) returns boolean
     language sql immutable as 'select coalesce($1, $2 <> 0)';
-create or replace function isnull(text, integer) returns integer
-    language sql immutable as 'select coalesce($1::integer, $2)';
 
 -- LEN ignores trailing blanks.
 create or replace function len(text) returns integer
@@ -45,6 +51,10 @@ create or replace function tsql_concat(citext, citext) returns citext
 create operator + (leftarg = text, rightarg = text, function = tsql_concat);
 create operator + (leftarg = citext, rightarg = citext, function = tsql_concat);
 
+-- Text plus a number is arithmetic, as in T-SQL (isnull(max(nr), 0) + 1 on a text column).
+create or replace function tsql_add(text, integer) returns integer language sql immutable as 'select tsql_int($1) + $2';
+create operator + (leftarg = text, rightarg = integer, function = tsql_add);
+
 -- bit columns are boolean; T-SQL compares them with 0/1.
 create or replace function tsql_eq(boolean, integer) returns boolean language sql immutable as 'select $1 = ($2 <> 0)';
 create or replace function tsql_eq(integer, boolean) returns boolean language sql immutable as 'select ($1 <> 0) = $2';
@@ -68,11 +78,6 @@ create operator = (leftarg = citext, rightarg = text, function = tsql_eq, commut
 create operator <> (leftarg = citext, rightarg = text, function = tsql_ne, commutator = <>, negator = =);
 create operator = (leftarg = text, rightarg = citext, function = tsql_eq, commutator = =, negator = <>);
 create operator <> (leftarg = text, rightarg = citext, function = tsql_ne, commutator = <>, negator = =);
-
--- An empty string assigned to an int column is 0, as in SQL Server (values typed as text by the client).
-create or replace function tsql_int(text) returns integer
-    language sql immutable as 'select case when trim($1) = '''' then 0 else int4in(trim($1)::cstring) end';
-create cast (text as integer) with function tsql_int(text) as assignment;
 
 -- LIKE on a number compares its text (where id like ('12')).
 create or replace function tsql_like(integer, text) returns boolean language sql immutable as 'select $1::text like $2';

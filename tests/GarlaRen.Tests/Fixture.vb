@@ -1,0 +1,45 @@
+Imports System.Diagnostics
+Imports System.IO
+Imports TORTERIO.XMLStructure
+
+''' <summary>A fresh database from the schema files (stubs/db/db.sh, started by .ci/run) and the start program's host.</summary>
+Public Class DbFixture
+    Public Shared ReadOnly Property Repo As String = FindRepo()
+    Public Shared ReadOnly Property Ds As TORTERIODataSource
+
+    Shared Sub New()
+        Dim p = Process.Start(New ProcessStartInfo("bash", """" & Path.Combine(Repo, "stubs", "db", "db.sh") & """ create garlaren_test") With {.UseShellExecute = False})
+        p.WaitForExit()
+        If p.ExitCode <> 0 Then Throw New InvalidOperationException("db.sh create failed")
+        Environment.SetEnvironmentVariable("GARLAREN_DB_NAME", "garlaren_test")
+        Start.Host.Init(Start.Host.ConnectionStringFromSettings())
+        _Ds = XMLProject.ActiveProject.GetDataSource(Start.Host.DataSourceName)
+    End Sub
+
+    Private Shared Function FindRepo() As String
+        Dim d = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        While d IsNot Nothing AndAlso Not File.Exists(Path.Combine(d.FullName, "GarlaRen.slnx"))
+            d = d.Parent
+        End While
+        Return d.FullName
+    End Function
+
+    ''' <summary>Empties the plug-in's and the host's tables that tests fill.</summary>
+    Public Shared Sub Clear()
+        For Each t In Ds.RunQuery("select table_schema || '.' || table_name from information_schema.tables where table_type = 'BASE TABLE' and table_schema in ('public', 'rkv')").Rows
+            Ds.ExcecuteNonQuery("truncate table " & t(0).ToString & " restart identity cascade")
+        Next
+    End Sub
+
+    Public Shared Sub Exec(ByVal sql As String, ParamArray values As Object())
+        Ds.ExcecuteNonQuery(sql, values.Select(Function(v, i) Ds.GetNewParameter("@p" & i, v)).ToArray)
+    End Sub
+
+    Public Shared Function Value(ByVal sql As String, ParamArray values As Object()) As Object
+        Return Ds.GetValue(sql, values.Select(Function(v, i) Ds.GetNewParameter("@p" & i, v)).ToArray)
+    End Function
+End Class
+
+<CollectionDefinition("ui")>
+Public Class UiCollection
+End Class

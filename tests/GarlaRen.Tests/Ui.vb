@@ -1,0 +1,99 @@
+Imports System.Reflection
+Imports System.Threading
+
+''' <summary>Drives the windows as a user would: pumps messages and answers modal dialogs and message boxes from a
+''' timer that finds them in Application.OpenForms.</summary>
+Public Class Ui
+    Implements IDisposable
+
+    ''' <summary>Texts of the message boxes that were answered.</summary>
+    Public ReadOnly Messages As New List(Of String)
+    Private ReadOnly m_handlers As New Queue(Of Func(Of Form, Boolean))
+    Private ReadOnly m_seen As New HashSet(Of Form)
+    Private WithEvents m_timer As New System.Windows.Forms.Timer With {.Interval = 50}
+
+    Public Sub New(ParamArray handlers As Func(Of Form, Boolean)())
+        For Each f As Form In Application.OpenForms
+            m_seen.Add(f)
+        Next
+        For Each h In handlers
+            m_handlers.Enqueue(h)
+        Next
+        m_timer.Start()
+    End Sub
+
+    ''' <summary>The start program's window with a new SmMain, shown and loaded.</summary>
+    Public Shared Function OpenMain() As Start.HostForm
+        Dim f As New Start.HostForm
+        f.Show()
+        Pump()
+        Return f
+    End Function
+
+    Public Shared Sub Pump(Optional ByVal times As Integer = 10)
+        For i = 1 To times
+            Application.DoEvents()
+            Thread.Sleep(5)
+        Next
+    End Sub
+
+    Public Shared Function IsMessageBox(ByVal f As Form) As Boolean
+        Return f.GetType.Name = "MessageBoxForm"
+    End Function
+
+    Public Shared Function MessageText(ByVal f As Form) As String
+        Dim fi = f.GetType.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+        Return If(fi Is Nothing, f.Text, CStr(fi.GetValue(f)))
+    End Function
+
+    ''' <summary>Answers the next message box with the result.</summary>
+    Public Function Msg(Optional ByVal result As DialogResult = DialogResult.OK) As Func(Of Form, Boolean)
+        Return Function(f)
+                   If Not IsMessageBox(f) Then Return False
+                   Messages.Add(MessageText(f))
+                   f.DialogResult = result
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>Handles the next dialog of type T (or, for T = Form, any non-message-box form).</summary>
+    Public Shared Function Dlg(Of T As Form)(ByVal act As Action(Of T)) As Func(Of Form, Boolean)
+        Return Function(f)
+                   If IsMessageBox(f) OrElse Not TypeOf f Is T Then Return False
+                   act(CType(f, T))
+                   Return True
+               End Function
+    End Function
+
+    Public Sub Add(ByVal handler As Func(Of Form, Boolean))
+        m_handlers.Enqueue(handler)
+    End Sub
+
+    Private Sub m_timer_Tick(sender As Object, e As EventArgs) Handles m_timer.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+            If m_seen.Contains(f) OrElse Not f.Visible Then Continue For
+            m_seen.Add(f)
+            If m_handlers.Count > 0 Then
+                If m_handlers.Peek()(f) Then
+                    m_handlers.Dequeue()
+                    Return
+                End If
+            End If
+            ' Unexpected message boxes are recorded and closed, so a test fails on its checks instead of hanging.
+            If IsMessageBox(f) Then
+                Messages.Add(MessageText(f))
+                f.DialogResult = DialogResult.Cancel
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Finds a control by name below a parent.</summary>
+    Public Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
+        Return CType(parent.Controls.Find(name, True).FirstOrDefault, T)
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        m_timer.Stop()
+        m_timer.Dispose()
+    End Sub
+End Class
