@@ -572,7 +572,7 @@ Public Class DBLayer
                 For Each drtmp As DataRow In dtGueltigTest.Rows
                     If drtmp.Item("aktion2").ToString.Contains("Zuweisung") Then
                         anzahlAus += 1
-                    ElseIf drtmp.Item("aktion2").ToString.Contains("ZylSchlZuw entfernt") Then
+                    ElseIf drtmp.Item("aktion2").ToString.IndexOf("ZylSchlZuw entfernt", StringComparison.OrdinalIgnoreCase) >= 0 Then
                         anzahlRueck += 1
                     End If
                 Next

@@ -96,7 +96,7 @@ Public Class FKeysToPerson
             FMCommon.AddTextboxColumnToDG(dgZuweisungen, "colKeyVerlust", "Verlust", "schl_Verlust", 10, 80, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
             FMCommon.AddTextboxColumnToDG(dgZuweisungen, "colKeyDefekt", "Defekt", "schl_Defekt", 10, 80, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
 
-            FMCommon.AddCmbBoxColumnToDG(dgZuweisungen, "colKeyUnternrCmb", "Unterschlüsselauswahl", "Ukeynr", 150, Nothing, "uschluessel_nr", "uschluessel_nr", DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.NotSet)
+            FMCommon.AddCmbBoxColumnToDG(dgZuweisungen, "colKeyUnternrCmb", "Unterschlüsselauswahl", "Unterschluesselauswahl", 150, Nothing, "uschluessel_nr", "uschluessel_nr", DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.NotSet)
             FMCommon.AddTextboxColumnToDG(dgZuweisungen, "colKeyUnternr", "Unterschlüssel", "unterschluessel", 10, 120, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
             FMCommon.AddTextboxColumnToDG(dgZuweisungen, "colAutoid", "ID", "keyautoid", 10, 50, DataGridViewAutoSizeColumnsMode.None, True, False, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
 

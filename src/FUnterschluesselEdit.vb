@@ -103,10 +103,22 @@ Public Class FUnterschluesselEdit
             For Each Row As DataRow In m_dt.Rows
                 Select Case Row.RowState
                     Case DataRowState.Added
+                        Dim im As New TORTERIO.BLL.InsertUpateManager(m_ds, "T_SCHLM_Schluessel_Unterschluessel")
+                        im.AddDataParameter("anlagen_id", m_SAID)
+                        im.AddDataParameter("schluessel_nr", m_SchluesselID)
+                        im.AddDataParameter("Uschluessel_nr", Row("Uschluessel_nr"))
+                        im.AddDataParameter("cruid", DRARALIOSecurityProvider.CurrentUser.ID)
+                        im.AddDataParameter("crdat", Now)
+                        im.PerformInsert()
                     Case DataRowState.Modified
+                        Dim im As New TORTERIO.BLL.InsertUpateManager(m_ds, "T_SCHLM_Schluessel_Unterschluessel")
+                        im.AddDataParameter("Uschluessel_nr", Row("Uschluessel_nr"))
+                        im.AddWhereParameter("autoid", Row("autoid"))
+                        im.PerformUpdate()
                     Case Else
                 End Select
             Next
+            m_dt.AcceptChanges()
             MsgBox("Speichern erfolgreich", MsgBoxStyle.Information)
             cmdSave.Enabled = False
         Catch ex As Exception

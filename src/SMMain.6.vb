@@ -266,9 +266,9 @@ Partial Public Class SmMain
         If ckHersteller.Checked And ckLieferant.Checked Then
             strStatus = "509" '509 = beide
         ElseIf ckHersteller.Checked Then
-            strStatus = "2" 'Hersteller = 2
+            strStatus = "1" 'Hersteller = 1
         ElseIf ckLieferant.Checked Then
-            strStatus = "1" 'Lieferant = 1
+            strStatus = "2" 'Lieferant = 2
         Else
             strStatus = "beide"
         End If

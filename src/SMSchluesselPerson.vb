@@ -283,7 +283,7 @@ Public Class SMSchluesselPerson
                 ' Prints one confirmation per selected person, using the same bounds as the save
                 ' loop.
                 For i = 0 To PNrA.Length - 2
-                    Dim bestaetigungsview As New Bestaetigung("Ausgabebestätigung", PNrA(i), m_AktuelleKNr_fuer_Ausgabe, m_datasource, m_AktuelleSAId, DateTimePicker1.Value, Nothing, "", tbAnzahl.Value.ToString, ListAutoidsKey, ckShowZuweisungBericht.Checked, False)
+                    Dim bestaetigungsview As New Bestaetigung("Ausgabebestätigung", PNrA(i), m_AktuelleKNr_fuer_Ausgabe, m_datasource, m_AktuelleSAId, DateTimePicker1.Value, Nothing, "", tbAnzahl.Value.ToString, ListAutoidsKey, False, ckShowZuweisungBericht.Checked)
                     bestaetigungsview.WaitingForSignature = waitForSignature
 
                     SmMain.CreateForm4UserControl("RKV-View Schlüsselmanagement", My.Resources.alsavex_24, bestaetigungsview, FormBorderStyle.Sizable).ShowDialog(Me)

@@ -362,6 +362,7 @@ Partial Public Class SmMain
 													AND RKV_ID = anlage.LIEG_ID + '-' + convert(NVARCHAR, T_SCHLM_SCHLUESSEL.ID)
 												)) + ')' AS Dokumente
 										, anlage.LIEG_ID
+										, t_schlm_schluessel.ausdat
 										{0}
 										,t_schlm_schluessel.anlagen_id
 											{1}
@@ -375,7 +376,8 @@ Partial Public Class SmMain
 										GROUP BY spers.schluessel_nr
 											, spers.anlagen_id
 										) AS scnt ON t_schlm_schluessel.schluessel_nr = scnt.schluessel_nr
-										AND t_schlm_schluessel.anlagen_id = scnt.anlagen_id",
+										AND t_schlm_schluessel.anlagen_id = scnt.anlagen_id
+									WHERE t_schlm_schluessel.anlagen_id = @anlid",
                     If(chkShowAssigns.Checked, sqlZugewiesendeZylinder, ""),
                     If(getZugewiesenePersonen, sqlZugewiesenePerson, ""))
 

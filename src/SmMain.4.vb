@@ -76,9 +76,9 @@ Partial Public Class SmMain
                             ' means nothing is selected.
                             Dim tStrSelectedRKVIds As String = TORTERIO.BLL.Common.ObjectKeyProvider.GetRKVIds_FromCurrentSel_SQLIn("FENSTERFLAECHE")
 
-                            tStrSelectedRKVIds = tStrSelectedRKVIds + TORTERIO.BLL.Common.ObjectKeyProvider.GetRKVIds_FromCurrentSel_SQLIn("TÜREN")
+                            tStrSelectedRKVIds = String.Join(",", {tStrSelectedRKVIds, TORTERIO.BLL.Common.ObjectKeyProvider.GetRKVIds_FromCurrentSel_SQLIn("TÜREN")}.Where(Function(ids) ids <> ""))
 
-                            tStrSelectedRKVIds = tStrSelectedRKVIds + TORTERIO.BLL.Common.ObjectKeyProvider.GetRKVIds_FromCurrentSel_SQLInByGewerkID("51,63,127,4001")
+                            tStrSelectedRKVIds = String.Join(",", {tStrSelectedRKVIds, TORTERIO.BLL.Common.ObjectKeyProvider.GetRKVIds_FromCurrentSel_SQLInByGewerkID("51,63,127,4001")}.Where(Function(ids) ids <> ""))
                             If tStrSelectedRKVIds <> "" Then
                                 If (MsgBox("Wollen Sie die ausgewählten Türen/Fenster/versperrbare Möbel wirklich dem Zylinder zuweisen?", MsgBoxStyle.Information + MsgBoxStyle.YesNo)) = MsgBoxResult.Yes Then
 

@@ -433,4 +433,9 @@ Partial Public Class SmMain
             frm.WindowState = FormWindowState.Normal
         Next
     End Sub
+
+    Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
+        m_ReportUe = New ReportUebersicht(m_datasource, CStr(cbSchliessanlage.SelectedValue))
+        m_ReportUe.Show(Me)
+    End Sub
 End Class

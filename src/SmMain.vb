@@ -57,7 +57,7 @@ Partial Public Class SmMain
     Public Const Doc As Integer = 10
     Public Const DocZyl As Integer = 15
     Public Const DocKey As Integer = 20
-    Private ReadOnly m_ReportUe As ReportUebersicht
+    Private m_ReportUe As ReportUebersicht
     ''' <summary>
     ''' In Visual Basic every name in one declaration list takes the trailing As type, so both
     ''' fields are String, and both read Nothing rather than an empty string until assigned.

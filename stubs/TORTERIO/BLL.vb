@@ -60,9 +60,9 @@ Namespace TORTERIO.BLL
             End If
         End Sub
 
-        Public Shared Function AddTextboxColumnToDG(ByVal dg As DataGridView, ByVal name As String, ByVal header As String, ByVal dataProperty As String, ByVal minWidth As Integer, ByVal width As Integer, ByVal autoSize As DataGridViewAutoSizeColumnMode, ByVal [readOnly] As Boolean, ByVal visible As Boolean, Optional ByVal format As String = "", Optional ByVal alignment As DataGridViewContentAlignment = DataGridViewContentAlignment.MiddleLeft, Optional ByVal style As DataGridViewCellStyle = Nothing) As DataGridViewTextBoxColumn
-            Dim c As New DataGridViewTextBoxColumn
-            Return AddColumn(dg, c, name, header, dataProperty, minWidth, width, autoSize, [readOnly], visible, format, alignment, style)
+        Public Shared Function AddTextboxColumnToDG(ByVal dg As DataGridView, ByVal name As String, ByVal header As String, ByVal dataProperty As String, ByVal minWidth As Integer, ByVal width As Integer, ByVal autoSize As DataGridViewAutoSizeColumnMode, ByVal sortable As Boolean, ByVal visible As Boolean, Optional ByVal format As String = "", Optional ByVal alignment As DataGridViewContentAlignment = DataGridViewContentAlignment.MiddleLeft, Optional ByVal style As DataGridViewCellStyle = Nothing) As DataGridViewTextBoxColumn
+            Dim c As New DataGridViewTextBoxColumn With {.SortMode = If(sortable, DataGridViewColumnSortMode.Automatic, DataGridViewColumnSortMode.NotSortable)}
+            Return AddColumn(dg, c, name, header, dataProperty, minWidth, width, autoSize, False, visible, format, alignment, style)
         End Function
 
         Public Shared Function AddCheckboxColumnToDG(ByVal dg As DataGridView, ByVal name As String, ByVal header As String, ByVal dataProperty As String, ByVal width As Integer, ByVal autoSize As DataGridViewAutoSizeColumnMode, ByVal [readOnly] As Boolean, ByVal visible As Boolean, ByVal threeState As Boolean) As DataGridViewCheckBoxColumn
