@@ -434,7 +434,7 @@ Partial Public Class SmMain
         Next
     End Sub
 
-    Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
+    Private Sub cmnuReportUebersicht_Click(sender As Object, e As EventArgs) Handles cmnuReportUebersicht.Click
         m_ReportUe = New ReportUebersicht(m_datasource, CStr(cbSchliessanlage.SelectedValue))
         m_ReportUe.Show(Me)
     End Sub

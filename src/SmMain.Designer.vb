@@ -93,6 +93,7 @@ Partial Class SmMain
         Me.cmnuReservierteAusgeben = New System.Windows.Forms.ToolStripMenuItem()
         Me.cmnuResEntfernen = New System.Windows.Forms.ToolStripMenuItem()
         Me.cmnuReportKeys = New System.Windows.Forms.ToolStripMenuItem()
+        Me.cmnuReportUebersicht = New System.Windows.Forms.ToolStripMenuItem()
         Me.cmnuKeysSA = New System.Windows.Forms.ToolStripMenuItem()
         Me.lbFilterPers = New System.Windows.Forms.Label()
         Me.cmdBestDrucken = New System.Windows.Forms.Button()
@@ -2913,7 +2914,9 @@ Partial Class SmMain
         'cmsPrinter
         '
         Me.cmsPrinter.ImageScalingSize = New System.Drawing.Size(DocKey, DocKey)
-        Me.cmsPrinter.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.cmnuTuerZuweisung, Me.cmnuBerichtSchlPers, Me.cmnuBerichtAnlageSchlHistorie, Me.cmnuBerichtPersSchlHistorie, Me.cmnuRaumhistorie})
+        Me.cmsPrinter.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.cmnuTuerZuweisung, Me.cmnuBerichtSchlPers, Me.cmnuBerichtAnlageSchlHistorie, Me.cmnuBerichtPersSchlHistorie, Me.cmnuRaumhistorie, Me.cmnuReportUebersicht})
+        Me.cmnuReportUebersicht.Name = "cmnuReportUebersicht"
+        Me.cmnuReportUebersicht.Text = "Berichtsübersicht der Schließanlage"
         Me.cmsPrinter.Name = "cmsPrinter"
         Me.cmsPrinter.Size = New System.Drawing.Size(283, 114)
         '

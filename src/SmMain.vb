@@ -126,6 +126,7 @@ Partial Public Class SmMain
     Friend WithEvents cmdRueckgabe As System.Windows.Forms.Button
     Friend WithEvents cmnuBerichtSchlPers As ToolStripMenuItem
     Friend WithEvents cmnuRaumhistorie As ToolStripMenuItem
+    Friend WithEvents cmnuReportUebersicht As ToolStripMenuItem
     Friend WithEvents cmnuReportKeys As ToolStripMenuItem
     Friend WithEvents cmnuKeysSA As ToolStripMenuItem
     Friend WithEvents cmnuSchluesselabgleich As ToolStripMenuItem
