@@ -190,10 +190,10 @@ Namespace TORTERIO.BLL
 
     ''' <summary>Appointments (reminders) in the host's appointment table t_fm_termine.</summary>
     Public Class FMTerminLayer
-        Public Shared Sub SaveDates(ByVal ds As TORTERIODataSource, ByVal modul As String, ByVal art As String, ByVal id As Integer, ByVal schluessel As String, ByVal datum As DateTime?, ByVal titel As String, ByVal beschreibung As String)
-            ds.ExcecuteNonQuery("delete from t_fm_termine where modul = @m and art = @a and schluessel = @s", {ds.GetNewParameter("@m", modul), ds.GetNewParameter("@a", art), ds.GetNewParameter("@s", schluessel)})
+        Public Shared Sub SaveDates(ByVal ds As TORTERIODataSource, ByVal modul As String, ByVal name As String, ByVal zuId As Integer, ByVal schluessel As String, ByVal datum As DateTime?, ByVal kategorie As String, ByVal beschreibung As String)
+            ds.ExcecuteNonQuery("delete from t_fm_termine where modul = @m and tername = @n and schluessel = @s", ds.GetNewParameter("@m", modul), ds.GetNewParameter("@n", name), ds.GetNewParameter("@s", schluessel))
             If datum.HasValue Then
-                ds.ExcecuteNonQuery("insert into t_fm_termine (modul, art, ref_id, schluessel, datum, titel, beschreibung) values (@m, @a, @i, @s, @d, @t, @b)", {ds.GetNewParameter("@m", modul), ds.GetNewParameter("@a", art), ds.GetNewParameter("@i", id), ds.GetNewParameter("@s", schluessel), ds.GetNewParameter("@d", datum.Value), ds.GetNewParameter("@t", titel), ds.GetNewParameter("@b", beschreibung)})
+                ds.ExcecuteNonQuery("insert into t_fm_termine (modul, tername, terkategorie, zuid, schluessel, erinnerungsdt, beschreibung) values (@m, @n, @k, @z, @s, @d, @b)", ds.GetNewParameter("@m", modul), ds.GetNewParameter("@n", name), ds.GetNewParameter("@k", kategorie), ds.GetNewParameter("@z", zuId), ds.GetNewParameter("@s", schluessel), ds.GetNewParameter("@d", datum.Value), ds.GetNewParameter("@b", beschreibung))
             End If
         End Sub
         Public Shared Sub HandleTerminEvent(ByVal ds As TORTERIODataSource, ByVal termin As PM.Parameters.Termin, ByVal userId As Integer)

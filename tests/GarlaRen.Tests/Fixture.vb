@@ -7,11 +7,14 @@ Public Class DbFixture
     Public Shared ReadOnly Property Repo As String = FindRepo()
     Public Shared ReadOnly Property Ds As TORTERIODataSource
 
+    ''' <summary>The test database (GARLAREN_TEST_DB, default garlaren_test), made anew for each run.</summary>
+    Public Shared ReadOnly Property DbName As String = If(Environment.GetEnvironmentVariable("GARLAREN_TEST_DB"), "garlaren_test")
+
     Shared Sub New()
-        Dim p = Process.Start(New ProcessStartInfo("bash", """" & Path.Combine(Repo, "stubs", "db", "db.sh") & """ create garlaren_test") With {.UseShellExecute = False})
+        Dim p = Process.Start(New ProcessStartInfo("bash", """" & Path.Combine(Repo, "stubs", "db", "db.sh") & """ create " & DbName) With {.UseShellExecute = False})
         p.WaitForExit()
         If p.ExitCode <> 0 Then Throw New InvalidOperationException("db.sh create failed")
-        Environment.SetEnvironmentVariable("GARLAREN_DB_NAME", "garlaren_test")
+        Environment.SetEnvironmentVariable("GARLAREN_DB_NAME", DbName)
         Start.Host.Init(Start.Host.ConnectionStringFromSettings())
         _Ds = XMLProject.ActiveProject.GetDataSource(Start.Host.DataSourceName)
     End Sub
