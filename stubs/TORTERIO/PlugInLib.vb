@@ -62,7 +62,7 @@ Namespace TORTERIO.PlugInLib
             Dim id As String = query.Substring(query.IndexOf(":"c) + 1)
             Dim doc = XMLDoc.CurrentXMLDoc
             If query.StartsWith("dwf_node:") Then
-                If doc Is Nothing OrElse FMCommonPath(doc.XMLPath) <> id Then Return Nothing
+                If doc Is Nothing OrElse String.IsNullOrEmpty(doc.XMLPath) OrElse FMCommonPath(doc.XMLPath) <> id Then Return Nothing
                 Return New TORTERIO.BLL.FmsTreeNodes.cFMSTreeNode With {.ClassId = 10, .RKVId = doc.FloorId}
             End If
             If doc IsNot Nothing AndAlso doc.GraphDoc.GraphObjects.Any(Function(g) g.RKVId.StartsWith(id)) Then Return FMCommonPath(doc.XMLPath)

@@ -29,6 +29,7 @@ Public Class DbFixture
 
     ''' <summary>Empties the plug-in's and the host's tables that tests fill.</summary>
     Public Shared Sub Clear()
+        TORTERIO.XMLStructure.XMLDocument.XMLDoc.CurrentXMLDoc = New TORTERIO.XMLStructure.XMLDocument.XMLDoc
         For Each t In Ds.RunQuery("select table_schema || '.' || table_name from information_schema.tables where table_type = 'BASE TABLE' and table_schema in ('public', 'rkv')").Rows
             Ds.ExcecuteNonQuery("truncate table " & t(0).ToString & " restart identity cascade")
         Next

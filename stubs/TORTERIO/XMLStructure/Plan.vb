@@ -39,9 +39,9 @@ End Namespace
 
 Namespace TORTERIO.XMLStructure.XMLDocument
 
-    ''' <summary>An opened drawing: its path and graph objects.</summary>
+    ''' <summary>An opened drawing: its path and graph objects. The host always has a current one (empty before a drawing is opened).</summary>
     Public Class XMLDoc
-        Public Shared Property CurrentXMLDoc As XMLDoc
+        Public Shared Property CurrentXMLDoc As New XMLDoc
         ''' <summary>Drawing path per element id prefix, for elements of drawings not opened now.</summary>
         Public Shared ReadOnly DrawingsByElement As New Dictionary(Of String, String)
         Public Property XMLPath As String
