@@ -283,9 +283,10 @@ Namespace TORTERIO.BLL.Common
 End Namespace
 
 Namespace TORTERIO.RKVView.CommonUIControls.Tools
-    ''' <summary>The host's grid service: registers grids for its context functions and fills them.</summary>
+    ''' <summary>The host's grid service: registered grids copy their cells with headers; Fill binds the data.</summary>
     Public Class DataGridViewServiceProvider
         Public Shared Sub Register(ByVal dg As DataGridView)
+            dg.ClipboardCopyMode = DataGridViewClipboardCopyMode.EnableAlwaysIncludeHeaderText
         End Sub
         Public Shared Sub Fill(ByVal dg As DataGridView, ByVal source As Object)
             dg.DataSource = source
