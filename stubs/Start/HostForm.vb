@@ -49,6 +49,10 @@ Public Class HostForm
         For Each r As DataRow In DataSource.RunQuery("select distinct dwg_pfad from t_items_area order by dwg_pfad").Rows
             cbZeichnung.Items.Add(r(0).ToString)
         Next
+        XMLDoc.DrawingsByElement.Clear()
+        For Each r As DataRow In DataSource.RunQuery("select distinct geschoss_id, dwg_pfad from qrr_planelemente").Rows
+            XMLDoc.DrawingsByElement(r(0).ToString) = r(1).ToString
+        Next
     End Sub
 
     Private ReadOnly Property DataSource As TORTERIODataSource

@@ -49,10 +49,14 @@ Namespace TORTERIO.BLL
             Return IO.Path.ChangeExtension(xmlPath, ".dwf")
         End Function
 
-        ''' <summary>Selects the element in the plan and zooms to it.</summary>
+        ''' <summary>Selects the element in the plan and zooms to it; an element (or floor) of another drawing opens that drawing.</summary>
         Public Shared Sub ZoomToElement(ByVal rkvId As String, ByVal pm As PlugInLib.PlugInManager, ByVal source As String)
             Dim doc = XMLDoc.CurrentXMLDoc
             If doc Is Nothing Then Return
+            If Not doc.GraphDoc.GraphObjects.Any(Function(o) o.RKVId.StartsWith(rkvId)) AndAlso XMLDoc.FindDrawingOf(rkvId) <> "" Then
+                PlugInLib.PlugInManager.OpenDrawing(XMLDoc.FindDrawingOf(rkvId))
+                doc = XMLDoc.CurrentXMLDoc
+            End If
             Dim g = doc.GraphDoc.GraphObjects.FirstOrDefault(Function(o) o.RKVId = rkvId)
             If g IsNot Nothing Then
                 PlugInLib.PlugInManager.ZoomOnElement(g, 4)
@@ -122,27 +126,42 @@ Namespace TORTERIO.BLL
             Return ds.GetFirstRow("select * from t_schlm_anlage where id = @id", {ds.GetNewParameter("@id", id)})
         End Function
 
-        ''' <summary>Inner and outer room of each door/window whose room is in the quoted id list, keyed by room id.</summary>
+        ''' <summary>The ids of a quoted SQL list ('a','b') as one parameter value "a,b" (for = any(string_to_array(...))).</summary>
+        Private Shared Function IdParam(ByVal quotedIds As String) As String
+            Return Join(Split(quotedIds & "", ",").Select(Function(x) x.Trim.Trim("'"c).Replace("''", "'")).ToArray, ",")
+        End Function
+
+        Private Const DoorsAndItems As String = "(select rkv_id, zu_raum_innen as innen, zu_raum_aussen as aussen from qrr_tuer union all select rkv_id, zu_raum_innen, zu_raum_aussen from qrr_fenster union all select rkv_id, zu_raum_id, null from qrr_moebel)"
+
+        ''' <summary>Doors, windows and lockable items on the given floors (or bordering the given rooms) with their
+        ''' inner and outer room (columns rkv_id, innen, aussen), keyed by their RKV id.</summary>
         Public Shared Function SelectInnenAussenRkvIdDict(ByVal ds As TORTERIODataSource, ByVal quotedIds As String) As Dictionary(Of String, DataRow)
             Dim d As New Dictionary(Of String, DataRow)
-            If String.IsNullOrEmpty(quotedIds) Then Return d
-            Dim dt = ds.RunQuery("select rkv_id, zu_raum_innen as innen, zu_raum_aussen as aussen from qrr_tuer where zu_raum_innen in (" & quotedIds & ") or zu_raum_aussen in (" & quotedIds & ") union all select rkv_id, zu_raum_innen, zu_raum_aussen from qrr_fenster where zu_raum_innen in (" & quotedIds & ") or zu_raum_aussen in (" & quotedIds & ")")
+            Dim dt = ds.RunQuery("select * from " & DoorsAndItems & " d where left(rkv_id, 14) = any(string_to_array(@ids, ',')) or innen = any(string_to_array(@ids, ',')) or aussen = any(string_to_array(@ids, ','))", {ds.GetNewParameter("@ids", IdParam(quotedIds))})
             For Each r As DataRow In dt.Rows
                 d(r("rkv_id").ToString) = r
             Next
             Return d
         End Function
 
-        ''' <summary>Keys of the system that open the given doors or the doors of the given rooms.</summary>
+        ''' <summary>A row per door (window, item) on the given floors with a cylinder fitted, per key of that cylinder and
+        ''' holder of the key: system, inner/outer room data, cylinder, key and holder (ident). Only the given doors
+        ''' when tuerIds is not empty; only system said unless alleSysteme. Ordered by inner room and door.</summary>
         Public Shared Function SelectSchluesselZuRaum(ByVal ds As TORTERIODataSource, ByVal said As Integer, ByVal tuerIds As String, ByVal raumIds As String, ByVal alleSysteme As Boolean) As DataTable
-            Dim doors As New List(Of String)
-            If Not String.IsNullOrEmpty(tuerIds) Then doors.Add(tuerIds)
-            If Not String.IsNullOrEmpty(raumIds) Then
-                Dim rooms = SelectInnenAussenRkvIdDict(ds, raumIds)
-                If rooms.Count > 0 Then doors.Add("'" & Join(rooms.Keys.ToArray, "','") & "'")
-            End If
-            If doors.Count = 0 Then doors.Add("''")
-            Return ds.RunQuery("select distinct t.tuer_id, z.schluessel_nr, z.zylinder_nr, z.anlagen_id from t_schlm_zuweisung_tuer_sonst t inner join t_schlm_zuweisung_zylinder z on z.zylinder_nr = t.zylinder_nr and z.anlagen_id = t.anlagen_id where t.tuer_id in (" & Join(doors.ToArray, ",") & ")" & If(alleSysteme, "", " and t.anlagen_id = @said"), {ds.GetNewParameter("@said", said)})
+            Return ds.RunQuery("select t.tuer_id, t.anlagen_id as anlagenid, a.name as anlagenname, d.innen, d.aussen, ri.raumbuchnummer as innenrbnr, ra.raumbuchnummer as aussenrbnr, " &
+                "ri.tuersnr as innentrsnr, ra.tuersnr as aussentrsnr, ri.nutzung as innennutzung, ra.nutzung as aussennutzung, zyl.zylindersystem, t.zylinder_nr, zyl.zyl_name, " &
+                "s.schluessel_nr, s.schl_name, coalesce(p.ident, f.firma) as ident " &
+                "from t_schlm_zuweisung_tuer_sonst t inner join " & DoorsAndItems & " d on d.rkv_id = t.tuer_id " &
+                "inner join t_schlm_anlage a on a.id = t.anlagen_id " &
+                "left join qrr_raum ri on ri.rkv_id = d.innen left join qrr_raum ra on ra.rkv_id = d.aussen " &
+                "left join t_schlm_zylinder zyl on zyl.anlagen_id = t.anlagen_id and zyl.zylinder_nr = t.zylinder_nr " &
+                "left join t_schlm_zuweisung_zylinder zz on zz.anlagen_id = t.anlagen_id and zz.zylinder_nr = t.zylinder_nr " &
+                "left join t_schlm_schluessel s on s.anlagen_id = zz.anlagen_id and s.schluessel_nr = zz.schluessel_nr and s.ausdat is null " &
+                "left join t_schlm_zuweisung_personal zp on zp.anlagen_id = s.anlagen_id and zp.schluessel_nr = s.schluessel_nr " &
+                "left join t_fms_person p on p.pnr = zp.personal_id left join t_firmenverwaltung f on f.autoid = zp.firmenid " &
+                "where left(t.tuer_id, 14) = any(string_to_array(@raum, ',')) and (@tuer = '' or t.tuer_id = any(string_to_array(@tuer, ','))) and (@alle = 1 or t.anlagen_id = @said) " &
+                "order by d.innen, t.tuer_id, t.anlagen_id, t.zylinder_nr, s.schluessel_nr, 17",
+                {ds.GetNewParameter("@raum", IdParam(raumIds)), ds.GetNewParameter("@tuer", IdParam(tuerIds)), ds.GetNewParameter("@alle", If(alleSysteme, 1, 0)), ds.GetNewParameter("@said", said)})
         End Function
     End Class
 
