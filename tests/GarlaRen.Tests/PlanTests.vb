@@ -79,6 +79,18 @@ Public Class PlanTests
     End Sub
 
     <Fact>
+    Public Sub A_drawing_without_rooms_publishes_its_floor()
+        DbFixture.Exec("insert into t_items_area (rkv_id, gewerk_id, name, attributes, dwg_pfad) values (@p0 || 'T009', 47, 'Tür 0.09', 'ZU_RAUM_INNEN:\n', 'plaene/eg-tueren.xml')", F)
+        DbFixture.Exec("insert into t_schlm_zuweisung_tuer_sonst (anlagen_id, zylinder_nr, tuer_id) values (1, 'Z2', @p0 || 'T009')", F)
+        Using ui As New Ui(), host = Ui.OpenMain()
+            host.cbZeichnung.SelectedItem = "plaene/eg-tueren.xml"
+            Ui.Pump()
+            Assert.Contains("Zylindernummer: Z2", Props("T009"))
+            Assert.Empty(ui.Messages)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Selecting_doors_and_rooms_fills_the_door_panel_history_and_properties()
         Using ui As New Ui(), host = Opened()
             PlugInManager.Published.Clear()
