@@ -120,6 +120,9 @@ Public Class PlanTests
             SelectInPlan(host, "T003")
             Assert.Contains("max. Zuwesiung: max. Eigenschaftsanzahl (2) überschritten.", Props("T003"))
             Assert.DoesNotContain("Schlüsselnummer: S2", Props("T003"))
+            SelectInPlan(host, "R003")      ' rooms stop at the limit without a marker
+            Assert.Contains("Schlüsselnummer: S1", Props("R003"))
+            Assert.DoesNotContain(Props("R003"), Function(p) p.Contains("S2") OrElse p.StartsWith("max."))
             box.Text = "x"      ' not a number: the limit stays
             SelectInPlan(host, "T001")
             SelectInPlan(host, "T003")
