@@ -105,9 +105,10 @@ Public Class PlanTests
             SelectInPlan(host, "R003")
             Dim hist = Application.OpenForms.OfType(Of GarlaRen.FRaumhistorie).Single
             Assert.Equal(F & "R003", Ui.Find(Of Label)(hist, "lbSelRaum").Text)
-            hist.Close()
             Assert.Contains("Zylindernummer: Z2", Props("R003"))
             Assert.Contains("Raum 0.03 Schlüsselnummer: S2", host.tbEigenschaften.Lines)
+            hist.Close()
+            SelectInPlan(host, "R001")
             Assert.Empty(ui.Messages)
         End Using
     End Sub
