@@ -159,7 +159,7 @@ Partial Public Class SMImpExp
                                     ElseIf ws.Cells(irow, startAnzSchluessel).Value = 0 Or AllesKopieren = "Keine" Then
                                         WriteToProgressbar(ProgressBar, "Zylinder " & Zylinder & " Anzahl = 0")
                                         If AllesKopieren = "Keine" Then
-                                            iAnzZylinder = Exl.ActiveSheet().Cells(irow, startAnzSchluessel).value
+                                            iAnzZylinder = ws.Cells(irow, startAnzSchluessel).Value
                                         End If
 
                                         If AllesKopieren = "Alle" Then

@@ -37,6 +37,8 @@ Public Class Host
         DRARALIOSecurityProvider.CurrentUser = New SecurityUser With {.ID = CInt(Setting("User_Id", "1")), .Name = Setting("User_Name", "admin"), .PNR = Setting("User_Pnr", "")}
         DRARALIOSecurityProvider.DefaultPolicy = New Secure.Interface.DRARALIOSecurityPolicy(CInt(Setting("User_Level", "100")), CBool(Setting("User_Read", "True")), CBool(Setting("User_Write", "True")))
         XMLProject.ActiveProject = New XMLProject
+        ' The host's app data folder holds templates\Schliessplan_Template.xltx, which lies beside the program.
+        TORTERIO.PlugInLib.PlugInManager.AppDataPath = AppDomain.CurrentDomain.BaseDirectory
         XMLProject.ActiveProject.AddDataSource(New TORTERIODataSource(DataSourceName, connectionString))
     End Sub
 End Class

@@ -1,0 +1,197 @@
+Imports System.IO
+Imports System.Reflection
+Imports GarlaRen
+Imports OfficeOpenXml
+
+''' <summary>Part G: "Import / Export" (SMImpExp) IE-01..06, IE-08, MsgBoxJaAlleNeinKeine, FProgress; IE-11/12.</summary>
+<Collection("ui")>
+Public Class ImpExpTests
+    Implements IDisposable
+
+    Private ReadOnly m_files As New List(Of String)
+
+    Public Sub New()
+        DbFixture.Clear()
+        DbFixture.Exec("insert into t_schlm_hersteller (id, name, kategorie) values (1, 'Hersteller AG', 1), (2, 'Lieferant KG', 2)")
+        DbFixture.Exec("insert into t_schlm_anlage (id, name, nr, lieg_id, obj_id, inaktiv, hersteller_id, lieferanten_id) values (1, 'Anlage Nord', 'N1', '100001', '0001', false, 1, 2)")
+        DbFixture.Exec("insert into t_schlm_zylinder (anlagen_id, zylinder_nr, zyl_name, zyl_anzahl) values (1, 'ALT', 'Alt', 1)")
+    End Sub
+
+    ''' <summary>A workbook of text cells, one sheet "Blatt1", "Blatt2", … per array of address/text pairs.</summary>
+    Private Function Book(ParamArray sheets As String()()) As String
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath, "garlaren_ie_" & m_files.Count & ".xlsx")
+        Return Book(path, sheets)
+    End Function
+
+    Private Function Book(ByVal path As String, ParamArray sheets As String()()) As String
+        File.Delete(path)
+        m_files.Add(path)
+        Using p As New ExcelPackage(New FileInfo(path))
+            For i = 0 To sheets.Length - 1
+                Dim ws = p.Workbook.Worksheets.Add("Blatt" & (i + 1))
+                For j = 0 To sheets(i).Length - 1 Step 2
+                    ws.Cells(sheets(i)(j)).Value = sheets(i)(j + 1)
+                Next
+            Next
+            p.Save()
+        End Using
+        Return path
+    End Function
+
+    ''' <summary>Answers the next file dialog (Mono's OpenFileDialog form) with the file.</summary>
+    Private Shared Function Pick(ByVal path As String) As Func(Of Form, Boolean)
+        Return Function(f)
+                   If f.GetType.Name <> "DialogForm" Then Return False
+                   ' Types the name into the dialog's file box and presses "Open".
+                   Dim flags = BindingFlags.Instance Or BindingFlags.NonPublic
+                   Dim dlg = f.GetType.GetField("owner", flags).GetValue(f)
+                   CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = path
+                   GetType(FileDialog).GetMethod("OnClickOpenSaveButton", flags).Invoke(dlg, {Nothing, EventArgs.Empty})
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>Answers the next "Anzahl ändern..." question with the button.</summary>
+    Private Shared Function Ask(ByVal button As String) As Func(Of Form, Boolean)
+        Return Ui.Dlg(Of MsgBoxJaAlleNeinKeine)(Sub(m) Ui.Find(Of Button)(m, button).PerformClick())
+    End Function
+
+    ''' <summary>Runs act with a Ui of its own (the outer Ui's timer waits while its handler runs) that answers in turn:
+    ''' a DialogResult answers a message box, a function a dialog. Returns the message texts.</summary>
+    Private Shared Function Answer(ByVal act As Action, ParamArray answers As Object()) As List(Of String)
+        Using u As New Ui()
+            For Each a In answers
+                u.Add(If(TypeOf a Is DialogResult, u.Msg(CType(a, DialogResult)), CType(a, Func(Of Form, Boolean))))
+            Next
+            act()
+            Ui.Pump()
+            Return u.Messages
+        End Using
+    End Function
+
+    Private Shared Sub Link(ByVal f As Form, ByVal name As String)
+        GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Ui.Find(Of LinkLabel)(f, name), {New LinkLabelLinkClickedEventArgs(Nothing)})
+    End Sub
+
+    ''' <summary>Picks the file with the button, then starts the import link, answering the rest; returns the messages.</summary>
+    Private Shared Function Import(ByVal f As Form, ByVal button As String, ByVal path As String, ByVal link As String, ParamArray answers As Object()) As List(Of String)
+        Answer(Sub() Ui.Find(Of Button)(f, button).PerformClick(), Pick(path))
+        Return Answer(Sub() ImpExpTests.Link(f, link), answers)
+    End Function
+
+    ''' <summary>Presses "Import / Export" in SmMain for system 1, runs act in the dialog and closes it; returns the window.</summary>
+    Private Shared Function Run(ByVal act As Action(Of SMImpExp)) As Start.HostForm
+        Dim host = Ui.OpenMain()
+        Using ui As New Ui(Ui.Dlg(Of SMImpExp)(Sub(f)
+                                                     Ui.Pump()
+                                                     act(f)
+                                                     Ui.Find(Of Button)(f, "cmdClose").PerformClick()
+                                                 End Sub))
+            Ui.Find(Of ComboBox)(host.Main, "cbSchliessanlage").SelectedValue = 1
+            Ui.Find(Of Button)(host.Main, "cmdImpExp").PerformClick()
+            Ui.Pump()
+        End Using
+        Return host
+    End Function
+
+    Private Shared Function Rows(ByVal sql As String) As String()
+        Return DbFixture.Ds.RunQuery(sql).Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray.Select(Function(v) Convert.ToString(v)))).ToArray
+    End Function
+
+    Private Shared Function Cylinders() As String()
+        Return Rows("select zylinder_nr, zyl_name, zyl_anzahl from t_schlm_zylinder where anlagen_id = 1 order by zylinder_nr")
+    End Function
+
+    Private Shared Function Keys() As String()
+        Return Rows("select schluessel_nr, schl_name, schl_anzahl from t_schlm_schluessel where anlagen_id = 1 order by schluessel_nr")
+    End Function
+
+    Private Shared Function Pairs() As String()
+        Return Rows("select zylinder_nr, schluessel_nr from t_schlm_zuweisung_zylinder where anlagen_id = 1 order by 1, 2")
+    End Function
+
+    ''' <summary>The plan layout of Neuimport/Update/Export: cylinders from row 9 (B name, C count, F..I, J number),
+    ''' keys from column K (row 8 number, 7 name, 6 count, 4 lost, 3 Art, 2 Mehrfach), "X" where a key opens.</summary>
+    Private Function Plan(ParamArray extra As String()) As String
+        Return Book({"B9", "Eingang", "C9", "2", "F9", "Profil", "G9", "Sys", "H9", "30/30", "I9", "rot", "J9", "Z1", "K9", "X",
+                     "B10", "Keller", "C10", "1", "J10", "Z2", "K10", "X", "L10", "x",
+                     "K8", "S1", "K7", "Haupt", "K6", "3", "K2", "Ja", "L8", "S2", "L7", "Neben", "L6", "1"}.Concat(extra).ToArray)
+    End Function
+
+    <Fact>
+    Public Sub Neuimport_replaces_the_system_and_the_lists_follow()
+        Dim path = Plan()
+        Dim msgs As List(Of String) = Nothing
+        Using host = Run(Sub(f) msgs = Import(f, "cmdImport", path, "LinkLabel1", DialogResult.Yes, DialogResult.OK))
+            Assert.Equal({"Wollen Sie wirklich einen Neuimport dürchführen?" & vbCrLf & "Alle bereits vorhandenen Daten dieser Anlage werden gelöscht!", "Import war erfolgreich."}, msgs)
+            Assert.Equal({"Z1|Eingang|2", "Z2|Keller|1"}, Cylinders())
+            Assert.Equal({"S1|Haupt|3", "S2|Neben|1"}, Keys())
+            Assert.Equal({"Z1|S1", "Z2|S1", "Z2|S2"}, Pairs())
+            Assert.Equal(2, Ui.Find(Of DataGridView)(host.Main, "dgZylinder").Rows.Count)
+            Assert.Contains(Application.OpenForms.Cast(Of Form), Function(x) TypeOf x Is FProgress)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Neuimport_checks_file_answer_and_zero_counts()
+        Dim msgs As New List(Of String)
+        ' No file, a "No" to the question, then zero counts: key S2 "Keine" (skipped), cylinder Z2 "Nein" (skipped).
+        Dim path = Plan("C10", "0", "L6", "0")
+        Dim afterAlle As String() = Nothing
+        Run(Sub(f)
+                msgs.AddRange(Answer(Sub() Link(f, "LinkLabel1"), DialogResult.Yes, DialogResult.OK))
+                msgs.AddRange(Import(f, "cmdImport", path, "LinkLabel1", DialogResult.No))
+                msgs.AddRange(Answer(Sub() Link(f, "LinkLabel1"), DialogResult.Yes, Ask("cmdKeine"), Ask("cmdNein"), DialogResult.OK))
+                msgs.Add(String.Join(";", Cylinders().Concat(Keys())))
+                ' "Alle" sets this and every later zero count to 1.
+                msgs.AddRange(Import(f, "cmdImport", Plan("C10", "0"), "LinkLabel1", DialogResult.Yes, Ask("cmdAlle"), DialogResult.OK))
+                afterAlle = Cylinders()
+                ' A lost count above the count stops the import.
+                msgs.AddRange(Import(f, "cmdImport", Plan("L4", "2"), "LinkLabel1", DialogResult.Yes, DialogResult.OK))
+            End Sub).Dispose()
+        Assert.Equal({"Bitte wählen sie ein File aus!", "Import war erfolgreich.", "Z1|Eingang|2;S1|Haupt|3", "Import war erfolgreich.",
+                      "Anzahl der Verlorenen kann nicht größer als deren Anzahl sein('S2')!"}, msgs.Where(Function(m) Not m.StartsWith("Wollen")))
+        Assert.Equal({"Z1|Eingang|2", "Z2|Keller|1"}, afterAlle)
+        Assert.Equal({"Z1|Eingang|2"}, Cylinders())
+    End Sub
+
+    <Fact>
+    Public Sub Update_changes_adds_and_unassigns()
+        DbFixture.Exec("insert into t_schlm_schluessel (anlagen_id, schluessel_nr, schl_name, schl_anzahl, schl_verlust, schl_defekt) values (1, 'S1', 'Alt', 1, 0, 0)")
+        DbFixture.Exec("insert into t_schlm_zylinder (anlagen_id, zylinder_nr, zyl_name, zyl_anzahl) values (1, 'Z1', 'Alt', 1)")
+        DbFixture.Exec("insert into t_schlm_zuweisung_zylinder (anlagen_id, zylinder_nr, schluessel_nr) values (1, 'Z1', 'S2')")
+        Dim path = Plan()
+        Dim msgs As List(Of String) = Nothing
+        Run(Sub(f) msgs = Import(f, "cmdImport", path, "LinkLabel2", DialogResult.Yes, DialogResult.OK)).Dispose()
+        Assert.Equal("Import war erfolgreich.", msgs.Last)
+        Assert.Equal({"ALT|Alt|1", "Z1|Eingang|2", "Z2|Keller|1"}, Cylinders())
+        Assert.Equal({"S1|Haupt|3", "S2|Neben|1"}, Keys())
+        Assert.Equal({"Z1|S1", "Z2|S1", "Z2|S2"}, Pairs())
+    End Sub
+
+    <Fact>
+    Public Sub Export_writes_the_plan_into_the_template()
+        DbFixture.Exec("delete from t_schlm_zylinder")
+        DbFixture.Exec("insert into t_schlm_zylinder (anlagen_id, zylinder_nr, zyl_name, zyl_anzahl) values (1, 'Z1', 'Eingang', 2)")
+        DbFixture.Exec("insert into t_schlm_schluessel (anlagen_id, schluessel_nr, schl_name, schl_anzahl, schl_verlust, schl_defekt) values (1, 'S1', 'Haupt', 3, 0, 0)")
+        DbFixture.Exec("insert into t_schlm_zuweisung_zylinder (anlagen_id, zylinder_nr, schluessel_nr) values (1, 'Z1', 'S1')")
+        Dim msgs As List(Of String) = Nothing
+        Run(Sub(f) msgs = Answer(Sub() Link(f, "llexport"), DialogResult.OK)).Dispose()
+        Assert.Equal({"Export wurde durchgeführt."}, msgs)
+        Dim excel = Application.OpenForms.Cast(Of Form).Last(Function(x) x.Text.StartsWith("Microsoft Excel"))
+        Dim cell = Function(r As Integer, c As Integer) CStr(CType(excel.Controls(0), DataGridView).Rows(r - 1).Cells(c - 1).Value)
+        Assert.Equal({"Anlage Nord - ", "Hersteller AG" & vbNewLine & "Lieferant KG", "N1"}, {cell(3, 4), cell(6, 4), cell(2, 7)})
+        Assert.Equal({"Z1", "Eingang", "2"}, {cell(9, 10), cell(9, 2), cell(9, 3)})
+        Assert.Equal({"S1", "Haupt", "3", "X"}, {cell(8, 11), cell(7, 11), cell(6, 11), cell(9, 11)})
+        excel.Close()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) TypeOf x Is FProgress OrElse x.Text.StartsWith("Microsoft Excel")).ToList
+            f.Close()
+        Next
+        For Each p In m_files
+            File.Delete(p)
+        Next
+    End Sub
+End Class
