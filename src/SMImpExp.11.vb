@@ -335,6 +335,7 @@ Partial Public Class SMImpExp
                                             ' non-numeric text throws and ends in the Catch block.
                                             Schluesselanzahl = Trim(rngData(SchlAnzahlSpalte, Spalte))
                                         End If
+                                    End If
                                         ' An assignment is written only for an "X" or "x" cell,
                                         ' and only when both the key and the cylinder count are at
                                         ' least 1.
@@ -345,7 +346,6 @@ Partial Public Class SMImpExp
                                                 End If
                                             End If
                                         End If
-                                    End If
 
 
                                     '-----------------------

@@ -1,3 +1,4 @@
+Imports System.Diagnostics
 Imports System.IO
 Imports System.Reflection
 Imports GarlaRen
@@ -75,8 +76,16 @@ Public Class ImpExpTests
 
     ''' <summary>Picks the file with the button, then starts the import link, answering the rest; returns the messages.</summary>
     Private Shared Function Import(ByVal f As Form, ByVal button As String, ByVal path As String, ByVal link As String, ParamArray answers As Object()) As List(Of String)
-        Answer(Sub() Ui.Find(Of Button)(f, button).PerformClick(), Pick(path))
+        Choose(f, button, path)
         Return Answer(Sub() ImpExpTests.Link(f, link), answers)
+    End Function
+
+    Private Shared Sub Choose(ByVal f As Form, ByVal button As String, ByVal path As String)
+        Answer(Sub() Ui.Find(Of Button)(f, button).PerformClick(), Pick(path))
+    End Sub
+
+    Private Shared Function Progress() As String
+        Return Ui.Find(Of TextBox)(Application.OpenForms.OfType(Of FProgress).Last, "tbMeldung").Text
     End Function
 
     ''' <summary>Presses "Import / Export" in SmMain for system 1, runs act in the dialog and closes it; returns the window.</summary>
@@ -184,6 +193,118 @@ Public Class ImpExpTests
         Assert.Equal({"Z1", "Eingang", "2"}, {cell(9, 10), cell(9, 2), cell(9, 3)})
         Assert.Equal({"S1", "Haupt", "3", "X"}, {cell(8, 11), cell(7, 11), cell(6, 11), cell(9, 11)})
         excel.Close()
+    End Sub
+
+    ''' <summary>KABA sheet: cylinders from row 9 (B name, C count, G number), keys from column H (row 8 number, 5 name, 4 count).</summary>
+    Private Shared Function Kaba(ParamArray extra As String()) As String()
+        Return {"A1", "KABA", "B9", "Eingang", "C9", "2", "G9", "Z1", "H9", "X", "B10", "Keller", "C10", "1", "G10", "Z2", "H10", "X", "I10", "x",
+                "H8", "S1", "H5", "Haupt", "H4", "3", "I8", "S2", "I5", "Neben", "I4", "1"}.Concat(extra).ToArray
+    End Function
+
+    <Fact>
+    Public Sub Kaba_imports_the_checked_sheets_with_numbered_duplicates()
+        Dim path = Book(Kaba(), {"B9", "Nachbau", "C9", "1", "G9", "Z1", "H9", "X", "H8", "S1", "H5", "Haupt", "H4", "3"})
+        Dim msgs As List(Of String) = Nothing, log As String = Nothing
+        Run(Sub(f)
+                Choose(f, "cmdKabaImport", path)
+                Ui.Find(Of CheckedListBox)(f, "CheckedListBox1").SetItemChecked(1, True)
+                Ui.Find(Of CheckBox)(f, "chkDoppelteZylinder").Checked = True
+                msgs = Answer(Sub() Link(f, "llbKabaImport"), DialogResult.Yes, DialogResult.OK)
+                log = Progress()
+            End Sub).Dispose()
+        Assert.Equal("Import war erfolgreich.", msgs.Last)
+        Assert.Contains("Schlüssel bereits vorhanden S1", log)
+        Assert.Equal({"Z1|Eingang|2", "Z1___1|Nachbau|1", "Z2|Keller|1"}, Cylinders())
+        Assert.Equal({"S1|Haupt|3", "S2|Neben|1"}, Keys())
+        Assert.Equal({"Z1___1|S1", "Z1|S1", "Z2|S1", "Z2|S2"}, Pairs().OrderBy(Function(x) x, StringComparer.Ordinal))
+    End Sub
+
+    <Fact>
+    Public Sub Kaba_keeps_zero_counts_with_Keine_and_rolls_back_on_error()
+        Dim zero = Book(Kaba("C9", "0", "C10", "0"))
+        Dim broken = Book(Kaba(), {})
+        Dim msgs As New List(Of String), afterKeine As String() = Nothing
+        Run(Sub(f)
+                msgs.AddRange(Import(f, "cmdKabaImport", zero, "llbKabaImport", DialogResult.Yes, Ask("cmdKeine"), DialogResult.OK))
+                afterKeine = Cylinders().Concat(Pairs()).ToArray
+                Choose(f, "cmdKabaImport", broken)
+                Ui.Find(Of CheckedListBox)(f, "CheckedListBox1").SetItemChecked(1, True)
+                msgs.AddRange(Answer(Sub() Link(f, "llbKabaImport"), DialogResult.Yes, DialogResult.OK))
+            End Sub).Dispose()
+        Assert.Equal({"Z1|Eingang|0", "Z2|Keller|0"}, afterKeine)
+        Assert.Equal("Import war erfolgreich.", msgs(1))
+        Assert.StartsWith("Fehler beim Schließplanimport", msgs.Last)
+        Assert.Equal(afterKeine, Cylinders())
+    End Sub
+
+    <Fact>
+    Public Sub Evva_imports_cylinders_own_keys_and_rolls_back_on_special_characters()
+        Dim cells = {"E6", "Z1", "D6", "Eingang", "F6", "2", "I6", "X", "E7", "Z2", "D7", "Keller", "F7", "1", "A7", "1", "J7", "X",
+                     "I4", "S1", "I3", "2", "I2", "Haupt", "J4", "S2", "J3", "1", "J2", "Neben"}
+        Dim good = Book(cells), bad = Book(cells.Concat({"D7", "Kel'ler"}).ToArray)
+        Dim msgs As New List(Of String), imported As String() = Nothing
+        Run(Sub(f)
+                msgs.AddRange(Import(f, "cmdEVVAImport", good, "llbEvvaImport", DialogResult.Yes, DialogResult.OK))
+                imported = Cylinders().Concat(Keys()).Concat(Pairs()).ToArray
+                DbFixture.Exec("insert into t_schlm_zylinder (anlagen_id, zylinder_nr, zyl_name, zyl_anzahl) values (1, 'ALT', 'Alt', 1)")
+                msgs.AddRange(Import(f, "cmdEVVAImport", bad, "llbEvvaImport", DialogResult.Yes, DialogResult.OK))
+            End Sub).Dispose()
+        Assert.Equal({"Z1|Eingang|2", "Z2|Keller|1", "S1|Haupt|2", "S2|Neben|1", "Z2|Keller|1", "Z1|S1", "Z2|S2", "Z2|Z2"}, imported)
+        Assert.Equal({"Import war erfolgreich.", "Zylindername darf keine Sonderzeichen beinhalten!"}, msgs.Where(Function(m) Not m.StartsWith("Wollen")))
+        Assert.Equal({"ALT|Alt|1", "Z1|Eingang|2", "Z2|Keller|1"}, Cylinders())
+    End Sub
+
+    <Fact>
+    Public Sub Schachmayer_imports_the_plan_sheets()
+        Dim path = Book({"A1", "Schachmayer", "D6", "Z1", "F6", "Eingang", "E6", "2", "H6", "X", "D7", "Z2", "F7", "Keller", "E7", "1",
+                         "D8", "Z3", "F8", "Tor", "E8", "1", "I8", "X", "H3", "S1", "H2", "2", "H1", "Haupt", "I3", "S2", "I2", "1", "I1", "Neben"})
+        Dim msgs As List(Of String) = Nothing
+        Run(Sub(f) msgs = Import(f, "cmdSchachmayer", path, "lbSchachmayer", DialogResult.Yes, DialogResult.OK)).Dispose()
+        Assert.Equal("Import war erfolgreich.", msgs.Last)
+        Assert.Equal({"Z1|Eingang|2", "Z2|Keller|1", "Z3|Tor|1"}, Cylinders())
+        Assert.Equal({"S1|Haupt|2", "S2|Neben|1"}, Keys())
+        Assert.Equal({"Z1|S1", "Z3|S2"}, Pairs())
+    End Sub
+
+    <Fact>
+    Public Sub Freier_import_reads_the_columns_chosen_or_stops()
+        Dim path = Book(Kaba())
+        Dim msgs As New List(Of String), afterAbort As String() = Nothing
+        Run(Sub(f)
+                Choose(f, "cmdFreierImport", path)
+                msgs.AddRange(Answer(Sub() Link(f, "lbFreierImport"), DialogResult.Yes, Ui.Dlg(Of FImpStartrowStartcol)(Sub(d) Ui.Find(Of Button)(d, "cmdAbbrechen").PerformClick())))
+                afterAbort = Cylinders()
+                msgs.AddRange(Answer(Sub() Link(f, "lbFreierImport"), DialogResult.Yes, Ui.Dlg(Of FImpStartrowStartcol)(Sub(d)
+                                                                                                                         Ui.Find(Of ComboBox)(d, "cmbZylindernr").Text = "G"
+                                                                                                                         Ui.Find(Of Button)(d, "cmdWeiter").PerformClick()
+                                                                                                                     End Sub), DialogResult.OK))
+            End Sub).Dispose()
+        Assert.Equal({"ALT|Alt|1"}, afterAbort)
+        Assert.Equal("Import war erfolgreich.", msgs.Last)
+        Assert.Equal({"Z1|Eingang|2", "Z2|Keller|1"}, Cylinders())
+        Assert.Equal({"S1|Haupt|3", "S2|Neben|1"}, Keys())
+        Assert.Equal({"Z1|S1", "Z2|S1", "Z2|S2"}, Pairs())
+    End Sub
+
+    <Fact>
+    Public Sub Lansafen_alleno_assigns_cylinders_to_doors_once_per_click()
+        DbFixture.Exec("insert into t_items_area (rkv_id, gewerk_id, attributes) values ('T1', 47, 'TUERNUMMER:1.01'), ('T2', 47, 'TUERNUMMER:1.02')")
+        ' Under Mono the fixed path C:\temp\KABA_AlleZylinder.xls names a file of that very name in the current folder,
+        ' but with MONO_IOMAP (.ci/run) the file is opened as C:/temp/KABA_AlleZylinder.xls there: the test puts it in both.
+        Dim sh = Sub(cmd As String) Process.Start(New ProcessStartInfo("bash", "-c """ & cmd & """") With {.UseShellExecute = False, .WorkingDirectory = Environment.CurrentDirectory}).WaitForExit()
+        Dim msgs As New List(Of String)
+        Using host = Run(Sub(f) Return)
+            Dim item = CType(host.Main.GetType.GetProperty("SchlüsselimportZuweisungZylinderTürIKValsazaToolStripMenuItem", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(host.Main), ToolStripMenuItem)
+            Assert.Equal("Schlüsselimport Zuweisung Zylinder-Tür LANSAFEN-alleno", item.Text)
+            msgs.AddRange(Answer(Sub() item.PerformClick(), DialogResult.Yes, DialogResult.OK))
+            Dim made = Book({"D9", "1.01", "E9", "Haupt", "G9", "Z1", "D10", "1.02", "E10", "Neben", "G10", "Z1", "D11", "9.99", "E11", "Keller", "G11", "Z5"})
+            sh("mkdir -p C:/temp && cp '" & made & "' 'C:\temp\KABA_AlleZylinder.xls' && cp '" & made & "' C:/temp/KABA_AlleZylinder.xls")
+            msgs.AddRange(Answer(Sub() item.PerformClick(), DialogResult.No))
+            msgs.AddRange(Answer(Sub() item.PerformClick(), DialogResult.Yes))
+        End Using
+        sh("rm -rf 'C:\temp\KABA_AlleZylinder.xls' C:")
+        Assert.Equal({"Datenimport starten", "Importfile nicht vorhanden" & vbNewLine & "C:\temp\KABA_AlleZylinder.xls", "Datenimport starten", "Datenimport starten"}, msgs)
+        Assert.Equal({"Z1|T1|1", "Z1___1|T2|1"}, Rows("select zylinder_nr, tuer_id, anlagen_id from t_schlm_zuweisung_tuer_sonst order by id"))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
