@@ -144,10 +144,13 @@ Public Class ImpExpTests
     <Fact>
     Public Sub Neuimport_checks_file_answer_and_zero_counts()
         Dim msgs As New List(Of String)
-        ' No file, a "No" to the question, then zero counts: key S2 "Keine" (skipped), cylinder Z2 "Nein" (skipped).
+        ' No file, no sheet, a "No" to the question, then zero counts: key S2 "Keine" (skipped), cylinder Z2 "Nein" (skipped).
         Dim path = Plan("C10", "0", "L6", "0")
         Dim afterAlle As String() = Nothing
         Run(Sub(f)
+                msgs.AddRange(Answer(Sub() Link(f, "LinkLabel1"), DialogResult.Yes, DialogResult.OK))
+                Choose(f, "cmdImport", path)
+                Ui.Find(Of ComboBox)(f, "cbExcelImport").SelectedIndex = -1
                 msgs.AddRange(Answer(Sub() Link(f, "LinkLabel1"), DialogResult.Yes, DialogResult.OK))
                 msgs.AddRange(Import(f, "cmdImport", path, "LinkLabel1", DialogResult.No))
                 msgs.AddRange(Answer(Sub() Link(f, "LinkLabel1"), DialogResult.Yes, Ask("cmdKeine"), Ask("cmdNein"), DialogResult.OK))
@@ -158,10 +161,21 @@ Public Class ImpExpTests
                 ' A lost count above the count stops the import.
                 msgs.AddRange(Import(f, "cmdImport", Plan("L4", "2"), "LinkLabel1", DialogResult.Yes, DialogResult.OK))
             End Sub).Dispose()
-        Assert.Equal({"Bitte wählen sie ein File aus!", "Import war erfolgreich.", "Z1|Eingang|2;S1|Haupt|3", "Import war erfolgreich.",
+        Assert.Equal({"Bitte wählen sie ein File aus!", "Bitte wählen Sie ein Arbeitsblatt aus!", "Import war erfolgreich.", "Z1|Eingang|2;S1|Haupt|3", "Import war erfolgreich.",
                       "Anzahl der Verlorenen kann nicht größer als deren Anzahl sein('S2')!"}, msgs.Where(Function(m) Not m.StartsWith("Wollen")))
         Assert.Equal({"Z1|Eingang|2", "Z2|Keller|1"}, afterAlle)
         Assert.Equal({"Z1|Eingang|2"}, Cylinders())
+    End Sub
+
+    <Fact>
+    Public Sub A_system_without_maker_opens_no_import()
+        DbFixture.Exec("update t_schlm_anlage set hersteller_id = 0")
+        Using ui As New Ui(), host = Ui.OpenMain()
+            Ui.Find(Of ComboBox)(host.Main, "cbSchliessanlage").SelectedValue = 1
+            Ui.Find(Of Button)(host.Main, "cmdImpExp").PerformClick()
+            Assert.Equal({"Der Schließanlage ist kein Hersteller zugewiesen!"}, ui.Messages)
+            Assert.False(Application.OpenForms.OfType(Of SMImpExp).Any)
+        End Using
     End Sub
 
     <Fact>
