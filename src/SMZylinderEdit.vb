@@ -80,7 +80,7 @@ Public Class SMZylinderEdit
                 tbZylinderName.Text = m_dr("zyl_name").ToString
                 tbZylinderNr.Text = m_dr("zylinder_nr").ToString
                 If Not IsDBNull(m_dr("hersteller_id")) Then
-                    cbHersteller.SelectedValue = m_dr("hersteller_id").ToString
+                    cbHersteller.SelectedValue = m_dr("hersteller_id")
                 End If
 
                 ' An empty or NULL column gives "" through ToString and selects the placeholder

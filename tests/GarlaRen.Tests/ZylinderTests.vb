@@ -1,0 +1,187 @@
+Imports System.Reflection
+Imports GarlaRen
+
+''' <summary>Part C: cylinders and doors (SM-24..SM-36, ZE-*, ZK-01, NR-*), driven from the start program.</summary>
+<Collection("ui")>
+Public Class ZylinderTests
+    Private Const Plan As String = "plaene/eg.xml"
+    Private Const T1 As String = "1000010001EG00T001", T2 As String = "1000010001EG00T002", F1 As String = "1000010001EG00F001", M1 As String = "1000010001EG00M001"
+
+    Public Sub New()
+        DbFixture.Clear()
+        DbFixture.Exec("insert into t_schlm_hersteller (id, name, kategorie) values (1, 'Hersteller AG', 1), (2, 'Zweit AG', 1)")
+        DbFixture.Exec("insert into t_schlm_anlage (id, name, nr, lieg_id, obj_id, hersteller_id, inaktiv) values (1, 'Anlage Nord', 'N1', '100001', '0001', 1, false)")
+        DbFixture.Exec("insert into t_schlm_zylinder (anlagen_id, zylinder_nr, zyl_name, zyl_anzahl, hersteller_id) values (1, 'Z1', 'Eingang', 2, 1), (1, 'Z2', 'Keller', 1, 1)")
+        DbFixture.Exec("insert into t_schlm_schluessel (anlagen_id, schluessel_nr, schl_name, schl_anzahl, schl_verlust, schl_defekt) values (1, 'S1', 'Haupt', 3, 0, 0), (1, 'S2', 'Neben', 1, 0, 0)")
+        DbFixture.Exec("insert into t_schlm_zuweisung_zylinder (anlagen_id, schluessel_nr, zylinder_nr) values (1, 'S1', 'Z1')")
+        DbFixture.Exec("insert into t_fms_person (pnr, ident, dvernr) values ('0001001', 'Müller, Hans', 0)")
+        DbFixture.Exec("insert into t_schlm_zuweisung_personal (anlagen_id, schluessel_nr, personal_id, datum) values (1, 'S1', '0001001', '01-02-2026')")
+        DbFixture.Exec("insert into fmsproject (rkv_key, name) values ('1000010001EG00', 'Erdgeschoss')")
+        DbFixture.Exec("insert into t_items_area (rkv_id, gewerk_id, name, attributes, dwg_pfad) values " &
+            "('1000010001EG00R001', 49, 'Raum Büro', 'RAUMBUCHNUMMER:0.01\nTUERSNR:E.001\n', @p0), ('1000010001EG00R002', 49, 'Raum Flur', 'RAUMBUCHNUMMER:0.02\nTUERSNR:E.002\n', @p0), " &
+            "(@p1, 47, 'Tür 1', 'TUERNUMMER:0.01\nZU_RAUM_INNEN:1000010001EG00R001\nZU_RAUM_AUSSEN:1000010001EG00R002\n', @p0), (@p2, 47, 'Tür 2', 'TUERNUMMER:0.02\nZU_RAUM_INNEN:1000010001EG00R002\n', @p0), " &
+            "(@p3, 46, 'Fenster 1', 'ZU_RAUM_INNEN:1000010001EG00R001\n', @p0)", Plan, T1, T2, F1)
+        DbFixture.Exec("insert into rkv.t_items_point (rkv_id, gewerk_id, name, attributes, dwg_pfad) values (@p0, 63, 'Schrank 1', 'ZU_RAUM_ID:1000010001EG00R001\n', @p1)", M1, Plan)
+    End Sub
+
+    ' ---- helpers ----
+
+    Private Shared Function Member(Of T)(ByVal o As Object, ByVal name As String) As T
+        Const F = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase
+        Dim p = o.GetType.GetProperty(name, F)
+        Return CType(If(p IsNot Nothing, p.GetValue(o), o.GetType.GetField(name, F).GetValue(o)), T)
+    End Function
+
+    Private Shared Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
+        Dim t = target.GetType
+        While t.GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {e.GetType}, Nothing) Is Nothing
+            t = t.BaseType
+        End While
+        t.GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {e.GetType}, Nothing).Invoke(target, {e})
+    End Sub
+
+    Private Shared Function Zyl(ByVal host As Start.HostForm) As DataGridView
+        Return Ui.Find(Of DataGridView)(host.Main, "dgZylinder")
+    End Function
+
+    ''' <summary>Clicks a cell of the cylinder grid in the row of the cylinder number (row selected first).</summary>
+    Private Shared Sub ClickZyl(ByVal host As Start.HostForm, ByVal nr As String, ByVal col As String)
+        Dim dg = Zyl(host)
+        Dim row = dg.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.DataBoundItem("zylinder_nr")) = nr)
+        dg.ClearSelection()
+        row.Selected = True
+        Raise(dg, "OnCellContentClick", New DataGridViewCellEventArgs(dg.Columns(col).Index, row.Index))
+        Ui.Pump()
+    End Sub
+
+    Private Shared Function OpenWithPlan(ByVal ParamArray selected As String()) As Start.HostForm
+        Dim host = Ui.OpenMain()
+        host.cbZeichnung.SelectedItem = Plan
+        Ui.Pump()
+        SelectInPlan(host, selected)
+        Return host
+    End Function
+
+    Private Shared Sub SelectInPlan(ByVal host As Start.HostForm, ByVal ParamArray ids As String())
+        host.lbPlan.ClearSelected()
+        For i = 0 To host.lbPlan.Items.Count - 1
+            If ids.Contains(CType(host.lbPlan.Items(i), TORTERIO.TORTERIO2DEngine.TORTERIOGraphObjects.TORTERIOGBase).RKVId) Then host.lbPlan.SetSelected(i, True)
+        Next
+        Ui.Pump()
+    End Sub
+
+    Private Shared Function Selected(ByVal host As Start.HostForm) As String()
+        Return host.lbPlan.SelectedItems.Cast(Of TORTERIO.TORTERIO2DEngine.TORTERIOGraphObjects.TORTERIOGBase).Select(Function(g) g.RKVId).ToArray
+    End Function
+
+    Private Shared Function Doors(ByVal zylNr As String) As String()
+        Return DbFixture.Ds.RunQuery("select tuer_id from t_schlm_zuweisung_tuer_sonst where zylinder_nr = @p order by tuer_id", DbFixture.Ds.GetNewParameter("@p", zylNr)).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray
+    End Function
+
+    Private Shared Function Count(ByVal sql As String, ParamArray values As Object()) As Integer
+        Return CInt(DbFixture.Value("select count(*) from " & sql, values))
+    End Function
+
+    ''' <summary>Handles the next dialog of type T: the action runs from the dialog's own message loop, so the
+    ''' message boxes it raises are answered by the handlers queued after this one.</summary>
+    Private Shared Function Later(Of T As Form)(ByVal act As Action(Of T)) As Func(Of Form, Boolean)
+        Return Ui.Dlg(Of T)(Sub(f) f.BeginInvoke(Sub() act(f)))
+    End Function
+
+    Private Shared Sub SetEdit(ByVal f As Form, ByVal nr As String, ByVal name As String, ByVal anzahl As String)
+        If nr IsNot Nothing Then Ui.Find(Of TextBox)(f, "tbZylinderNr").Text = nr
+        Ui.Find(Of TextBox)(f, "tbZylinderName").Text = name
+        Ui.Find(Of TextBox)(f, "tbZylinderAnzahl").Text = anzahl
+    End Sub
+
+    ' ---- SM-24 / ZE-*: SMZylinderEdit ----
+
+    Private Shared Sub ContextZyl(ByVal host As Start.HostForm, ByVal text As String)
+        Dim menu = Member(Of ContextMenuStrip)(host.Main, "cmnuSMZ")
+        Raise(menu, "OnItemClicked", New ToolStripItemClickedEventArgs(menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = text)))
+        Ui.Pump()
+    End Sub
+
+    <Fact>
+    Public Sub Edit_creates_and_updates_a_cylinder_with_history()
+        DbFixture.Exec("insert into t_schlm_lookup (type, short, long) values ('REG_1_zylinderlaenge', '30/30', 'kurz'), ('REG_1_zylinderfarbe', 'NI', 'Nickel')")
+        Dim nrEnabled = True, laenge As Object = Nothing
+        Using ui As New Ui(), host = Ui.OpenMain()
+            ui.Add(Later(Of Form)(Sub(f)
+                                      SetEdit(f, "Z3", "Lager", "2")
+                                      Ui.Find(Of ComboBox)(f, "cbZylinderFarbe").SelectedValue = "NI - Nickel"
+                                      Ui.Find(Of Button)(f, "cmdEnd").PerformClick()
+                                  End Sub))
+            ui.Add(ui.Msg())
+            ContextZyl(host, "Hinzufügen")
+            Assert.Equal({"Speicherung erfolgreich"}, ui.Messages)
+            Assert.Equal(1, Count("t_schlm_zylinder where zylinder_nr = 'Z3' and zyl_name = 'Lager' and zyl_anzahl = 2 and hersteller_id = 1 and zylinderfarbe = 'NI - Nickel'"))
+            Assert.Equal(1, Count("t_schlm_historie where schluessel_nr = 'Z3' and art = 'Zylinder Neu'"))
+            Assert.Equal(1, Count("t_schlm_historie_erweitert where zylindernr = 'Z3' and aktion = 'Zylinder' and aktion2 = 'Neu'"))
+            Assert.Contains(Zyl(host).Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.DataBoundItem("zylinder_nr")) = "Z3")
+
+            ' Bearbeiten from the name link; the length is picked with FAuswahl from the lookup values.
+            ui.Add(Later(Of Form)(Sub(f)
+                                      nrEnabled = Ui.Find(Of TextBox)(f, "tbZylinderNr").Enabled
+                                      SetEdit(f, Nothing, "Lager Ost", "4")
+                                      Dim pb = Ui.Find(Of PictureBox)(f, "PictureBox2")
+                                      Raise(pb, "OnClick", EventArgs.Empty)
+                                      laenge = Ui.Find(Of ComboBox)(f, "cbZylinderLaenge").SelectedValue
+                                      Ui.Find(Of Button)(f, "cmdEnd").PerformClick()
+                                  End Sub))
+            ui.Add(Ui.Dlg(Of TORTERIO.BLL.FAuswahl)(Sub(a)
+                                                        a.Grid.CurrentCell = a.Grid.Rows(0).Cells(0)
+                                                        a.cmdOK.PerformClick()
+                                                    End Sub))
+            ui.Add(ui.Msg())
+            ClickZyl(host, "Z3", "colZylName")
+            Assert.False(nrEnabled)
+            Assert.Equal("30/30", laenge)
+            Assert.Equal(1, Count("t_schlm_zylinder where zylinder_nr = 'Z3' and zyl_name = 'Lager Ost' and zyl_anzahl = 4 and zylinderlaenge = '30/30'"))
+            Assert.Equal(1, Count("t_schlm_historie where oldvalue = 'Lager' and newvalue = 'Lager Ost' and aenderungstyp = 'Änderung des Zylindernamen'"))
+            Assert.Equal(1, Count("t_schlm_historie where oldvalue = '2' and newvalue = '4'"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Edit_checks_refuse_bad_input()
+        DbFixture.Exec("insert into t_schlm_zuweisung_tuer_sonst (anlagen_id, zylinder_nr, tuer_id) values (1, 'Z1', @p0), (1, 'Z1', @p1)", T1, T2)
+        Dim stillOpen = False
+        Using ui As New Ui(), host = Ui.OpenMain()
+            ' Neu: each bad input shows its message and the dialog stays open.
+            ui.Add(Later(Of Form)(Sub(f)
+                                      For Each t In {({"", "A", "1"}), ({"Z9", "", "1"}), ({"Z9", "A", "x"}), ({"Z9", "A", "0"}), ({"Z'9", "A", "1"}), ({"Z9", "A'", "1"}), ({"z1", "A", "1"})}
+                                          SetEdit(f, t(0), t(1), t(2))
+                                          Ui.Find(Of Button)(f, "cmdEnd").PerformClick()
+                                      Next
+                                      ' another maker than the system's: "No" saves nothing
+                                      SetEdit(f, "Z9", "A", "1")
+                                      Ui.Find(Of ComboBox)(f, "cbHersteller").SelectedValue = 2
+                                      Ui.Find(Of Button)(f, "cmdEnd").PerformClick()
+                                      stillOpen = f.Visible
+                                      Ui.Find(Of Button)(f, "cmdExit").PerformClick()
+                                  End Sub))
+            For i = 1 To 7
+                ui.Add(ui.Msg())
+            Next
+            ui.Add(ui.Msg(DialogResult.No))
+            ContextZyl(host, "Hinzufügen")
+            Assert.True(stillOpen)
+            ' Bearbeiten: the count may not fall below the two door assignments.
+            ui.Add(Later(Of Form)(Sub(f)
+                                      SetEdit(f, Nothing, "Eingang", "1")
+                                      Ui.Find(Of Button)(f, "cmdEnd").PerformClick()
+                                      Ui.Find(Of Button)(f, "cmdExit").PerformClick()
+                                  End Sub))
+            ui.Add(ui.Msg())
+            ClickZyl(host, "Z1", "colZylName")
+            Assert.Equal({"Bitte geben sie eine Zylinder-Nr. ein!", "Bitte geben sie einen Zylinder-Name ein!", "Bitte geben sie eine Anzahl an(numerisch und > 0)",
+                          "Bitte geben sie eine Anzahl an(numerisch und > 0)", "Zylindernummer darf kein ' beinhalten", "Zylindername darf kein ' beinhalten",
+                          "Zylindernummer ist in dieser Schließanlage bereits vorhanden"}, ui.Messages.Take(7))
+            Assert.StartsWith("Hersteller des Zylinders ist ein unterschiedlich", ui.Messages(7))
+            Assert.Equal({"Anzahl kann nicht mehr verringert werden!"}, ui.Messages.Skip(8))
+            Assert.Equal(2, Count("t_schlm_zylinder"))
+            Assert.Equal(2, CInt(DbFixture.Value("select zyl_anzahl from t_schlm_zylinder where zylinder_nr = 'Z1'")))
+        End Using
+    End Sub
+End Class
