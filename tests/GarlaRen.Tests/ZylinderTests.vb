@@ -56,6 +56,8 @@ Public Class ZylinderTests
 
     Private Shared Function OpenWithPlan(ByVal ParamArray selected As String()) As Start.HostForm
         Dim host = Ui.OpenMain()
+        Dim tp = Ui.Find(Of TabPage)(host.Main, "TabPageZylinder")
+        CType(tp.Parent, TabControl).SelectedTab = tp
         host.cbZeichnung.SelectedItem = Plan
         Ui.Pump()
         SelectInPlan(host, selected)
@@ -183,5 +185,81 @@ Public Class ZylinderTests
             Assert.Equal(2, Count("t_schlm_zylinder"))
             Assert.Equal(2, CInt(DbFixture.Value("select zyl_anzahl from t_schlm_zylinder where zylinder_nr = 'Z1'")))
         End Using
+    End Sub
+    ' ---- SM-27 "Zylinder - Plan", SM-36 door panel ----
+
+    <Fact>
+    Public Sub Plan_assigns_a_door_and_a_window_and_the_panel_shows_them()
+        Using ui As New Ui(), host = OpenWithPlan(T1, F1)
+            Answers(ui, DialogResult.Yes, DialogResult.OK)
+            ClickZyl(host, "Z1", "colZylTuer")
+            Assert.Equal({"Wollen Sie die ausgewählten Türen/Fenster/versperrbare Möbel wirklich dem Zylinder zuweisen?", "Zylinder wurde zugewiesen"}, ui.Messages)
+            Assert.Equal({F1, T1}, Doors("Z1"))
+            Assert.Equal(2, Count("t_schlm_historie where art = 'Zylinderzuweisung zu Tür/Fenster' and newvalue = 'Zylindernr.: Z1' and aenderungstyp like 'Zuweisung zur RKV_ID:%'"))
+            Assert.Equal({F1, T1}, DbFixture.Ds.RunQuery("select rkvid from t_schlm_historie_erweitert where aktion = 'Zylinder/Tür' order by rkvid").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+            ' the door panel: the selected door with its rooms' door numbers, the cylinder assigned to it
+            Dim sel = Ui.Find(Of DataGridView)(host.Main, "dgSelectedTueren"), tz = Ui.Find(Of DataGridView)(host.Main, "dgTuerZylinder")
+            Assert.True(tz.Visible)
+            Assert.Equal("0.01", CStr(sel.Rows(0).DataBoundItem("rkv_id")))
+            Assert.Equal("E.001", CStr(sel.Rows(0).DataBoundItem("innenTRSNR")))
+            Assert.Equal("E.002", CStr(sel.Rows(0).DataBoundItem("aussenTRSNR")))
+            Assert.Equal({"0.01|Z1"}, tz.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.DataBoundItem("tuer_idAnzeige") & "|" & r.DataBoundItem("zylinder_nr")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Plan_refuses_no_selection_full_cylinder_too_many_and_asks_before_a_second_assignment()
+        DbFixture.Exec("insert into t_schlm_zuweisung_tuer_sonst (anlagen_id, zylinder_nr, tuer_id) values (1, 'Z1', @p0)", T1)
+        Using ui As New Ui(), host = OpenWithPlan()
+            Answers(ui, DialogResult.OK, DialogResult.OK, DialogResult.Yes, DialogResult.OK, DialogResult.Yes, DialogResult.No)
+            ClickZyl(host, "Z2", "colZylTuer")
+            DbFixture.Exec("update t_schlm_zylinder set zyl_anzahl = 1 where zylinder_nr = 'Z1'")
+            ClickZyl(host, "Z1", "colZylTuer")
+            SelectInPlan(host, T2, M1)
+            ClickZyl(host, "Z2", "colZylTuer")
+            DbFixture.Exec("update t_schlm_zylinder set zyl_anzahl = 3 where zylinder_nr = 'Z1'")
+            SelectInPlan(host, T1)
+            ClickZyl(host, "Z1", "colZylTuer")
+            Assert.Equal({"Keine Zuweisung möglich, da keine Türen/Fenster ausgewählt wurden!", "Es könne keine Zylinder mehr vergeben werden!",
+                          "Wollen Sie die ausgewählten Türen/Fenster/versperrbare Möbel wirklich dem Zylinder zuweisen?", "Sie haben zuviele Türen ausgewählt!",
+                          "Wollen Sie die ausgewählten Türen/Fenster/versperrbare Möbel wirklich dem Zylinder zuweisen?",
+                          "Der Tür('" & T1 & "') oder dem Fenster wurde der Zylinder(Z1) bereits zugeordnet!" & vbCrLf & "Wollen Sie den Zylinder trotzdem zuordnen? "}, ui.Messages)
+            Assert.Equal({T1}, Doors("Z1"))
+            Assert.Empty(Doors("Z2"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Door_panel_zooms_to_and_deletes_an_assignment()
+        DbFixture.Exec("insert into t_schlm_zuweisung_tuer_sonst (anlagen_id, zylinder_nr, tuer_id) values (1, 'Z2', @p0), (1, 'Z1', @p1)", M1, T1)
+        Using ui As New Ui(), host = OpenWithPlan(M1, T1)
+            ' doors first: with a door selected the panel lists the doors only
+            Dim tz = Ui.Find(Of DataGridView)(host.Main, "dgTuerZylinder")
+            Assert.Equal({"Z1"}, tz.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.DataBoundItem("zylinder_nr"))))
+            SelectInPlan(host, M1, F1)
+            SelectInPlan(host, M1)
+            Assert.Equal({"Z2"}, tz.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.DataBoundItem("zylinder_nr"))))
+            Assert.Equal("1000010001EG00R001", CStr(Ui.Find(Of DataGridView)(host.Main, "dgSelectedTueren").Rows(0).DataBoundItem("innenTRSNR")))
+            SelectInPlan(host, M1, T1, F1)
+            SelectInPlan(host, M1)
+            Raise(tz, "OnCellMouseDown", New DataGridViewCellMouseEventArgs(0, 0, 1, 1, New MouseEventArgs(MouseButtons.Right, 1, 1, 1, 0)))
+            SelectInPlan(host, M1, F1)
+            Member(Of ToolStripMenuItem)(host.Main, "ZoomZurTuerFensterToolStripMenuItem").PerformClick()
+            Ui.Pump()
+            Assert.Equal({M1}, Selected(host))
+            Answers(ui, DialogResult.Yes)
+            Raise(tz, "OnCellContentClick", New DataGridViewCellEventArgs(tz.Columns("colDelZuweisung").Index, 0))
+            Ui.Pump()
+            Assert.Equal({"Wollen Sie die Zuweisung wirklich löschen!"}, ui.Messages)
+            Assert.Empty(Doors("Z2"))
+            Assert.Equal(0, tz.Rows.Count)
+            Assert.Equal(1, Count("t_schlm_historie_erweitert where aktion2 = 'Zylinder entfernt' and zylindernr = 'Z2'"))
+        End Using
+    End Sub
+
+    Private Shared Sub Answers(ByVal ui As Ui, ByVal ParamArray results As DialogResult())
+        For Each r In results
+            ui.Add(ui.Msg(r))
+        Next
     End Sub
 End Class
