@@ -257,6 +257,126 @@ Public Class ZylinderTests
         End Using
     End Sub
 
+    ' ---- SM-28 SMZylinderTuerDelete, SM-29 delete, SM-30 copy ----
+
+    <Fact>
+    Public Sub TuerDelete_removes_the_ticked_doors()
+        DbFixture.Exec("insert into t_schlm_zuweisung_tuer_sonst (anlagen_id, zylinder_nr, tuer_id) values (1, 'Z1', @p0), (1, 'Z1', @p1)", T1, F1)
+        Dim nodes As String() = Nothing
+        Using ui As New Ui(), host = Ui.OpenMain()
+            ui.Add(Later(Of Form)(Sub(f)
+                                      Dim tv = Ui.Find(Of TreeView)(f, "TVTueren")
+                                      nodes = tv.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray
+                                      Ui.Find(Of Button)(f, "cmdSave").PerformClick()
+                                      tv.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = F1).Checked = True
+                                      Ui.Find(Of Button)(f, "cmdSave").PerformClick()
+                                  End Sub))
+            Answers(ui, DialogResult.OK)
+            ClickZyl(host, "Z1", "colZylTuerDelete")
+            Assert.Equal({T1, F1}, nodes)
+            Assert.Equal({"Keine Tür ausgewählt"}, ui.Messages)
+            Assert.Equal({T1}, Doors("Z1"))
+            Assert.Equal(1, Count("t_schlm_historie where art = 'Löschen Zuweisung zu Tür/Fenster' and newvalue = 'Zylindernr.:Z1'"))
+            Assert.Equal(1, Count("t_schlm_historie_erweitert where aktion2 = 'Zylinder entfernt' and zylindernr = 'Z1'"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Delete_is_refused_while_linked()
+        DbFixture.Exec("insert into t_schlm_zuweisung_tuer_sonst (anlagen_id, zylinder_nr, tuer_id) values (1, 'Z2', @p0)", T1)
+        Using ui As New Ui(), host = Ui.OpenMain()
+            Answers(ui, DialogResult.OK, DialogResult.OK, DialogResult.No, DialogResult.Yes)
+            ClickZyl(host, "Z2", "coZylinderDel")
+            ClickZyl(host, "Z1", "coZylinderDel")
+            DbFixture.Exec("delete from t_schlm_zuweisung_tuer_sonst")
+            ClickZyl(host, "Z2", "coZylinderDel")
+            ClickZyl(host, "Z2", "coZylinderDel")
+            Assert.Equal({"Der Zylinder ist noch einer Tür/Fenster/Möbel zugeordnet!", "Dem Zylinder sind noch Schlüssel zugewiesen!",
+                          "Wollen Sie den Zylinder wirklich löschen?", "Wollen Sie den Zylinder wirklich löschen?"}, ui.Messages)
+            Assert.Equal({"Z1"}, DbFixture.Ds.RunQuery("select zylinder_nr from t_schlm_zylinder").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+            Assert.Equal({"Z1"}, Zyl(host).Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.DataBoundItem("zylinder_nr"))))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Copy_needs_both_fields_refuses_a_duplicate_and_copies_the_key_links()
+        Dim alt = ""
+        Using ui As New Ui(), host = Ui.OpenMain()
+            ui.Add(Later(Of SMZylZylinderKopieren)(Sub(f)
+                                                       alt = Ui.Find(Of TextBox)(f, "tbZylAlt").Text
+                                                       Ui.Find(Of TextBox)(f, "tbZylnrNeu").Text = "Z2"
+                                                       Ui.Find(Of Button)(f, "cmdSave").PerformClick()
+                                                       Ui.Find(Of TextBox)(f, "tbZylnameNeu").Text = "Eingang 2"
+                                                       Ui.Find(Of Button)(f, "cmdSave").PerformClick()
+                                                       Ui.Find(Of TextBox)(f, "tbZylnrNeu").Text = "Z1a"
+                                                       Ui.Find(Of Button)(f, "cmdSave").PerformClick()
+                                                   End Sub))
+            Answers(ui, DialogResult.OK, DialogResult.OK, DialogResult.OK)
+            ClickZyl(host, "Z1", "colZylinderKopieren")
+            Assert.Equal("Z1 / Eingang", alt)
+            Assert.Equal({"Beide Felder müssen ausgefüllt werden.", "Zylindernr. bereits vorhanden. ", "Kopieren erfolgreich."}, ui.Messages)
+            Assert.Equal(1, Count("t_schlm_zylinder where zylinder_nr = 'Z1a' and zyl_name = 'Eingang 2' and hersteller_id = 1 and anlagen_id = 1"))
+            Assert.Equal(1, Count("t_schlm_zuweisung_zylinder where zylinder_nr = 'Z1a' and schluessel_nr = 'S1'"))
+            Assert.Contains(Zyl(host).Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.DataBoundItem("zylinder_nr")) = "Z1a")
+        End Using
+    End Sub
+
+    ' ---- SM-26 SMSchluesselZylinder, SM-25 SMZylAnzeige, SM-31 documents ----
+
+    <Fact>
+    Public Sub Keys_are_ticked_for_the_cylinder()
+        Dim before As String() = Nothing
+        Using ui As New Ui(), host = Ui.OpenMain()
+            ui.Add(Later(Of Form)(Sub(f)
+                                      Dim tv = Ui.Find(Of TreeView)(f, "TVKeyList")
+                                      before = tv.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text & If(n.Checked, "+", "")).ToArray
+                                      tv.Nodes("S1").Checked = False
+                                      tv.Nodes("S2").Checked = True
+                                      Ui.Find(Of Button)(f, "cmdEnd").PerformClick()
+                                  End Sub))
+            ClickZyl(host, "Z1", "colZuweisen")
+            Assert.Equal({"S1 - Haupt+", "S2 - Neben"}, before)
+            Assert.Equal(0, Count("t_schlm_zuweisung_zylinder where schluessel_nr = 'S1'"))
+            Assert.Equal(1, Count("t_schlm_zuweisung_zylinder where schluessel_nr = 'S2' and zylinder_nr = 'Z1' and anlagen_id = 1"))
+            Assert.Equal(1, Count("t_schlm_historie_erweitert where aktion = 'Zylinder/Schlüssel' and aktion2 = 'Zuweisung' and schluesselnr = 'S2'"))
+            Assert.Equal(1, Count("t_schlm_historie_erweitert where aktion2 = 'ZylSchlZuw Entfernt' and schluesselnr = 'S1'"))
+            Assert.Empty(ui.Messages)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Anzeige_shows_doors_keys_persons_and_goes_to_the_door()
+        DbFixture.Exec("insert into t_schlm_zuweisung_tuer_sonst (anlagen_id, zylinder_nr, tuer_id) values (1, 'Z1', @p0), (1, 'Z1', 'weg')", T1)
+        Using ui As New Ui(), host = OpenWithPlan(F1)
+            ClickZyl(host, "Z1", "colEditZylinder")
+            Dim f = Application.OpenForms.OfType(Of SMZylAnzeige).Single
+            Dim dgT = Ui.Find(Of DataGridView)(f, "dgTuerZyl")
+            Assert.Equal("0.01|TuerSnr. : E.001 ()|TuerSnr. : E.002 ()", String.Join("|", {"tuer_idAnzeige", "innen", "aussen"}.Select(Function(c) dgT.Rows(0).DataBoundItem(c).ToString)))
+            Assert.Equal("Tür nicht mehr vorhanden (weg)", dgT.Rows(1).DataBoundItem("tuer_idAnzeige"))
+            Assert.Equal({"S1|Haupt"}, Ui.Find(Of DataGridView)(f, "dgKeyZyl").Rows.Cast(Of DataGridViewRow).Select(Function(r) r.DataBoundItem("schluessel_nr") & "|" & r.DataBoundItem("schl_name")))
+            Assert.Equal({"Müller, Hans"}, Ui.Find(Of DataGridView)(f, "dgPersZyl").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.DataBoundItem("ident"))))
+            dgT.ClearSelection()
+            dgT.Rows(0).Selected = True
+            Member(Of ToolStripMenuItem)(f, "GeheZumTuerFensterToolStripMenuItem").PerformClick()
+            Ui.Pump()
+            Assert.Equal({T1}, Selected(host))
+            f.Close()
+            Assert.Empty(ui.Messages)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Documents_open_for_the_cylinder()
+        Dim key = ""
+        Using ui As New Ui(Ui.Dlg(Of TORTERIO.BLL.DRARALIO.FDoc)(Sub(d)
+                                                                    key = d.Text
+                                                                    d.Close()
+                                                                End Sub)), host = Ui.OpenMain()
+            ClickZyl(host, "Z1", "colDokumenteZylinder")
+            Assert.NotEqual("", key)
+        End Using
+    End Sub
+
     Private Shared Sub Answers(ByVal ui As Ui, ByVal ParamArray results As DialogResult())
         For Each r In results
             ui.Add(ui.Msg(r))
