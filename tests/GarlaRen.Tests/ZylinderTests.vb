@@ -366,14 +366,19 @@ Public Class ZylinderTests
     End Sub
 
     <Fact>
-    Public Sub Documents_open_for_the_cylinder()
-        Dim key = ""
-        Using ui As New Ui(Ui.Dlg(Of TORTERIO.BLL.DRARALIO.FDoc)(Sub(d)
-                                                                    key = d.Text
+    Public Sub Documents_are_added_for_the_cylinder()
+        Dim title = ""
+        Using ui As New Ui(Later(Of TORTERIO.BLL.DRARALIO.FDoc)(Sub(d)
+                                                                    title = d.Text
+                                                                    d.ChooseFile = Function() "/tmp/zylinder.pdf"
+                                                                    d.cmdHinzufuegen.PerformClick()
                                                                     d.Close()
                                                                 End Sub)), host = Ui.OpenMain()
             ClickZyl(host, "Z1", "colDokumenteZylinder")
-            Assert.NotEqual("", key)
+            Dim id = DbFixture.Value("select id from t_schlm_zylinder where zylinder_nr = 'Z1'")
+            Assert.EndsWith("(100001-" & id & ")", title)
+            Assert.Equal(1, Count("t_doc_ext where rkv_id = @p0 and filename = 'zylinder.pdf'", "100001-" & id))
+            Assert.Equal("Dokumente (1)", Zyl(host).Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.DataBoundItem("zylinder_nr")) = "Z1").DataBoundItem("dokumente"))
         End Using
     End Sub
 
