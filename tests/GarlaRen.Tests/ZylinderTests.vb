@@ -112,12 +112,21 @@ Public Class ZylinderTests
             ui.Add(Later(Of Form)(Sub(f)
                                       SetEdit(f, "Z3", "Lager", "2")
                                       Ui.Find(Of ComboBox)(f, "cbZylinderFarbe").SelectedValue = "NI - Nickel"
+                                      Raise(Ui.Find(Of PictureBox)(f, "pbZylSystem"), "OnClick", EventArgs.Empty)
+                                      Ui.Find(Of ComboBox)(f, "cbZylinderSystem").SelectedValue = "KABA"
                                       Ui.Find(Of Button)(f, "cmdEnd").PerformClick()
                                   End Sub))
-            ui.Add(ui.Msg())
+            ' a new system value entered with LookupBearbeiten from the editor
+            ui.Add(Later(Of Form)(Sub(f)
+                                      Ui.Find(Of TextBox)(f, "tbLookupShort").Text = "KABA"
+                                      Ui.Find(Of TextBox)(f, "tbLookupLong").Text = "Kaba Star"
+                                      Ui.Find(Of Button)(f, "cmdAddLookup").PerformClick()
+                                      Ui.Find(Of Button)(f, "cmdExit").PerformClick()
+                                  End Sub))
+            Answers(ui, DialogResult.OK, DialogResult.OK)
             ContextZyl(host, "Hinzufügen")
-            Assert.Equal({"Speicherung erfolgreich"}, ui.Messages)
-            Assert.Equal(1, Count("t_schlm_zylinder where zylinder_nr = 'Z3' and zyl_name = 'Lager' and zyl_anzahl = 2 and hersteller_id = 1 and zylinderfarbe = 'NI - Nickel'"))
+            Assert.Equal({"Speicherung erfolgreich", "Speicherung erfolgreich"}, ui.Messages)
+            Assert.Equal(1, Count("t_schlm_zylinder where zylinder_nr = 'Z3' and zyl_name = 'Lager' and zyl_anzahl = 2 and hersteller_id = 1 and zylinderfarbe = 'NI - Nickel' and zylindersystem = 'KABA'"))
             Assert.Equal(1, Count("t_schlm_historie where schluessel_nr = 'Z3' and art = 'Zylinder Neu'"))
             Assert.Equal(1, Count("t_schlm_historie_erweitert where zylindernr = 'Z3' and aktion = 'Zylinder' and aktion2 = 'Neu'"))
             Assert.Contains(Zyl(host).Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.DataBoundItem("zylinder_nr")) = "Z3")
@@ -379,6 +388,98 @@ Public Class ZylinderTests
             Assert.EndsWith("(100001-" & id & ")", title)
             Assert.Equal(1, Count("t_doc_ext where rkv_id = @p0 and filename = 'zylinder.pdf'", "100001-" & id))
             Assert.Equal("Dokumente (1)", Zyl(host).Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.DataBoundItem("zylinder_nr")) = "Z1").DataBoundItem("dokumente"))
+        End Using
+    End Sub
+
+    ' ---- SM-33 context menu, SM-34 Türliste ----
+
+    <Fact>
+    Public Sub Context_menu_lists_up_to_nine_doors_and_zooms()
+        DbFixture.Exec("insert into t_schlm_zuweisung_tuer_sonst (anlagen_id, zylinder_nr, tuer_id) values (1, 'Z1', @p0)", T1)
+        DbFixture.Exec("insert into t_schlm_zuweisung_tuer_sonst (anlagen_id, zylinder_nr, tuer_id) select 1, 'Z2', 'X' || g from generate_series(1, 10) g")
+        Using ui As New Ui(), host = OpenWithPlan(F1)
+            Dim menu = Member(Of ContextMenuStrip)(host.Main, "cmnuSMZ")
+            For Each nr In {"Z2", "Z1"}
+                Dim row = Zyl(host).Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.DataBoundItem("zylinder_nr")) = nr)
+                Zyl(host).ClearSelection()
+                row.Selected = True
+                Raise(menu, "OnOpened", EventArgs.Empty)
+                If nr = "Z2" Then Assert.Equal(15, menu.Items.Count)
+                If nr = "Z2" Then Assert.Equal("Noch weitere Zuw. vorhanden", menu.Items(14).Text)
+            Next
+            Assert.Equal(6, menu.Items.Count)
+            Assert.Equal(T1 & " Türnummer:0.01 ZU_RAUM_INNEN:1000010001EG00R001 ZU_RAUM_AUSSEN:1000010001EG00R002", menu.Items(5).Text)
+            Raise(menu, "OnItemClicked", New ToolStripItemClickedEventArgs(menu.Items(5)))
+            Ui.Pump()
+            Assert.Equal({T1}, Selected(host))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Tuerliste_needs_a_plan_filters_and_zooms()
+        Using ui As New Ui(), host = Ui.OpenMain()
+            Dim item = Member(Of ToolStripMenuItem)(host.Main, "TuerlisteToolStripMenuItem")
+            Answers(ui, DialogResult.OK)
+            item.PerformClick()
+            Ui.Pump()
+            Assert.Equal({"Kein Plan geladen."}, ui.Messages)
+            host.cbZeichnung.SelectedItem = Plan
+            Ui.Pump()
+            item.PerformClick()
+            Ui.Pump()
+            Dim f = Application.OpenForms.OfType(Of SMZylinderTuerliste).Single
+            Dim dg = Ui.Find(Of DataGridView)(f, "dgTuerliste")
+            Assert.Equal({"T|" & T1 & "|Erdgeschoss|E.001", "T|" & T2 & "|Erdgeschoss|E.002", "F|" & F1 & "|Erdgeschoss|E.001"},
+                         dg.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", {"fenstertuer", "rkv_id", "geschoss", "tuersnr"}.Select(Function(c) r.DataBoundItem(c).ToString))).OrderByDescending(Function(x) x(0)).ThenBy(Function(x) x))
+            Ui.Find(Of TextBox)(f, "txtFilterZylinder").Text = "f"
+            Assert.Equal("Anzahl: 1", Ui.Find(Of Label)(f, "lbFilter").Text)
+            Assert.Equal(F1, dg.Rows(0).DataBoundItem("rkv_id"))
+            Raise(dg, "OnCellContentClick", New DataGridViewCellEventArgs(dg.Columns("colRKVID").Index, 0))
+            Ui.Pump()
+            Assert.Equal({F1}, Selected(host))
+            f.Close()
+        End Using
+    End Sub
+
+    ' ---- NR-01..04 FZylSchlNrAendern ----
+
+    <Fact>
+    Public Sub Numbers_of_a_cylinder_and_a_key_are_renamed_everywhere()
+        DbFixture.Exec("insert into t_schlm_zuweisung_tuer_sonst (anlagen_id, zylinder_nr, tuer_id) values (1, 'Z1', @p0)", T1)
+        DbFixture.Exec("insert into t_schlm_historie_erweitert (anlagenid, zylindernr, schluesselnr, aktion) values (1, 'Z1', 'S1', 'x')")
+        Using ui As New Ui(), host = Ui.OpenMain()
+            ui.Add(Later(Of FZylSchlNrAendern)(Sub(f)
+                                                   Ui.Find(Of Button)(f, "cmdAuswahlZylinder").PerformClick()
+                                                   Ui.Find(Of TextBox)(f, "tbZylinderAuf").Text = "Z2"
+                                                   Ui.Find(Of Button)(f, "cmdZylAendern").PerformClick()
+                                                   Ui.Find(Of TextBox)(f, "tbZylinderAuf").Text = "Z1-neu"
+                                                   Ui.Find(Of Button)(f, "cmdZylAendern").PerformClick()
+                                                   Ui.Find(Of ComboBox)(f, "cmbSchluesselnrVon").SelectedValue = "S1"
+                                                   Ui.Find(Of TextBox)(f, "tbSchluesselnrAuf").Text = "S2"
+                                                   Ui.Find(Of Button)(f, "cmdSchluesselAendern").PerformClick()
+                                                   Ui.Find(Of TextBox)(f, "tbSchluesselnrAuf").Text = "S1-neu"
+                                                   Ui.Find(Of Button)(f, "cmdSchluesselAendern").PerformClick()
+                                                   f.Close()
+                                               End Sub))
+            ui.Add(Ui.Dlg(Of TORTERIO.BLL.FAuswahl)(Sub(a)
+                                                        a.Grid.CurrentCell = a.Grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.DataBoundItem("zylinder_nr")) = "Z1").Cells(0)
+                                                        a.cmdOK.PerformClick()
+                                                    End Sub))
+            Answers(ui, DialogResult.Yes, DialogResult.OK, DialogResult.Yes, DialogResult.OK, DialogResult.Yes, DialogResult.OK, DialogResult.Yes, DialogResult.OK)
+            Member(Of ToolStripMenuItem)(host.Main, "cmnuZylnrAendern").PerformClick()
+            Ui.Pump()
+            Assert.Equal("Wollen Sie die Zylindernummer von ""Z1"" auf ""Z2"" ändern?", ui.Messages(0))
+            Assert.StartsWith("Neue Zylindernummer ist in dieser Anlage bereits vorhanden.", ui.Messages(1))
+            Assert.Equal("Zylindernummer wurde geändert", ui.Messages(3))
+            Assert.StartsWith("Neue Schlüsselnummer ist in dieser Anlage bereits vorhanden.", ui.Messages(5))
+            Assert.StartsWith("Schlüsselnummer wurde geändert", ui.Messages(7))
+            Assert.Equal({T1}, Doors("Z1-neu"))
+            Assert.Equal(1, Count("t_schlm_zylinder where zylinder_nr = 'Z1-neu'"))
+            Assert.Equal(1, Count("t_schlm_zuweisung_zylinder where zylinder_nr = 'Z1-neu' and schluessel_nr = 'S1-neu'"))
+            Assert.Equal(1, Count("t_schlm_zuweisung_personal where schluessel_nr = 'S1-neu'"))
+            Assert.Equal(1, Count("t_schlm_historie_erweitert where zylindernr = 'Z1-neu' and schluesselnr = 'S1-neu'"))
+            Assert.Equal(1, Count("t_schlm_schluessel where schluessel_nr = 'S1-neu'"))
+            Assert.Contains(Zyl(host).Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.DataBoundItem("zylinder_nr")) = "Z1-neu")
         End Using
     End Sub
 
