@@ -28,10 +28,19 @@ Public Class HostForm
         split.Panel1.Controls.Add(Main)
         split.Panel2.Controls.AddRange({lbPlan, tbEigenschaften, lbTreffer, tbSuche, cbSuchfeld, cbZeichnung})
         Controls.Add(split)
+        Dim zoom As PlugInManager.ZoomRequestedEventHandler = Sub(el) SelectElement(TryCast(el, TORTERIOGBase))
+        Dim published As PlugInManager.InformationPublishedEventHandler = Sub(id) ShowProperties()
         AddHandler PlugInManager.DrawingRequested, AddressOf OpenDrawing
-        AddHandler PlugInManager.ZoomRequested, Sub(el) SelectElement(TryCast(el, TORTERIOGBase))
+        AddHandler PlugInManager.ZoomRequested, zoom
         AddHandler TORTERIOGBase.SelectRequested, AddressOf SelectElement
-        AddHandler PlugInManager.InformationPublished, Sub(id) ShowProperties()
+        AddHandler PlugInManager.InformationPublished, published
+        ' The host's events are shared: a closed window stops answering them.
+        AddHandler Disposed, Sub()
+                                 RemoveHandler PlugInManager.DrawingRequested, AddressOf OpenDrawing
+                                 RemoveHandler PlugInManager.ZoomRequested, zoom
+                                 RemoveHandler TORTERIOGBase.SelectRequested, AddressOf SelectElement
+                                 RemoveHandler PlugInManager.InformationPublished, published
+                             End Sub
         AddHandler cbZeichnung.SelectedIndexChanged, Sub() OpenDrawing(CStr(cbZeichnung.SelectedItem))
         AddHandler lbPlan.SelectedIndexChanged, AddressOf PlanSelectionChanged
         AddHandler tbSuche.KeyDown, Sub(s, e) If e.KeyCode = Keys.Enter Then Search(tbSuche.Text)
@@ -49,6 +58,11 @@ Public Class HostForm
         For Each r As DataRow In DataSource.RunQuery("select distinct dwg_pfad from t_items_area order by dwg_pfad").Rows
             cbZeichnung.Items.Add(r(0).ToString)
         Next
+        ' The host knows the drawing of every floor (QueryInformation answers with it for elements not opened now).
+        XMLDoc.DrawingsByElement.Clear()
+        For Each r As DataRow In DataSource.RunQuery("select distinct geschoss_id, dwg_pfad from qrr_planelemente").Rows
+            XMLDoc.DrawingsByElement(r(0).ToString) = BLL.FMCommon.GetDWFPath(r(1).ToString)
+        Next
     End Sub
 
     Private ReadOnly Property DataSource As TORTERIODataSource
@@ -59,6 +73,8 @@ Public Class HostForm
 
     ''' <summary>Opens a drawing: its graph objects from the host's item tables; the plug-in and the data providers are told.</summary>
     Public Sub OpenDrawing(ByVal path As String)
+        ' The plug-in asks for a drawing by its DWF path.
+        path = If(cbZeichnung.Items.Cast(Of String).FirstOrDefault(Function(d) BLL.FMCommon.GetDWFPath(d) = path), path)
         If XMLDoc.CurrentXMLDoc IsNot Nothing AndAlso XMLDoc.CurrentXMLDoc.XMLPath = path Then Return
         Dim doc As New XMLDoc With {.XMLPath = path}
         For Each r As DataRow In DataSource.RunQuery("select rkv_id, gewerk_id, name, lieg_id, obj_id, geschoss_id from qrr_planelemente where dwg_pfad = @p order by gewerk_id, name", DataSource.GetNewParameter("@p", path)).Rows

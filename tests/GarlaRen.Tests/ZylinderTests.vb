@@ -356,7 +356,7 @@ Public Class ZylinderTests
     <Fact>
     Public Sub Anzeige_shows_doors_keys_persons_and_goes_to_the_door()
         DbFixture.Exec("insert into t_schlm_zuweisung_tuer_sonst (anlagen_id, zylinder_nr, tuer_id) values (1, 'Z1', @p0), (1, 'Z1', 'weg')", T1)
-        Using ui As New Ui(), host = OpenWithPlan(F1)
+        Using ui As New Ui(), host = Ui.OpenMain()
             ClickZyl(host, "Z1", "colEditZylinder")
             Dim f = Application.OpenForms.OfType(Of SMZylAnzeige).Single
             Dim dgT = Ui.Find(Of DataGridView)(f, "dgTuerZyl")
@@ -368,6 +368,8 @@ Public Class ZylinderTests
             dgT.Rows(0).Selected = True
             Member(Of ToolStripMenuItem)(f, "GeheZumTuerFensterToolStripMenuItem").PerformClick()
             Ui.Pump()
+            ' the door's drawing was not open: the host opens it and selects the door
+            Assert.Equal(Plan, host.cbZeichnung.SelectedItem)
             Assert.Equal({T1}, Selected(host))
             f.Close()
             Assert.Empty(ui.Messages)
