@@ -198,14 +198,15 @@ Public Class ZylinderTests
     ' ---- SM-27 "Zylinder - Plan", SM-36 door panel ----
 
     <Fact>
-    Public Sub Plan_assigns_a_door_and_a_window_and_the_panel_shows_them()
-        Using ui As New Ui(), host = OpenWithPlan(T1, F1)
+    Public Sub Plan_assigns_a_door_a_window_and_furniture_and_the_panel_shows_them()
+        DbFixture.Exec("update t_schlm_zylinder set zyl_anzahl = 3 where zylinder_nr = 'Z1'")
+        Using ui As New Ui(), host = OpenWithPlan(T1, F1, M1)
             Answers(ui, DialogResult.Yes, DialogResult.OK)
             ClickZyl(host, "Z1", "colZylTuer")
             Assert.Equal({"Wollen Sie die ausgewählten Türen/Fenster/versperrbare Möbel wirklich dem Zylinder zuweisen?", "Zylinder wurde zugewiesen"}, ui.Messages)
-            Assert.Equal({F1, T1}, Doors("Z1"))
-            Assert.Equal(2, Count("t_schlm_historie where art = 'Zylinderzuweisung zu Tür/Fenster' and newvalue = 'Zylindernr.: Z1' and aenderungstyp like 'Zuweisung zur RKV_ID:%'"))
-            Assert.Equal({F1, T1}, DbFixture.Ds.RunQuery("select rkvid from t_schlm_historie_erweitert where aktion = 'Zylinder/Tür' order by rkvid").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+            Assert.Equal({F1, M1, T1}, Doors("Z1"))
+            Assert.Equal(3, Count("t_schlm_historie where art = 'Zylinderzuweisung zu Tür/Fenster' and newvalue = 'Zylindernr.: Z1' and aenderungstyp like 'Zuweisung zur RKV_ID:%'"))
+            Assert.Equal({F1, M1, T1}, DbFixture.Ds.RunQuery("select rkvid from t_schlm_historie_erweitert where aktion = 'Zylinder/Tür' order by rkvid").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
             ' the door panel: the selected door with its rooms' door numbers, the cylinder assigned to it
             Dim sel = Ui.Find(Of DataGridView)(host.Main, "dgSelectedTueren"), tz = Ui.Find(Of DataGridView)(host.Main, "dgTuerZylinder")
             Assert.True(tz.Visible)
