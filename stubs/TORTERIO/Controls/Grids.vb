@@ -6,6 +6,22 @@ Namespace TORTERIO
     Public Class TORTERIO_DataGridView
         Inherits DataGridView
         Public Property Theme As TORTERIO_Theming.Themes.DefaultTheme
+
+        Protected Overrides Function CreateRowsInstance() As DataGridViewRowCollection
+            Return New BoundRows(Me)
+        End Function
+
+        ''' <summary>Rows.Remove on a bound grid deletes the bound row, as .NET's grid does (Mono's removes only the grid row).</summary>
+        Private Class BoundRows
+            Inherits DataGridViewRowCollection
+            Public Sub New(ByVal grid As DataGridView)
+                MyBase.New(grid)
+            End Sub
+            Public Overrides Sub Remove(ByVal row As DataGridViewRow)
+                Dim item = TryCast(row.DataBoundItem, DataRowView)
+                If item Is Nothing Then MyBase.Remove(row) Else item.Delete()
+            End Sub
+        End Class
     End Class
 
     Public Class TORTERIO_LinkColumn
