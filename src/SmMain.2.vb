@@ -228,7 +228,7 @@ Partial Public Class SmMain
             ' Above level 300 with read but no write, every delete, copy, assign and return column
             ' is hidden along with the add menus.
             If lroSecPolicyMN.GroupLevel > 300 And Not lroSecPolicyMN.AllowWrite And lroSecPolicyMN.AllowRead Then
-                dgAnlagen.Columns("colDel").Visible = False
+                dgAnlagen.Columns("coldel").Visible = False
                 HinzufuegenToolStripMenuItem.Visible = False
 
                 dgZylinder.Columns("colZylTuerDelete").Visible = False
@@ -253,7 +253,7 @@ Partial Public Class SmMain
                 dgPersonal.Columns("colRueckgabe").Visible = False
                 dgPersonal.Columns("colKeyToPerson").Visible = False
             ElseIf lroSecPolicyMN.GroupLevel > 300 And lroSecPolicyMN.AllowWrite And lroSecPolicyMN.AllowRead Then
-                dgAnlagen.Columns("colDel").Visible = False
+                dgAnlagen.Columns("coldel").Visible = False
                 HinzufuegenToolStripMenuItem.Visible = False
 
                 dgZylinder.Columns("colZylTuerDelete").Visible = False

@@ -1,10 +1,13 @@
 Imports System.Reflection
+Imports DRARALIOSecure
 Imports GarlaRen
+Imports Secure.Interface
 Imports TORTERIO.BLL.Persons
 
 ''' <summary>Part B: locking systems (SM-18..22, AN-*), companies (SM-62..65, FI-*), lookups (LU-*), key search (SU-01).</summary>
 <Collection("ui")>
 Public Class AnlageFirmaTests
+    Implements IDisposable
 
     Public Sub New()
         DbFixture.Clear()
@@ -13,6 +16,11 @@ Public Class AnlageFirmaTests
         DbFixture.Exec("insert into t_fms_person (pnr, ident, dvernr) values ('0001001', 'Müller, Hans', 0), ('0001002', 'Schmidt, Eva', 0)")
         DbFixture.Exec("insert into t_schlm_hersteller (id, name, kategorie) values (1, 'Hersteller AG', 1), (2, 'Lieferant KG', 2), (3, 'Bauer Schließtechnik', 1)")
         DbFixture.Exec("insert into t_schlm_anlage (id, name, nr, lieg_id, obj_id, text_aus, text_rueck, text_verlust, hersteller_id, lieferanten_id, pnr_verantwortlicher, inaktiv) values (4, 'Anlage Nord', 'N1', '100001', '0001', '', '', '', 1, 2, '0001001;', false)")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        DRARALIOSecurityProvider.DefaultPolicy = New DRARALIOSecurityPolicy(100, True, True)
+        DRARALIOSecurityProvider.Policies.Clear()
     End Sub
 
     ''' <summary>Raises the context menu's ItemClicked for the item as a click on it does.</summary>
@@ -41,13 +49,18 @@ Public Class AnlageFirmaTests
 
     <Fact>
     Public Sub Anlage_new_from_context_menu_is_saved_with_four_konfig_rows()
+        Dim lists As New List(Of String)
         Using ui As New Ui(), host = Ui.OpenMain()
             Dim dg = Ui.Find(Of DataGridView)(host.Main, "dgAnlagen")
             ui.Add(Edit(Of SMAnalgeEdit)(Sub(uc)
+                                             Ui.Find(Of ComboBox)(uc, "cbObjekttyp").SelectedValue = "Lager"
+                                             lists.Add(Join(CType(Ui.Find(Of ComboBox)(uc, "cbLiegenschaft").DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(x) CStr(x("name"))).ToArray, ","))
                                              Ui.Find(Of TextBox)(uc, "tbAnlageNr").Text = "S2"
                                              Ui.Find(Of TextBox)(uc, "tbName").Text = "Anlage Süd"
                                              Ui.Find(Of ComboBox)(uc, "cbLiegenschaft").SelectedValue = "200002"
                                              Ui.Find(Of ComboBox)(uc, "cbObjekt").SelectedValue = "0007"
+                                             lists.Add(Join(CType(Ui.Find(Of ComboBox)(uc, "cbObjekt").DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(x) CStr(x("bez"))).ToArray, ","))
+                                             lists.Add(Join(CType(Ui.Find(Of ComboBox)(uc, "cbHersteller").DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(x) CStr(x("name"))).OrderBy(Function(x) x).ToArray, ","))
                                              Ui.Find(Of ComboBox)(uc, "cbHersteller").SelectedValue = 3
                                              Ui.Find(Of TextBox)(uc, "tbSausgabe").Text = "Ausgabe"
                                              uc.BeginInvoke(New Action(Sub()
@@ -61,6 +74,7 @@ Public Class AnlageFirmaTests
                                              End Sub))
             ui.Add(ui.Msg())
             Menu(dg, "HinzufuegenToolStripMenuItem")
+            Assert.Equal({"Bitte wählen...,Lager Süd - 200002", "Alle,Halle - Lager", "Bauer Schließtechnik,Hersteller AG"}, lists)
             Assert.Equal({"Speicherung erfolgreich"}, ui.Messages)
             Dim r = Row("select * from t_schlm_anlage where nr = 'S2'")
             Assert.Equal(5, r("id"))
@@ -197,6 +211,7 @@ Public Class AnlageFirmaTests
             Dim kategorieEnabled As Boolean = True
             ui.Add(Edit(Of SMFirma)(Sub(uc)
                                         kategorieEnabled = Ui.Find(Of ComboBox)(uc, "cbFirmaKategorie").Enabled
+                                        Ui.Find(Of Button)(uc, "cmdHelp").PerformClick()
                                         Ui.Find(Of TextBox)(uc, "tbFirmaOrt").Text = "Regensburg"
                                         Ui.Find(Of TextBox)(uc, "tbAnsprech1").Text = "Frau Kurz"
                                     End Sub, "cmdEnd"))
@@ -330,6 +345,31 @@ Public Class AnlageFirmaTests
             Ui.Find(Of Button)(host.Main, "bSchlSuche").PerformClick()
             Assert.Equal({"Anlage Nord|K1|Müller, Hans,Schmidt, Eva,", "Anlage Süd|K2|"}, rows)
             Assert.Equal({"Anlage Süd|K2|"}, filtered)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Rights_limit_properties_by_project_and_lock_the_editors_above_level_300()
+        DbFixture.Exec("insert into t_schlm_anlage (id, name, nr, lieg_id, obj_id) values (5, 'Anlage Süd', 'S1', '200002', '0007')")
+        DRARALIOSecurityProvider.DefaultPolicy = New DRARALIOSecurityPolicy(300, True, True)
+        DRARALIOSecurityProvider.Policies("Schluessel|200002") = New DRARALIOSecurityPolicy(300, True, False)
+        Dim liegenschaften As String() = Nothing, locked As New List(Of Boolean)
+        Using ui As New Ui(), host = Ui.OpenMain()
+            Dim dg = Ui.Find(Of DataGridView)(host.Main, "dgAnlagen")
+            Assert.Equal(2, dg.Rows.Count)
+            ui.Add(Edit(Of SMAnalgeEdit)(Sub(uc) liegenschaften = CType(Ui.Find(Of ComboBox)(uc, "cbLiegenschaft").DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(x) CStr(x("liegid"))).ToArray, "cmdExit"))
+            Menu(dg, "HinzufuegenToolStripMenuItem")
+            Assert.Equal({"xxx", "100001"}, liegenschaften)
+        End Using
+        DRARALIOSecurityProvider.DefaultPolicy = New DRARALIOSecurityPolicy(500, True, True)
+        Using ui As New Ui(), host = Ui.OpenMain()
+            Assert.False(Ui.Find(Of DataGridView)(host.Main, "dgAnlagen").Columns("coldel").Visible)
+            ui.Add(Edit(Of SMAnalgeEdit)(Sub(uc) locked.AddRange({Ui.Find(Of TableLayoutPanel)(uc, "TableLayoutPanel1").Enabled, Ui.Find(Of Button)(uc, "cmdSave").Visible}), "cmdExit"))
+            ui.Add(Edit(Of SMFirma)(Sub(uc) locked.AddRange({Ui.Find(Of TableLayoutPanel)(uc, "TableLayoutPanel1").Enabled, Ui.Find(Of Button)(uc, "cmdEnd").Visible}), "cmdExit"))
+            Click(Ui.Find(Of DataGridView)(host.Main, "dgAnlagen"), "colSAName", 0)
+            Click(Ui.Find(Of DataGridView)(host.Main, "dgFirma"), "colFirmenName", 0)
+            Assert.Equal({False, False, False, False}, locked)
+            Assert.Empty(ui.Messages)
         End Using
     End Sub
 
