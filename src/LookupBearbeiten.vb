@@ -174,7 +174,7 @@ Public Class LookupBearbeiten
         Try
             m_datasource.OpenConnection()
             Dim SQLCmd As String
-            SQLCmd = "update t_schlm_lookup set short=@short, long=@long where short=@s_alt"
+            SQLCmd = "update t_schlm_lookup set short=@short, long=@long where short=@s_alt and type=@type"
             Dim cmd As IDbCommand = m_datasource.Connection.CreateCommand()
             For Each row As DataRow In m_LookupDatatable.Rows
                 ' Only Deleted and Modified rows can occur. The grid cannot add rows, and new
@@ -182,12 +182,13 @@ Public Class LookupBearbeiten
                 Select Case row.RowState
                     Case DataRowState.Deleted
                         Dim cmdtext As String
-                        cmdtext = "delete from t_schlm_lookup where short=@s_alt"
+                        cmdtext = "delete from t_schlm_lookup where short=@s_alt and type=@type"
                         cmd.CommandText = cmdtext
                         cmd.Parameters.Clear()
                         ' Fields of a deleted row can only be read through the Original version.
                         ' Reading the current version throws.
                         AddParameter(cmd, "@s_alt", row.Item("short_alt", DataRowVersion.Original).ToString)
+                        AddParameter(cmd, "@type", m_WiType)
                         cmd.ExecuteNonQuery()
                     Case DataRowState.Modified
                         Dim CmdText = SQLCmd
@@ -198,6 +199,7 @@ Public Class LookupBearbeiten
                         ' No grid column is bound to short_alt, so its current value is still the
                         ' short that was loaded.
                         AddParameter(cmd, "@s_alt", row.Item("short_alt").ToString)
+                        AddParameter(cmd, "@type", m_WiType)
                         cmd.ExecuteNonQuery()
                 End Select
             Next

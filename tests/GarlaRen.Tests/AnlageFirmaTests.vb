@@ -246,12 +246,12 @@ Public Class AnlageFirmaTests
         DbFixture.Exec("insert into t_schlm_schluessel (anlagen_id, schluessel_nr, schl_name, schl_anzahl, hersteller_id) values (4, 'S1', 'Haupt', 1, 6)")
         Using ui As New Ui(), host = Ui.OpenMain()
             Dim dg = Ui.Find(Of DataGridView)(host.Main, "dgFirma")
-            For Each answer In {("Hersteller AG", DialogResult.OK), ("Zylinderbau", DialogResult.OK), ("Schlüsselbau", DialogResult.OK), ("Bauer Schließtechnik", DialogResult.No), ("Bauer Schließtechnik", DialogResult.Yes)}
+            For Each answer In {("Hersteller AG", DialogResult.OK), ("Lieferant KG", DialogResult.OK), ("Zylinderbau", DialogResult.OK), ("Schlüsselbau", DialogResult.OK), ("Bauer Schließtechnik", DialogResult.No), ("Bauer Schließtechnik", DialogResult.Yes)}
                 ui.Add(ui.Msg(answer.Item2))
                 Click(dg, "colDelFirma", Array.IndexOf(Names(dg, "colFirmenName"), answer.Item1))
                 If answer.Item2 = DialogResult.No Then Assert.Equal(5L, DbFixture.Value("select count(*) from t_schlm_hersteller"))
             Next
-            Assert.Equal({"Es sind noch Schließanlagen dem Hersteller/Lieferanten zugewiesen", "Es sind noch Zylinder dem Hersteller/Lieferanten zugewiesen!", "Es sind noch Schluessel dem Hersteller/Lieferanten zugewiesen!",
+            Assert.Equal({"Es sind noch Schließanlagen dem Hersteller/Lieferanten zugewiesen", "Es sind noch Schließanlagen dem Hersteller/Lieferanten zugewiesen", "Es sind noch Zylinder dem Hersteller/Lieferanten zugewiesen!", "Es sind noch Schluessel dem Hersteller/Lieferanten zugewiesen!",
                           "Wollen Sie den Hersteller/Lieferant wirklich löschen?", "Wollen Sie den Hersteller/Lieferant wirklich löschen?"}, ui.Messages)
             Assert.Equal({1, 2, 5, 6}, DbFixture.Ds.RunQuery("select id from t_schlm_hersteller order by id").Rows.Cast(Of DataRow).Select(Function(x) CInt(x(0))))
             Assert.DoesNotContain("Bauer Schließtechnik", Names(dg, "colFirmenName"))
@@ -276,7 +276,7 @@ Public Class AnlageFirmaTests
 
     <Fact>
     Public Sub Lookup_from_the_key_editor_adds_edits_and_deletes_values_of_its_type()
-        DbFixture.Exec("insert into t_schlm_lookup (type, short, long) values ('REG_1_schluesselart', 'GS', 'Generalschlüssel'), ('REG_1_schluesselart', 'ES', 'Einzelschlüssel'), ('REG_1_zylinderart', 'DZ', 'Doppelzylinder')")
+        DbFixture.Exec("insert into t_schlm_lookup (type, short, long) values ('REG_1_schluesselart', 'GS', 'Generalschlüssel'), ('REG_1_schluesselart', 'ES', 'Einzelschlüssel'), ('REG_1_zylinderart', 'ES', 'Einsteckzylinder'), ('REG_1_zylinderart', 'GS', 'Gusszylinder')")
         Dim listed As String() = Nothing, grid As DataGridView = Nothing
         Using ui As New Ui(), host = Ui.OpenMain()
             ui.Add(Edit(Of SMSchluesselEdit)(Sub(uc)
@@ -299,7 +299,7 @@ Public Class AnlageFirmaTests
             Menu(Ui.Find(Of DataGridView)(host.Main, "dgSchluessel"), "ToolStripMenuItem1")
             Assert.Equal({"Einzelschlüssel", "Generalschlüssel"}, listed.OrderBy(Function(x) x))
             Assert.Equal({"Speicherung erfolgreich", "Eintrag schon vorhanden", "Wollen Sie den Lookupwert wirklich löschen?"}, ui.Messages)
-            Assert.Equal({"REG_1_schluesselart:GS=Generalhauptschlüssel", "REG_1_schluesselart:HS=Hauptschlüssel", "REG_1_zylinderart:DZ=Doppelzylinder"},
+            Assert.Equal({"REG_1_schluesselart:GS=Generalhauptschlüssel", "REG_1_schluesselart:HS=Hauptschlüssel", "REG_1_zylinderart:ES=Einsteckzylinder", "REG_1_zylinderart:GS=Gusszylinder"},
                          DbFixture.Ds.RunQuery("select type || ':' || short || '=' || long from t_schlm_lookup order by 1").Rows.Cast(Of DataRow).Select(Function(x) CStr(x(0))))
         End Using
     End Sub
