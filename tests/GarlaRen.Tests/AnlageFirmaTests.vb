@@ -24,18 +24,18 @@ Public Class AnlageFirmaTests
     End Sub
 
     ''' <summary>Raises the context menu's ItemClicked for the item as a click on it does.</summary>
-    Friend Shared Sub Menu(ByVal dg As DataGridView, ByVal item As String)
+    Private Shared Sub Menu(ByVal dg As DataGridView, ByVal item As String)
         GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dg.ContextMenuStrip, {New ToolStripItemClickedEventArgs(dg.ContextMenuStrip.Items(item))})
     End Sub
 
-    Friend Shared Sub Click(ByVal dg As DataGridView, ByVal column As String, ByVal row As Integer)
+    Private Shared Sub Click(ByVal dg As DataGridView, ByVal column As String, ByVal row As Integer)
         dg.ClearSelection()
         dg.Rows(row).Selected = True
         GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dg, {New DataGridViewCellEventArgs(dg.Columns(column).Index, row)})
     End Sub
 
     ''' <summary>Answers the next CreateForm4UserControl window holding a T: act fills it, then the button is pressed after the handler returns.</summary>
-    Friend Shared Function Edit(Of T As Control)(ByVal act As Action(Of T), Optional ByVal button As String = "cmdSave") As Func(Of Form, Boolean)
+    Private Shared Function Edit(Of T As Control)(ByVal act As Action(Of T), Optional ByVal button As String = "cmdSave") As Func(Of Form, Boolean)
         Return Ui.Dlg(Of Form)(Sub(f)
                                    Dim uc = f.Controls.OfType(Of T).First
                                    act(uc)
@@ -47,6 +47,24 @@ Public Class AnlageFirmaTests
         Return DbFixture.Ds.RunQuery(sql, values.Select(Function(v, i) DbFixture.Ds.GetNewParameter("@p" & i, v)).ToArray).Rows(0)
     End Function
 
+    ''' <summary>Runs the steps one after another once the handler has returned (each may wait in a modal message box).</summary>
+    Private Shared Sub Later(ByVal c As Control, ParamArray steps As Action())
+        c.BeginInvoke(New Action(Sub()
+                                     For Each s In steps
+                                         s()
+                                     Next
+                                 End Sub))
+    End Sub
+
+    ''' <summary>The column's values of a combo's bound table.</summary>
+    Private Shared Function Items(ByVal cb As ComboBox, ByVal column As String) As String
+        Return Join(CType(cb.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(x) CStr(x(column))).ToArray, ",")
+    End Function
+
+    Private Shared Function Names(ByVal dg As DataGridView, ByVal column As String) As String()
+        Return dg.Rows.Cast(Of DataGridViewRow).Select(Function(x) CStr(x.Cells(column).Value)).ToArray
+    End Function
+
     <Fact>
     Public Sub Anlage_new_from_context_menu_is_saved_with_four_konfig_rows()
         Dim lists As New List(Of String)
@@ -54,13 +72,13 @@ Public Class AnlageFirmaTests
             Dim dg = Ui.Find(Of DataGridView)(host.Main, "dgAnlagen")
             ui.Add(Edit(Of SMAnalgeEdit)(Sub(uc)
                                              Ui.Find(Of ComboBox)(uc, "cbObjekttyp").SelectedValue = "Lager"
-                                             lists.Add(Join(CType(Ui.Find(Of ComboBox)(uc, "cbLiegenschaft").DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(x) CStr(x("name"))).ToArray, ","))
+                                             lists.Add(Items(Ui.Find(Of ComboBox)(uc, "cbLiegenschaft"), "name"))
                                              Ui.Find(Of TextBox)(uc, "tbAnlageNr").Text = "S2"
                                              Ui.Find(Of TextBox)(uc, "tbName").Text = "Anlage Süd"
                                              Ui.Find(Of ComboBox)(uc, "cbLiegenschaft").SelectedValue = "200002"
                                              Ui.Find(Of ComboBox)(uc, "cbObjekt").SelectedValue = "0007"
-                                             lists.Add(Join(CType(Ui.Find(Of ComboBox)(uc, "cbObjekt").DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(x) CStr(x("bez"))).ToArray, ","))
-                                             lists.Add(Join(CType(Ui.Find(Of ComboBox)(uc, "cbHersteller").DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(x) CStr(x("name"))).OrderBy(Function(x) x).ToArray, ","))
+                                             lists.Add(Items(Ui.Find(Of ComboBox)(uc, "cbObjekt"), "bez"))
+                                             lists.Add(Items(Ui.Find(Of ComboBox)(uc, "cbHersteller"), "name"))
                                              Ui.Find(Of ComboBox)(uc, "cbHersteller").SelectedValue = 3
                                              Ui.Find(Of TextBox)(uc, "tbSausgabe").Text = "Ausgabe"
                                              uc.BeginInvoke(New Action(Sub()
@@ -74,28 +92,15 @@ Public Class AnlageFirmaTests
                                              End Sub))
             ui.Add(ui.Msg())
             Menu(dg, "HinzufuegenToolStripMenuItem")
-            Assert.Equal({"Bitte wählen...,Lager Süd - 200002", "Alle,Halle - Lager", "Bauer Schließtechnik,Hersteller AG"}, lists)
+            Assert.Equal({"Bitte wählen...,Lager Süd - 200002", "Alle,Halle - Lager", "Hersteller AG,Bauer Schließtechnik"}, lists)
             Assert.Equal({"Speicherung erfolgreich"}, ui.Messages)
             Dim r = Row("select * from t_schlm_anlage where nr = 'S2'")
             Assert.Equal(5, r("id"))
             Assert.Equal({"Anlage Süd", "200002", "0007", "3", "2", "Ausgabe", "0001002;"}, {r("name"), r("lieg_id"), r("obj_id"), r("hersteller_id"), r("lieferanten_id"), r("text_aus"), r("pnr_verantwortlicher")}.Select(Function(x) CStr(x)))
             Assert.Equal(4L, DbFixture.Value("select count(*) from t_schlm_konfig where anlagen_id = 5 and param0 = param1"))
-            Assert.Contains("Anlage Süd", dg.Rows.Cast(Of DataGridViewRow).Select(Function(x) CStr(x.Cells("colSAName").Value)))
+            Assert.Equal({"Anlage Nord", "Anlage Süd"}, Names(dg, "colSAName"))
         End Using
     End Sub
-
-    ''' <summary>Runs the steps one after another once the handler has returned (each may wait in a modal message box).</summary>
-    Friend Shared Sub Later(ByVal c As Control, ParamArray steps As Action())
-        c.BeginInvoke(New Action(Sub()
-                                     For Each s In steps
-                                         s()
-                                     Next
-                                 End Sub))
-    End Sub
-
-    Private Shared Function Names(ByVal dg As DataGridView, ByVal column As String) As String()
-        Return dg.Rows.Cast(Of DataGridViewRow).Select(Function(x) CStr(x.Cells(column).Value)).ToArray
-    End Function
 
     <Fact>
     Public Sub Anlage_edit_from_name_link_updates_with_history_rows()
@@ -353,13 +358,13 @@ Public Class AnlageFirmaTests
         DbFixture.Exec("insert into t_schlm_anlage (id, name, nr, lieg_id, obj_id) values (5, 'Anlage Süd', 'S1', '200002', '0007')")
         DRARALIOSecurityProvider.DefaultPolicy = New DRARALIOSecurityPolicy(300, True, True)
         DRARALIOSecurityProvider.Policies("Schluessel|200002") = New DRARALIOSecurityPolicy(300, True, False)
-        Dim liegenschaften As String() = Nothing, locked As New List(Of Boolean)
+        Dim liegenschaften As String = Nothing, locked As New List(Of Boolean)
         Using ui As New Ui(), host = Ui.OpenMain()
             Dim dg = Ui.Find(Of DataGridView)(host.Main, "dgAnlagen")
             Assert.Equal(2, dg.Rows.Count)
-            ui.Add(Edit(Of SMAnalgeEdit)(Sub(uc) liegenschaften = CType(Ui.Find(Of ComboBox)(uc, "cbLiegenschaft").DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(x) CStr(x("liegid"))).ToArray, "cmdExit"))
+            ui.Add(Edit(Of SMAnalgeEdit)(Sub(uc) liegenschaften = Items(Ui.Find(Of ComboBox)(uc, "cbLiegenschaft"), "liegid"), "cmdExit"))
             Menu(dg, "HinzufuegenToolStripMenuItem")
-            Assert.Equal({"xxx", "100001"}, liegenschaften)
+            Assert.Equal("xxx,100001", liegenschaften)
         End Using
         DRARALIOSecurityProvider.DefaultPolicy = New DRARALIOSecurityPolicy(500, True, True)
         Using ui As New Ui(), host = Ui.OpenMain()
