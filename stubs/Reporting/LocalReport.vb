@@ -105,9 +105,10 @@ Namespace Microsoft.Reporting.WinForms
             Return sb.ToString()
         End Function
 
+        ''' <summary>The column's value; names match without regard to case, as the data reader of a local report does.</summary>
         Private Shared Function FieldValue(row As Object, column As String) As String
             Try
-                Return Convert.ToString(ComponentModel.TypeDescriptor.GetProperties(row)(column).GetValue(row))
+                Return Convert.ToString(ComponentModel.TypeDescriptor.GetProperties(row).Find(column, True).GetValue(row))
             Catch
                 Return "#Error"
             End Try

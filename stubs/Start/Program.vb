@@ -30,7 +30,7 @@ Public Class Host
         Return "Host=127.0.0.1;Port=" & Setting("Db_Port", "54329") & ";Database=" & Setting("Db_Name", "garlaren") & ";Username=postgres"
     End Function
 
-    ''' <summary>Culture, user, project with data source; the plug-in manager is the host's single instance.</summary>
+    ''' <summary>Culture, user, project with data source, the reports path's Logos folder; the plug-in manager is the host's single instance.</summary>
     Public Shared Sub Init(ByVal connectionString As String)
         Thread.CurrentThread.CurrentCulture = New CultureInfo("de-DE")
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("de-DE")
@@ -38,5 +38,6 @@ Public Class Host
         DRARALIOSecurityProvider.DefaultPolicy = New Secure.Interface.DRARALIOSecurityPolicy(CInt(Setting("User_Level", "100")), CBool(Setting("User_Read", "True")), CBool(Setting("User_Write", "True")))
         XMLProject.ActiveProject = New XMLProject
         XMLProject.ActiveProject.AddDataSource(New TORTERIODataSource(DataSourceName, connectionString))
+        IO.Directory.CreateDirectory(IO.Path.Combine(TORTERIO.PlugInLib.PlugInManager.ReportsPath, "Logos"))
     End Sub
 End Class
