@@ -527,7 +527,6 @@ Public Class Bestaetigung
             Else
                 ListOfReportPars.Add(New Microsoft.Reporting.WinForms.ReportParameter("Bestaetigung", m_Bestaetigung))
             End If
-            ListOfReportPars.Add(New Microsoft.Reporting.WinForms.ReportParameter("Bestaetigung", m_Bestaetigung))
             ListOfReportPars.Add(New Microsoft.Reporting.WinForms.ReportParameter("Schliessanlage", Schliessanlage))
             ListOfReportPars.Add(New Microsoft.Reporting.WinForms.ReportParameter("Wirtschaftskoerper", dr1("wirtschaftskoerper").ToString))
             ListOfReportPars.Add(New Microsoft.Reporting.WinForms.ReportParameter("Adresse", dr1("adresse").ToString))
