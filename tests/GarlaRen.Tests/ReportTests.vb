@@ -201,6 +201,86 @@ Public Class ReportTests
         Assert.Equal(1, CInt(DbFixture.Value("select count(*) from t_doc_ext where rkv_id = '0001001'")))
     End Sub
 
+    <Fact>
+    Public Sub Issue_confirmation_after_issuing_the_key_to_a_person()
+        Dim texts As New List(Of String)
+        Using host = Ui.OpenMain(), u As New Ui(Later(Sub(f)
+                                     Ui.Find(Of Button)(f, "cmdObjManInt").PerformClick()
+                                     Ui.Find(Of CheckBox)(f, "ckUebernahme").Checked = True
+                                     Ui.Find(Of CheckBox)(f, "ckShowZuweisungBericht").Checked = True
+                                     Ui.Find(Of Button)(f, "cmdSave").PerformClick()
+                                 End Sub),
+                           Ui.Dlg(Of TORTERIO.BLL.Persons.PersonSelector)(Sub(f)
+                                                                              f.Persons.Select("pnr = '0001002'")(0)("auswahl") = True
+                                                                              f.cmdOK.PerformClick()
+                                                                          End Sub), Report(texts))
+            ClickCell(Ui.Find(Of DataGridView)(host.Main, "dgSchluessel"), "colKeyPerZuweisen")
+        End Using
+        Dim t = texts.Single
+        Assert.Contains("Bestaetigung = Ausgabebestätigung", t)
+        Assert.Contains("AusgegebenAn = Ausgegeben an Schmidt, Eva", t)
+        Assert.Contains("AusgegebenVon = Die Ausgabe erfolgte von admin", t)
+        Assert.Contains("Nummer=S1 (Anzahl:1); NummerOhneAnzahl=S1; name=Haupt ; ArtMehrfach=Wende / ; pnr=0001002; ident=Schmidt, Eva", t)
+        Assert.Contains("ShowSchluesselZylinderZuw = True", t)
+        Assert.Equal(1, CInt(DbFixture.Value("select count(*) from t_schlm_zuweisung_personal where personal_id = '0001002'")))
+    End Sub
+
+    <Fact>
+    Public Sub Person_return_confirmation_from_the_toolbar()
+        Dim texts As New List(Of String)
+        Using ui As New Ui(Ui.Dlg(Of TORTERIO.BLL.FAuswahl)(Sub(f)
+                                                              f.Grid.CurrentCell = f.Grid.Rows(0).Cells(0)
+                                                              f.cmdOK.PerformClick()
+                                                          End Sub),
+                           Later(Sub(f)
+                                     Ui.Find(Of TreeView)(f, "TVPersKeyRueck").Nodes(0).Checked = True
+                                     Ui.Find(Of CheckBox)(f, "ckBestaetigung").Checked = True
+                                     Ui.Find(Of RadioButton)(f, "radKeyDefekt").Checked = True
+                                     Ui.Find(Of Button)(f, "cmdSave").PerformClick()
+                                 End Sub), Report(texts)), host = Ui.OpenMain()
+            Ui.Find(Of Button)(host.Main, "cmdRueckgabe").PerformClick()
+            Assert.Equal({"Zuweisung wurde gelöscht"}, ui.Messages)
+        End Using
+        Dim t = texts.Single
+        Assert.Contains("Bestaetigung = Rückgabebestätigung(Defekt)", t)
+        Assert.Contains("AusgegebenAn = Rückgabe von Müller, Hans", t)
+        Assert.Contains("Nummer=S1 (Anzahl:1); NummerOhneAnzahl=S1", t)
+        Assert.Equal(0, CInt(DbFixture.Value("select count(*) from t_schlm_zuweisung_personal")))
+    End Sub
+
+    ' ---- RP-06 BestaetigungPersonenAusgabe ----
+
+    <Fact>
+    Public Sub Printed_confirmations_per_person_from_the_staff_tab()
+        Dim texts As New List(Of String)
+        Using host = Ui.OpenMain(), u As New Ui(Later(Sub(f)
+                                     Dim dg = Ui.Find(Of DataGridView)(f, "dgPersonal")
+                                     dg.Rows(0).Cells("colCkKey").Value = True
+                                     Ui.Find(Of Button)(f, "cmdAusgabe").PerformClick()
+                                     Ui.Find(Of Button)(f, "cmdVerlust").PerformClick()
+                                     Ui.Find(Of Button)(f, "cmdExit").PerformClick()
+                                 End Sub), Report(texts))
+            PropertyService.Set("RKVView.Costumer", "OBSARIA")
+            u.Add(Report(texts))
+            Dim dg = Ui.Find(Of DataGridView)(host.Main, "dgPersonal")
+            Dim page = CType(dg.Parent, Control)
+            While Not TypeOf page Is TabPage
+                page = page.Parent
+            End While
+            CType(page.Parent, TabControl).SelectedTab = CType(page, TabPage)
+            Ui.Pump()
+            dg.Rows(0).Cells("colCkPnrID").Value = True
+            Ui.Find(Of Button)(host.Main, "cmdBestDrucken").PerformClick()
+            Assert.Empty(u.Messages)
+        End Using
+        Assert.Contains("Bericht: GarlaRen.ReportAusgabe_OBSARIA.rdlc", texts(0))
+        Assert.Contains("Bestaetigung = Ausgabebestätigung", texts(0))
+        Assert.Contains("AusgegebenVon = admin", texts(0))
+        Assert.Contains("Nummer=S1 (Anzahl:1); NummerOhneAnzahl=S1; name=Haupt ; ArtMehrfach=Wende / ; pnr=0001001; ident=Müller, Hans; dstnrk=Techniker; Organisation=Haustechnik", texts(0))
+        Assert.Contains("Bestaetigung = Verlustbestätigung", texts(1))
+        Assert.Contains("NameAusgabe = Müller, Hans", texts(1))
+    End Sub
+
     ' ---- RP-07, SM-42 ----
 
     <Fact>
