@@ -326,6 +326,19 @@ Public Class ReportTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Overview_without_a_system_shows_no_report()
+        DbFixture.Exec("update t_schlm_anlage set inaktiv = true")
+        Using ui As New Ui(), host = Ui.OpenMain()
+            Item(host.Main, "cmnuReportUebersicht").PerformClick()
+            Dim f = Application.OpenForms.OfType(Of ReportUebersicht).Single
+            Ui.Find(Of Button)(f, "cmdShow").PerformClick()
+            Ui.Pump()
+            Assert.Equal({"Fehler beim Laden des Berichts!Ungültige Schließanlagen-Id."}, ui.Messages)
+            Assert.Equal("", Text(Ui.Find(Of ReportViewer)(f, "repView")))
+        End Using
+    End Sub
+
     ' ---- SM-06, SM-14, SM-46, SM-59/60: the host's report window ----
 
     <Fact>
