@@ -30,7 +30,7 @@ Public Class Host
         Return "Host=127.0.0.1;Port=" & Setting("Db_Port", "54329") & ";Database=" & Setting("Db_Name", "garlaren") & ";Username=postgres"
     End Function
 
-    ''' <summary>Culture, user, project with data source; the plug-in manager is the host's single instance.</summary>
+    ''' <summary>Culture, user, project with data source, the reports path's Logos folder; the plug-in manager is the host's single instance.</summary>
     Public Shared Sub Init(ByVal connectionString As String)
         Thread.CurrentThread.CurrentCulture = New CultureInfo("de-DE")
         Thread.CurrentThread.CurrentUICulture = New CultureInfo("de-DE")
@@ -40,5 +40,6 @@ Public Class Host
         ' The host's app data folder holds templates\Schliessplan_Template.xltx, which lies beside the program.
         TORTERIO.PlugInLib.PlugInManager.AppDataPath = AppDomain.CurrentDomain.BaseDirectory
         XMLProject.ActiveProject.AddDataSource(New TORTERIODataSource(DataSourceName, connectionString))
+        IO.Directory.CreateDirectory(IO.Path.Combine(TORTERIO.PlugInLib.PlugInManager.ReportsPath, "Logos"))
     End Sub
 End Class
