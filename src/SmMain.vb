@@ -59,10 +59,10 @@ Partial Public Class SmMain
     Public Const DocKey As Integer = 20
     Private m_ReportUe As ReportUebersicht
     ''' <summary>
-    ''' In Visual Basic every name in one declaration list takes the trailing As type, so both
-    ''' fields are String, and both read Nothing rather than an empty string until assigned.
+    ''' Both read Nothing until assigned. m_alteSAId keeps the combo's value with its own type, so
+    ''' setting it back selects the same system.
     ''' </summary>
-    Private m_alleTuerIds, m_alteSAId As String
+    Private m_alleTuerIds As String, m_alteSAId As Object
     Private m_AktuelleSpalte As Integer
     ''' <summary>
     ''' A nullable DateTime starts as Nothing; because the field is ReadOnly, any other value must

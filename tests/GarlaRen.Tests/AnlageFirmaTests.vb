@@ -121,6 +121,7 @@ Public Class AnlageFirmaTests
             Dim hist = DbFixture.Ds.RunQuery("select aenderungstyp, oldvalue, newvalue from t_schlm_historie where anlagen_id = 4 order by aenderungstyp").Rows.Cast(Of DataRow).Select(Function(x) x(0) & ":" & x(1) & ">" & x(2))
             Assert.Equal({"Änderung des Herstellers:1>3", "Änderung des Schließanlagennamen:Anlage Nord>Anlage Nordost"}, hist)
             Assert.Equal({"Anlage Nordost"}, Names(dg, "colSAName"))
+            Assert.Equal(4, Ui.Find(Of ComboBox)(host.Main, "cbSchliessanlage").SelectedValue)
         End Using
     End Sub
 
