@@ -62,7 +62,7 @@ Public Class SMSchluesselEdit
                 tbSchluesselbeschreibung.Text = m_dr("schluesselbeschreibung").ToString
                 If Not IsDBNull(m_dr("hersteller_id")) Then
 
-                    cbHersteller.SelectedValue = m_dr("hersteller_id").ToString
+                    cbHersteller.SelectedValue = m_dr("hersteller_id")
                 End If
                 tbKeyAnzahl.Text = m_dr("schl_anzahl").ToString
 
@@ -222,8 +222,7 @@ Public Class SMSchluesselEdit
     Private Function SaveBestehendeSchluessel() As Boolean
         Try
             Dim dtKeyNr As DataTable = Me.m_datasource.RunQuery("select schluessel_nr,id  from t_schlm_schluessel where schluessel_nr='" + Me.tbKeyNr.Text + "' and anlagen_id =" & Me.cbAnlage.SelectedValue)
-            Dim drKeyNr As DataRow = dtKeyNr.Rows(0)
-            If dtKeyNr.Rows.Count > 0 And drKeyNr("id").ToString <> Me.m_AktuelleKId Then
+            If dtKeyNr.Rows.Count > 0 AndAlso dtKeyNr.Rows(0)("id").ToString <> Me.m_AktuelleKId Then
                 MsgBox("Schlüsselnummer ist in dieser Schließanlage bereits vorhanden", MsgBoxStyle.Exclamation)
                 Return False
 
