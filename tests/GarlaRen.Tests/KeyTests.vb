@@ -209,10 +209,11 @@ Public Class KeyTests
     End Sub
 
     <Fact>
-    Public Sub Assignments_show_doors_persons_and_cylinders()
-        DbFixture.Exec("insert into t_items_area (rkv_id, gewerk_id, name, attributes) values ('10000100010001T001', 47, 'Tür 1', 'TUERNUMMER:T-1\nZU_RAUM_INNEN:10000100010001R001\n'), ('10000100010001R001', 49, 'Raum 1', 'RAUMBUCHNUMMER:R.01\nNUTZUNG:Büro\n')")
+    Public Sub Assignments_show_doors_persons_and_cylinders_and_go_to_the_door()
+        DbFixture.Exec("insert into t_items_area (rkv_id, gewerk_id, name, attributes, dwg_pfad) values ('10000100010001T001', 47, 'Tür 1', 'TUERNUMMER:T-1\nZU_RAUM_INNEN:10000100010001R001\n', 'Plan1'), ('10000100010001R001', 49, 'Raum 1', 'RAUMBUCHNUMMER:R.01\nNUTZUNG:Büro\n', 'Plan1')")
         DbFixture.Exec("insert into t_schlm_zuweisung_tuer_sonst (anlagen_id, zylinder_nr, tuer_id) values (1, 'Z1', '10000100010001T001')")
         Open()
+        m_host.OpenDrawing("Plan1")
         ClickKey("S1", "colKeyEdit")
         Dim f = Application.OpenForms.OfType(Of SMKeyAnzeige).Single
         Dim doors = Ui.Find(Of DataGridView)(f, "dgKeyTuer")
@@ -220,6 +221,10 @@ Public Class KeyTests
         Dim pers = Ui.Find(Of DataGridView)(f, "dgPersKey").Rows(0)
         Assert.Equal("Müller, Hans|1", CStr(pers.Cells("colIdent").Value) & "|" & CStr(pers.Cells("colSchAnzahl").Value))
         Assert.Equal("Z1", CStr(Ui.Find(Of DataGridView)(f, "dgZylKey").Rows(0).Cells("colZylNr").Value))
+        doors.Rows(0).Selected = True
+        GetType(ToolStripItem).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.GetType.GetProperty("GeheZuTuerFensterToolStripMenuItem", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), {EventArgs.Empty})
+        Ui.Pump()
+        Assert.Equal("10000100010001T001", CType(m_host.lbPlan.SelectedItem, TORTERIO.TORTERIO2DEngine.TORTERIOGraphObjects.TORTERIOGBase).RKVId)
         f.Close()
         Assert.Empty(m_ui.Messages)
     End Sub
