@@ -32,9 +32,9 @@ Namespace TORTERIO.BLL
             Return v.ToString
         End Function
 
-        ''' <summary>Date as the host's 14-digit text yyyyMMddHHmmss.</summary>
+        ''' <summary>Date as the text the plug-in keeps in its date columns (dd-MM-yyyy, read back with "-" as ".").</summary>
         Public Shared Function DateToString(ByVal d As DateTime) As String
-            Return d.ToString("yyyyMMddHHmmss")
+            Return d.ToString("dd-MM-yyyy")
         End Function
 
         Public Shared Function FromX14Date(ByVal s As String) As DateTime

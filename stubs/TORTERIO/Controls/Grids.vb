@@ -27,6 +27,10 @@ Namespace TORTERIO
     Public Class CalendarCell
         Inherits DataGridViewTextBoxCell
 
+        Public Sub New()
+            Style.Format = "d"      ' a date shows as the short date
+        End Sub
+
         Public Overrides Sub InitializeEditingControl(rowIndex As Integer, initialFormattedValue As Object, dataGridViewCellStyle As DataGridViewCellStyle)
             ' Mono's text-box cell would put its own text box in place of the date picker.
             If Type.GetType("Mono.Runtime") Is Nothing Then MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
