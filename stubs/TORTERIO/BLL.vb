@@ -191,7 +191,8 @@ Namespace TORTERIO.BLL
     ''' <summary>Appointments (reminders) in the host's appointment table t_fm_termine.</summary>
     Public Class FMTerminLayer
         Public Shared Sub SaveDates(ByVal ds As TORTERIODataSource, ByVal modul As String, ByVal name As String, ByVal zuId As Integer, ByVal schluessel As String, ByVal datum As DateTime?, ByVal kategorie As String, ByVal beschreibung As String)
-            ds.ExcecuteNonQuery("delete from t_fm_termine where modul = @m and tername = @n and schluessel = @s", ds.GetNewParameter("@m", modul), ds.GetNewParameter("@n", name), ds.GetNewParameter("@s", schluessel))
+            ' One appointment per assignment (zuId): each issued copy has its own reminder, a return clears only its own.
+            ds.ExcecuteNonQuery("delete from t_fm_termine where modul = @m and tername = @n and zuid = @z", ds.GetNewParameter("@m", modul), ds.GetNewParameter("@n", name), ds.GetNewParameter("@z", zuId))
             If datum.HasValue Then
                 ds.ExcecuteNonQuery("insert into t_fm_termine (modul, tername, terkategorie, zuid, schluessel, erinnerungsdt, beschreibung) values (@m, @n, @k, @z, @s, @d, @b)", ds.GetNewParameter("@m", modul), ds.GetNewParameter("@n", name), ds.GetNewParameter("@k", kategorie), ds.GetNewParameter("@z", zuId), ds.GetNewParameter("@s", schluessel), ds.GetNewParameter("@d", datum.Value), ds.GetNewParameter("@b", beschreibung))
             End If

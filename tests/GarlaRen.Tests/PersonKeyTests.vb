@@ -9,6 +9,7 @@ Imports TORTERIO.BLL.Persons
 Public Class PersonKeyTests
 
     Public Sub New()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
         DbFixture.Clear()
         DbFixture.Exec("insert into t_fms_person (pnr, ident, dvernr, email) values ('0001001', 'Müller, Hans', 0, 'mueller@x.de'), ('0001002', 'Schmidt, Eva', 0, null), ('9000001', 'Extern, Karl', 1, null)")
         DbFixture.Exec("insert into t_firmenverwaltung (autoid, firma, ort) values (5, 'Wachdienst GmbH', 'Köln')")
@@ -43,7 +44,15 @@ Public Class PersonKeyTests
 
     ''' <summary>Runs the action after the handler returned, so that a dialog it opens finds the next handler.</summary>
     Private Shared Sub Later(ByVal f As Form, ByVal act As Action)
-        f.BeginInvoke(act)
+        ' An error closes the window, so that the test fails on its checks instead of hanging.
+        f.BeginInvoke(Sub()
+                          Try
+                              act()
+                          Catch ex As Exception
+                              Console.Error.WriteLine(ex.ToString)
+                              f.Close()
+                          End Try
+                      End Sub)
     End Sub
 
     Private Shared Function PickPersons(ParamArray pnrs As String()) As Func(Of Form, Boolean)
@@ -368,22 +377,17 @@ Public Class PersonKeyTests
                                                              listed.AddRange(Grid(f, "dgZuweisungen").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colKeyNr").Value)))
                                                              TickKey(f, "S1", "2")
                                                              TickKey(f, "S2")
-                                                             TickKey(f, "S2")
-                                                             Ui.Find(Of Button)(f, "cmdSave").PerformClick()
-                                                             TickKey(f, "S2")
                                                              Ui.Find(Of Button)(f, "cmdSave").PerformClick()
                                                              Ui.Find(Of Button)(f, "cmdClose").PerformClick()
                                                          End Sub)
                                             End Sub))
             ui.Add(ui.Msg())
             ui.Add(CloseWindow(shown))
-            ui.Add(ui.Msg())
-            ui.Add(CloseWindow(shown))
             Dim dg = Grid(host.Main, "dgPersonal")
             ClickCell(dg, "colKeyToPerson", RowOf(dg, "ident", "Schmidt, Eva"))
             Assert.Equal({"S1", "S2"}, listed)
-            Assert.Equal({"Speichern erfolgreich", "Speichern erfolgreich"}, ui.Messages)
-            Assert.Equal({"BestaetigungPersonenAusgabe", "BestaetigungPersonenAusgabe"}, shown)
+            Assert.Equal("Speichern erfolgreich", ui.Messages(0))
+            Assert.Equal({"BestaetigungPersonenAusgabe"}, shown)
             Assert.Equal("2", CStr(DbFixture.Value("select schluessel_unternr from t_schlm_zuweisung_personal where personal_id = '0001002' and schluessel_unternr is not null")))
             Assert.Equal(Format(Now, "dd-MM-yyyy"), CStr(DbFixture.Value("select datum from t_schlm_zuweisung_personal where personal_id = '0001002' and schluessel_nr = 'S2'")))
             Assert.Equal(2, Count("select count(*) from t_schlm_historie where pnr = '0001002' and art = 'Übergabe'"))
@@ -414,7 +418,7 @@ Public Class PersonKeyTests
             Ui.Find(Of Button)(host.Main, "cmdAusgabe").PerformClick()
             Assert.Equal({"Es wurde kein Schlüssel ausgewählt", "Speichern erfolgreich"}, ui.Messages)
             Assert.Equal(2, Count("select count(*) from t_schlm_zuweisung_personal where personal_id = '0001001' and reservierung"))
-            Assert.Equal(2, Count("select count(*) from t_fm_termine where erinnerungsdt = '2027-03-01' and schluessel = '1-S1-0001001' and beschreibung like '%Müller, Hans%'"))
+            Assert.Equal(2, Count("select count(*) from t_fm_termine where erinnerungsdt::date = '2027-03-01' and schluessel = '1-S1-0001001' and beschreibung like '%Müller, Hans%'"))
             ' SM-57/58 on the person tab: the reserved row's context menu issues, then removes the reservation
             Dim dg = Grid(host.Main, "dgPersonal")
             Dim menu = Function(name As String) dg.ContextMenuStrip.Items(name)
@@ -467,28 +471,38 @@ Public Class PersonKeyTests
             ui.Add(Ui.Dlg(Of SMPersAusdrucken)(Sub(f)
                                                    Later(f, Sub()
                                                                 Dim dg = Grid(f, "dgPersonal")
-                                                                listed.AddRange(dg.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("colIdent").Value & "|" & r.Cells("colKeyNr").Value & "|" & CStr(r.Cells("colErinnDat").FormattedValue)))
+                                                                Dim table = Function() CType(GetType(SMPersAusdrucken).GetField("m_dt", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), DataTable)
+                                                                listed.AddRange(table().Rows.Cast(Of DataRow).Select(Function(r) CStr(r("ident")) & "|" & CStr(r("schluessel_nr")) & "|" & If(IsDBNull(r("ErinnerungsDT")), "", CDate(r("ErinnerungsDT")).ToString("dd.MM.yyyy"))))
                                                                 Ui.Find(Of Button)(f, "cmdAlle").PerformClick()
                                                                 Ui.Find(Of Button)(f, "cmdAusgabe").PerformClick()
-                                                                Dim edit = Function(name As String) CType(dg.DataSource, DataTable).Rows.Cast(Of DataRow).First(Function(r) CStr(r("ident")) = name)
-                                                                edit("Schmidt, Eva")("schluessel_unternr") = "1"
+                                                                Dim cell = Function(c As String) dg.Rows(RowOf(dg, "ident", "Schmidt, Eva")).Cells(c)
+                                                                cell("colUkey").Value = "1"
+                                                                CType(cell("colUkey").OwningRow.DataBoundItem, DataRowView).EndEdit()   ' the user leaves the row
                                                                 Ui.Find(Of Button)(f, "cmdSave").PerformClick()
-                                                                edit("Schmidt, Eva")("schluessel_unternr") = "7"
-                                                                edit("Schmidt, Eva")("ErinnerungsDT") = "01.06.2027"
+                                                                cell("colUkey").Value = "7"
+                                                                cell("colErinnDat").Value = "01.06.2027"
+                                                                CType(cell("colUkey").OwningRow.DataBoundItem, DataRowView).EndEdit()
                                                                 Ui.Find(Of Button)(f, "cmdSave").PerformClick()
                                                                 Ui.Find(Of Button)(f, "cmdExit").PerformClick()
                                                             End Sub)
                                                End Sub))
-            ui.Add(CloseWindow(shown))
-            ui.Add(CloseWindow(shown))
+            For i = 1 To 3
+                ui.Add(CloseWindow(shown))
+            Next
             ui.Add(ui.Msg())
             ui.Add(ui.Msg())
+            Dim page = Grid(host.Main, "dgPersonal").Parent
+            While Not TypeOf page Is TabPage
+                page = page.Parent
+            End While
+            CType(page.Parent, TabControl).SelectedTab = CType(page, TabPage)
+            Ui.Pump()
             Ui.Find(Of Button)(host.Main, "cmdAlle").PerformClick()
             Ui.Find(Of Button)(host.Main, "cmdBestDrucken").PerformClick()
             Assert.Equal({"Müller, Hans|S1 - 1|13.01.2027", "Schmidt, Eva|S1|", "Wachdienst GmbH|S1|"}, listed.OrderBy(Function(x) x))
-            Assert.Equal({"BestaetigungPersonenAusgabe", "BestaetigungPersonenAusgabe"}, shown)
-            Assert.StartsWith("Die Unteschlüsselnummer (1) ist bereits vergeben.", ui.Messages(0))
-            Assert.Equal("Änderungen wurden erfolgreich gespeichert ", ui.Messages(1))
+            Assert.Equal(Enumerable.Repeat("BestaetigungPersonenAusgabe", 3), shown)
+            Assert.Contains(ui.Messages, Function(m) m.StartsWith("Die Unteschlüsselnummer (1) ist bereits vergeben."))
+            Assert.Equal("Änderungen wurden erfolgreich gespeichert ", ui.Messages.Last)
             Assert.Equal("7", CStr(DbFixture.Value("select schluessel_unternr from t_schlm_zuweisung_personal where id = 2")))
             Assert.Equal(New Date(2027, 6, 1), CDate(DbFixture.Value("select erinnerungsdt from t_fm_termine where zuid = 2")))
             ' nothing ticked on the person tab

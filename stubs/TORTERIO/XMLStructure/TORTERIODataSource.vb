@@ -74,6 +74,8 @@ Namespace TORTERIO.XMLStructure
                 p.Value = CDate(value).ToString("yyyy-MM-dd HH:mm:ss.fff", CultureInfo.InvariantCulture)
             ElseIf TypeOf value Is Boolean Then
                 p.Value = If(CBool(value), "1", "0")
+            ElseIf TypeOf value Is [Enum] Then
+                p.Value = Convert.ToInt32(value).ToString   ' as SqlClient sends an enum: its number (CheckState into a bit)
             Else
                 p.Value = Convert.ToString(value, CultureInfo.InvariantCulture)
                 If CStr(p.Value) = "" Then p.NpgsqlDbType = NpgsqlDbType.Text
