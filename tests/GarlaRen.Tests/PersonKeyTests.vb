@@ -46,37 +46,37 @@ Public Class PersonKeyTests
     Private Shared Sub Later(ByVal f As Form, ByVal act As Action)
         ' An error closes the window, so that the test fails on its checks instead of hanging.
         f.BeginInvoke(Sub()
-                          Try
-                              act()
-                          Catch ex As Exception
-                              Console.Error.WriteLine(ex.ToString)
-                              f.Close()
-                          End Try
-                      End Sub)
+                    Try
+                    act()
+                    Catch ex As Exception
+                    Console.Error.WriteLine(ex.ToString)
+                    f.Close()
+                    End Try
+                    End Sub)
     End Sub
 
     Private Shared Function PickPersons(ParamArray pnrs As String()) As Func(Of Form, Boolean)
         Return Ui.Dlg(Of PersonSelector)(Sub(p)
-                                             For Each r As DataRow In p.Persons.Rows
-                                                 r("auswahl") = pnrs.Contains(CStr(r("pnr")))
-                                             Next
-                                             p.cmdOK.PerformClick()
-                                         End Sub)
+                            For Each r As DataRow In p.Persons.Rows
+                            r("auswahl") = pnrs.Contains(CStr(r("pnr")))
+                            Next
+                            p.cmdOK.PerformClick()
+                        End Sub)
     End Function
 
     Private Shared Function PickRow(ByVal key As String) As Func(Of Form, Boolean)
         Return Ui.Dlg(Of FAuswahl)(Sub(a)
-                                       a.Grid.CurrentCell = a.Grid.Rows(RowOf(a.Grid, "pnr", key)).Cells(0)
-                                       a.cmdOK.PerformClick()
-                                   End Sub)
+                        a.Grid.CurrentCell = a.Grid.Rows(RowOf(a.Grid, "pnr", key)).Cells(0)
+                        a.cmdOK.PerformClick()
+                        End Sub)
     End Function
 
     ''' <summary>Closes the next plain window (a confirmation) and notes the user control it holds.</summary>
     Private Shared Function CloseWindow(ByVal shown As List(Of String)) As Func(Of Form, Boolean)
         Return Ui.Dlg(Of Form)(Sub(f)
-                                   shown.Add(If(f.Controls.Count > 0, f.Controls(0).GetType.Name, f.GetType.Name))
-                                   f.Close()
-                               End Sub)
+                        shown.Add(If(f.Controls.Count > 0, f.Controls(0).GetType.Name, f.GetType.Name))
+                        f.Close()
+                    End Sub)
     End Function
 
     Private Shared Function Count(ByVal sql As String, ParamArray values As Object()) As Integer
@@ -98,22 +98,22 @@ Public Class PersonKeyTests
         Using host = OpenMain(), ui As New Ui()
             Dim shown As New List(Of String)
             ui.Add(Ui.Dlg(Of Form)(Sub(f)
-                                       Later(f, Sub()
-                                                    Ui.Find(Of Button)(f, "cmdObjManInt").PerformClick()
-                                                    Ui.Find(Of TextBox)(f, "tbAnmerkung").Text = "neu"
-                                                    Ui.Find(Of CheckBox)(f, "chkUnterschluessel").Checked = True
-                                                    Dim dtp = Ui.Find(Of DateTimePicker)(f, "dtpErinnerung")
-                                                    dtp.Checked = True
-                                                    dtp.Value = New Date(2027, 1, 13)
-                                                    Ui.Find(Of NumericUpDown)(f, "NudHour").Value = 9
-                                                    Ui.Find(Of Button)(f, "cmdSave").PerformClick()
-                                                End Sub)
-                                   End Sub))
+                        Later(f, Sub()
+                            Ui.Find(Of Button)(f, "cmdObjManInt").PerformClick()
+                            Ui.Find(Of TextBox)(f, "tbAnmerkung").Text = "neu"
+                            Ui.Find(Of CheckBox)(f, "chkUnterschluessel").Checked = True
+                            Dim dtp = Ui.Find(Of DateTimePicker)(f, "dtpErinnerung")
+                            dtp.Checked = True
+                            dtp.Value = New Date(2027, 1, 13)
+                            Ui.Find(Of NumericUpDown)(f, "NudHour").Value = 9
+                            Ui.Find(Of Button)(f, "cmdSave").PerformClick()
+                            End Sub)
+                        End Sub))
             ui.Add(PickPersons("0001001"))
             ui.Add(Ui.Dlg(Of FUnterschluessel)(Sub(u)
-                                                   USub(u).Rows(0).Cells("colUnterschluessel").Value = "2"
-                                                   UButton(u, "OK").PerformClick()
-                                               End Sub))
+                            USub(u).Rows(0).Cells("colUnterschluessel").Value = "2"
+                            UButton(u, "OK").PerformClick()
+                            End Sub))
             ui.Add(ui.Msg())
             ui.Add(CloseWindow(shown))
             Dim dg = Grid(host.Main, "dgSchluessel")
@@ -134,17 +134,17 @@ Public Class PersonKeyTests
             Dim dg = Grid(host.Main, "dgSchluessel")
             ' no person; two persons with two copies; sub-keys cancelled (the window still closes and prints)
             ui.Add(Ui.Dlg(Of Form)(Sub(f)
-                                       Later(f, Sub()
-                                                    Dim save = Ui.Find(Of Button)(f, "cmdSave")
-                                                    save.PerformClick()
-                                                    Ui.Find(Of Button)(f, "cmdObjManInt").PerformClick()
-                                                    Ui.Find(Of NumericUpDown)(f, "tbAnzahl").Value = 2
-                                                    save.PerformClick()
-                                                    Ui.Find(Of NumericUpDown)(f, "tbAnzahl").Value = 1
-                                                    Ui.Find(Of CheckBox)(f, "chkUnterschluessel").Checked = True
-                                                    save.PerformClick()
-                                                End Sub)
-                                   End Sub))
+                        Later(f, Sub()
+                            Dim save = Ui.Find(Of Button)(f, "cmdSave")
+                            save.PerformClick()
+                            Ui.Find(Of Button)(f, "cmdObjManInt").PerformClick()
+                            Ui.Find(Of NumericUpDown)(f, "tbAnzahl").Value = 2
+                            save.PerformClick()
+                            Ui.Find(Of NumericUpDown)(f, "tbAnzahl").Value = 1
+                            Ui.Find(Of CheckBox)(f, "chkUnterschluessel").Checked = True
+                            save.PerformClick()
+                            End Sub)
+                        End Sub))
             ui.Add(ui.Msg())
             ui.Add(PickPersons("0001001", "9000001"))
             ui.Add(ui.Msg())
@@ -171,23 +171,23 @@ Public Class PersonKeyTests
             Assert.Equal({"Es wurden bereits alle Schlüssel vergeben"}, ui.Messages)
             ' two copies for one person: the same sub-key twice is refused, then distinct ones are taken
             ui.Add(Ui.Dlg(Of Form)(Sub(f)
-                                       Later(f, Sub()
-                                                    Ui.Find(Of Button)(f, "cmdObjManInt").PerformClick()
-                                                    Ui.Find(Of NumericUpDown)(f, "tbAnzahl").Value = 2
-                                                    Ui.Find(Of CheckBox)(f, "chkUnterschluessel").Checked = True
-                                                    Ui.Find(Of Button)(f, "cmdSave").PerformClick()
-                                                End Sub)
-                                   End Sub))
+                        Later(f, Sub()
+                            Ui.Find(Of Button)(f, "cmdObjManInt").PerformClick()
+                            Ui.Find(Of NumericUpDown)(f, "tbAnzahl").Value = 2
+                            Ui.Find(Of CheckBox)(f, "chkUnterschluessel").Checked = True
+                            Ui.Find(Of Button)(f, "cmdSave").PerformClick()
+                            End Sub)
+                        End Sub))
             ui.Add(PickPersons("0001001"))
             ui.Add(Ui.Dlg(Of FUnterschluessel)(Sub(u)
-                                                   Later(u, Sub()
-                                                                USub(u).Rows(0).Cells("colUnterschluessel").Value = "1"
-                                                                USub(u).Rows(1).Cells("colUnterschluessel").Value = "1"
-                                                                UButton(u, "OK").PerformClick()
-                                                                USub(u).Rows(1).Cells("colUnterschluessel").Value = "2"
-                                                                UButton(u, "OK").PerformClick()
-                                                            End Sub)
-                                               End Sub))
+                            Later(u, Sub()
+                                USub(u).Rows(0).Cells("colUnterschluessel").Value = "1"
+                                USub(u).Rows(1).Cells("colUnterschluessel").Value = "1"
+                                UButton(u, "OK").PerformClick()
+                                USub(u).Rows(1).Cells("colUnterschluessel").Value = "2"
+                                UButton(u, "OK").PerformClick()
+                                End Sub)
+                            End Sub))
             ui.Add(ui.Msg())
             ui.Add(ui.Msg())
             ui.Add(CloseWindow(New List(Of String)))
@@ -204,21 +204,21 @@ Public Class PersonKeyTests
         Using host = OpenMain(), ui As New Ui()
             Dim views As New List(Of Bestaetigung)
             ui.Add(Ui.Dlg(Of Form)(Sub(f)
-                                       Later(f, Sub()
-                                                    Ui.Find(Of Button)(f, "cmdObjManInt").PerformClick()
-                                                    Ui.Find(Of CheckBox)(f, "chkReservierung").Checked = True
-                                                    Ui.Find(Of CheckBox)(f, "ckShowZuweisungBericht").Checked = True
-                                                    Ui.Find(Of Button)(f, "cmdSave").PerformClick()
-                                                End Sub)
-                                   End Sub))
+                        Later(f, Sub()
+                            Ui.Find(Of Button)(f, "cmdObjManInt").PerformClick()
+                            Ui.Find(Of CheckBox)(f, "chkReservierung").Checked = True
+                            Ui.Find(Of CheckBox)(f, "ckShowZuweisungBericht").Checked = True
+                            Ui.Find(Of Button)(f, "cmdSave").PerformClick()
+                            End Sub)
+                        End Sub))
             ui.Add(PickPersons("0001001", "0001002"))
             ui.Add(ui.Msg(DialogResult.No))
             ui.Add(ui.Msg())
             For i = 1 To 2
                 ui.Add(Ui.Dlg(Of Form)(Sub(f)
-                                           views.Add(f.Controls.OfType(Of Bestaetigung).First)
-                                           f.Close()
-                                       End Sub))
+                        views.Add(f.Controls.OfType(Of Bestaetigung).First)
+                        f.Close()
+                        End Sub))
             Next
             Dim dg = Grid(host.Main, "dgSchluessel")
             ClickCell(dg, "colKeyPerZuweisen", RowOf(dg, "schluessel_nr", "S1"))
@@ -243,13 +243,13 @@ Public Class PersonKeyTests
     ''' <summary>Ticks the tree nodes whose text starts with one of the texts, picks the kind, saves (later).</summary>
     Private Shared Sub ReturnKeys(ByVal f As Form, ByVal tree As String, ByVal kind As String, ByVal confirm As Boolean, ParamArray texts As String())
         Later(f, Sub()
-                     For Each n As TreeNode In Ui.Find(Of TreeView)(f, tree).Nodes
-                         n.Checked = texts.Any(Function(t) n.Text.StartsWith(t))
-                     Next
-                     Ui.Find(Of RadioButton)(f, kind).Checked = True
-                     Ui.Find(Of CheckBox)(f, "ckBestaetigung").Checked = confirm
-                     Ui.Find(Of TextBox)(f, "tbAnmerkung").Text = "zurück"
-                     Ui.Find(Of Button)(f, "cmdSave").PerformClick()
+                    For Each n As TreeNode In Ui.Find(Of TreeView)(f, tree).Nodes
+                    n.Checked = texts.Any(Function(t) n.Text.StartsWith(t))
+                    Next
+                    Ui.Find(Of RadioButton)(f, kind).Checked = True
+                    Ui.Find(Of CheckBox)(f, "ckBestaetigung").Checked = confirm
+                    Ui.Find(Of TextBox)(f, "tbAnmerkung").Text = "zurück"
+                    Ui.Find(Of Button)(f, "cmdSave").PerformClick()
                  End Sub)
     End Sub
 
@@ -260,9 +260,9 @@ Public Class PersonKeyTests
             Dim dg = Grid(host.Main, "dgSchluessel")
             Dim nodes As New List(Of String)
             ui.Add(Ui.Dlg(Of Form)(Sub(f)
-                                       nodes.AddRange(Ui.Find(Of TreeView)(f, "TVKeyRueckgabe").Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
-                                       ReturnKeys(f, "TVKeyRueckgabe", "radKeyVerlust", False, "Müller")
-                                   End Sub))
+                        nodes.AddRange(Ui.Find(Of TreeView)(f, "TVKeyRueckgabe").Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+                        ReturnKeys(f, "TVKeyRueckgabe", "radKeyVerlust", False, "Müller")
+                        End Sub))
             ClickCell(dg, "colKeyRueckgabe", RowOf(dg, "schluessel_nr", "S1"))
             Assert.Equal({"Müller, Hans - 1", "Schmidt, Eva", "Wachdienst GmbH"}, nodes.OrderBy(Function(x) x))
             Assert.Equal(0, Count("select count(*) from t_schlm_zuweisung_personal where id = 1"))
@@ -287,13 +287,13 @@ Public Class PersonKeyTests
         Using host = OpenMain(), ui As New Ui()
             Dim dg = Grid(host.Main, "dgPersonal")
             ui.Add(Ui.Dlg(Of Form)(Sub(f)
-                                       Later(f, Sub()
-                                                    Ui.Find(Of ComboBox)(f, "cmbSA").SelectedValue = 2
-                                                    Ui.Find(Of TreeView)(f, "TVPersKeyRueck").Nodes(0).Checked = True
-                                                    Ui.Find(Of ComboBox)(f, "cmbSA").SelectedValue = 1
-                                                    ReturnKeys(f, "TVPersKeyRueck", "radKeyNormal", False, "S1")
-                                                End Sub)
-                                   End Sub))
+                        Later(f, Sub()
+                            Ui.Find(Of ComboBox)(f, "cmbSA").SelectedValue = 2
+                            Ui.Find(Of TreeView)(f, "TVPersKeyRueck").Nodes(0).Checked = True
+                            Ui.Find(Of ComboBox)(f, "cmbSA").SelectedValue = 1
+                            ReturnKeys(f, "TVPersKeyRueck", "radKeyNormal", False, "S1")
+                            End Sub)
+                        End Sub))
             ui.Add(ui.Msg())
             ClickCell(dg, "colRueckgabe", RowOf(dg, "ident", "Müller, Hans"))
             Assert.Equal({"Zuweisung wurde gelöscht"}, ui.Messages)
@@ -336,12 +336,12 @@ Public Class PersonKeyTests
             Ui.Pump()
             Dim nodes As New List(Of String)
             ui.Add(Ui.Dlg(Of Form)(Sub(f)
-                                       Dim tv = Ui.Find(Of TreeView)(f, "TVRaum")
-                                       nodes.AddRange(tv.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
-                                       tv.SelectedNode = tv.Nodes(0)
-                                       CType(GetType(SMPerWelchenRaum).GetProperty("cmsZoomTo", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(f.Controls(0)), ToolStripMenuItem).PerformClick()
-                                       Ui.Find(Of Button)(f, "cmdExit").PerformClick()
-                                   End Sub))
+                        Dim tv = Ui.Find(Of TreeView)(f, "TVRaum")
+                        nodes.AddRange(tv.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+                        tv.SelectedNode = tv.Nodes(0)
+                        CType(GetType(SMPerWelchenRaum).GetProperty("cmsZoomTo", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(f.Controls(0)), ToolStripMenuItem).PerformClick()
+                        Ui.Find(Of Button)(f, "cmdExit").PerformClick()
+                        End Sub))
             Dim dg = Grid(host.Main, "dgPersonal")
             ClickCell(dg, "colPerWelchenRaum", RowOf(dg, "ident", "Müller, Hans"))
             Assert.Single(nodes)
@@ -373,14 +373,14 @@ Public Class PersonKeyTests
             Dim shown As New List(Of String)
             Dim listed As New List(Of String)
             ui.Add(Ui.Dlg(Of FKeysToPerson)(Sub(f)
-                                                Later(f, Sub()
-                                                             listed.AddRange(Grid(f, "dgZuweisungen").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colKeyNr").Value)))
-                                                             TickKey(f, "S1", "2")
-                                                             TickKey(f, "S2")
-                                                             Ui.Find(Of Button)(f, "cmdSave").PerformClick()
-                                                             Ui.Find(Of Button)(f, "cmdClose").PerformClick()
-                                                         End Sub)
-                                            End Sub))
+                            Later(f, Sub()
+                                listed.AddRange(Grid(f, "dgZuweisungen").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colKeyNr").Value)))
+                                TickKey(f, "S1", "2")
+                                TickKey(f, "S2")
+                                Ui.Find(Of Button)(f, "cmdSave").PerformClick()
+                                Ui.Find(Of Button)(f, "cmdClose").PerformClick()
+                                End Sub)
+                            End Sub))
             ui.Add(ui.Msg())
             ui.Add(CloseWindow(shown))
             Dim dg = Grid(host.Main, "dgPersonal")
@@ -399,20 +399,20 @@ Public Class PersonKeyTests
         Using host = OpenMain(), ui As New Ui()
             ui.Add(PickRow("0001001"))
             ui.Add(Ui.Dlg(Of FKeysToPerson)(Sub(f)
-                                                Later(f, Sub()
-                                                             TickKey(f, "S1", Nothing, 2)
-                                                             TickKey(f, "S1", Nothing, 2)
-                                                             Ui.Find(Of Button)(f, "cmdSave").PerformClick()
-                                                             TickKey(f, "S1", Nothing, 2)
-                                                             Ui.Find(Of CheckBox)(f, "chkReservierung").Checked = True
-                                                             Ui.Find(Of CheckBox)(f, "chkBestaetigung").Checked = False
-                                                             Dim dtp = Ui.Find(Of DateTimePicker)(f, "dtpErinnerung")
-                                                             dtp.Checked = True
-                                                             dtp.Value = New Date(2027, 3, 1)
-                                                             Ui.Find(Of Button)(f, "cmdSave").PerformClick()
-                                                             Ui.Find(Of Button)(f, "cmdClose").PerformClick()
-                                                         End Sub)
-                                            End Sub))
+                            Later(f, Sub()
+                                TickKey(f, "S1", Nothing, 2)
+                                TickKey(f, "S1", Nothing, 2)
+                                Ui.Find(Of Button)(f, "cmdSave").PerformClick()
+                                TickKey(f, "S1", Nothing, 2)
+                                Ui.Find(Of CheckBox)(f, "chkReservierung").Checked = True
+                                Ui.Find(Of CheckBox)(f, "chkBestaetigung").Checked = False
+                                Dim dtp = Ui.Find(Of DateTimePicker)(f, "dtpErinnerung")
+                                dtp.Checked = True
+                                dtp.Value = New Date(2027, 3, 1)
+                                Ui.Find(Of Button)(f, "cmdSave").PerformClick()
+                                Ui.Find(Of Button)(f, "cmdClose").PerformClick()
+                                End Sub)
+                            End Sub))
             ui.Add(ui.Msg())
             ui.Add(ui.Msg())
             Ui.Find(Of Button)(host.Main, "cmdAusgabe").PerformClick()
@@ -447,11 +447,11 @@ Public Class PersonKeyTests
         Using host = OpenMain()
             Dim dg = Grid(host.Main, "dgPersonal")
             Dim style = Function(name As String)
-                            Dim row = RowOf(dg, "ident", name)
-                            Dim e As New DataGridViewCellFormattingEventArgs(dg.Columns("colPnrId").Index, row, dg.Rows(row).Cells("colPnrId").Value, GetType(String), New DataGridViewCellStyle)
-                            GetType(DataGridView).GetMethod("OnCellFormatting", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dg, {e})
-                            Return e.CellStyle
-                        End Function
+                    Dim row = RowOf(dg, "ident", name)
+                    Dim e As New DataGridViewCellFormattingEventArgs(dg.Columns("colPnrId").Index, row, dg.Rows(row).Cells("colPnrId").Value, GetType(String), New DataGridViewCellStyle)
+                    GetType(DataGridView).GetMethod("OnCellFormatting", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dg, {e})
+                    Return e.CellStyle
+                    End Function
             Assert.Equal(Color.Red, style("Extern, Karl").ForeColor)
             Assert.Equal(Color.Empty, style("Müller, Hans").ForeColor)
             Assert.Equal(Color.LightBlue, style("Alt, Otto").BackColor)
@@ -469,23 +469,23 @@ Public Class PersonKeyTests
             Dim shown As New List(Of String)
             Dim listed As New List(Of String)
             ui.Add(Ui.Dlg(Of SMPersAusdrucken)(Sub(f)
-                                                   Later(f, Sub()
-                                                                Dim dg = Grid(f, "dgPersonal")
-                                                                Dim table = Function() CType(GetType(SMPersAusdrucken).GetField("m_dt", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), DataTable)
-                                                                listed.AddRange(table().Rows.Cast(Of DataRow).Select(Function(r) CStr(r("ident")) & "|" & CStr(r("schluessel_nr")) & "|" & If(IsDBNull(r("ErinnerungsDT")), "", CDate(r("ErinnerungsDT")).ToString("dd.MM.yyyy"))))
-                                                                Ui.Find(Of Button)(f, "cmdAlle").PerformClick()
-                                                                Ui.Find(Of Button)(f, "cmdAusgabe").PerformClick()
-                                                                Dim cell = Function(c As String) dg.Rows(RowOf(dg, "ident", "Schmidt, Eva")).Cells(c)
-                                                                cell("colUkey").Value = "1"
-                                                                CType(cell("colUkey").OwningRow.DataBoundItem, DataRowView).EndEdit()   ' the user leaves the row
-                                                                Ui.Find(Of Button)(f, "cmdSave").PerformClick()
-                                                                cell("colUkey").Value = "7"
-                                                                cell("colErinnDat").Value = "01.06.2027"
-                                                                CType(cell("colUkey").OwningRow.DataBoundItem, DataRowView).EndEdit()
-                                                                Ui.Find(Of Button)(f, "cmdSave").PerformClick()
-                                                                Ui.Find(Of Button)(f, "cmdExit").PerformClick()
-                                                            End Sub)
-                                               End Sub))
+                            Later(f, Sub()
+                                Dim dg = Grid(f, "dgPersonal")
+                                Dim table = Function() CType(GetType(SMPersAusdrucken).GetField("m_dt", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), DataTable)
+                                listed.AddRange(table().Rows.Cast(Of DataRow).Select(Function(r) CStr(r("ident")) & "|" & CStr(r("schluessel_nr")) & "|" & If(IsDBNull(r("ErinnerungsDT")), "", CDate(r("ErinnerungsDT")).ToString("dd.MM.yyyy"))))
+                                Ui.Find(Of Button)(f, "cmdAlle").PerformClick()
+                                Ui.Find(Of Button)(f, "cmdAusgabe").PerformClick()
+                                Dim cell = Function(c As String) dg.Rows(RowOf(dg, "ident", "Schmidt, Eva")).Cells(c)
+                                cell("colUkey").Value = "1"
+                                CType(cell("colUkey").OwningRow.DataBoundItem, DataRowView).EndEdit()   ' the user leaves the row
+                                Ui.Find(Of Button)(f, "cmdSave").PerformClick()
+                                cell("colUkey").Value = "7"
+                                cell("colErinnDat").Value = "01.06.2027"
+                                CType(cell("colUkey").OwningRow.DataBoundItem, DataRowView).EndEdit()
+                                Ui.Find(Of Button)(f, "cmdSave").PerformClick()
+                                Ui.Find(Of Button)(f, "cmdExit").PerformClick()
+                                End Sub)
+                            End Sub))
             For i = 1 To 3
                 ui.Add(CloseWindow(shown))
             Next
