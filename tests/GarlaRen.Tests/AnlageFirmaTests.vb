@@ -31,7 +31,7 @@ Public Class AnlageFirmaTests
     Private Shared Sub Click(ByVal dg As DataGridView, ByVal column As String, ByVal row As Integer)
         dg.ClearSelection()
         dg.Rows(row).Selected = True
-        GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dg, {New DataGridViewCellEventArgs(dg.Columns(column).Index, row)})
+        Ui.Raise(dg, "OnCellContentClick", New DataGridViewCellEventArgs(dg.Columns(column).Index, row))
     End Sub
 
     ''' <summary>Answers the next CreateForm4UserControl window holding a T: act fills it, then the button is pressed after the handler returns.</summary>

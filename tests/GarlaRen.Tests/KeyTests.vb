@@ -47,7 +47,7 @@ Public Class KeyTests
         Dim r = KeyRow(keyNr)
         Keys.ClearSelection()
         r.Selected = True
-        GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Keys, {New DataGridViewCellEventArgs(Keys.Columns(column).Index, r.Index)})
+        Ui.Raise(Keys, "OnCellContentClick", New DataGridViewCellEventArgs(Keys.Columns(column).Index, r.Index))
         Ui.Pump()
     End Sub
 
@@ -344,7 +344,7 @@ Public Class KeyTests
         Dim rowOf = Function(nr As String) grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("colUnterSchluesselNR").Value) = nr).Index
         Dim clickDelete = Sub(nr As String)
                               Dim i = rowOf(nr)
-                              GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grid, {New DataGridViewCellEventArgs(grid.Columns("colDelete").Index, i)})
+                              Ui.Raise(grid, "OnCellContentClick", New DataGridViewCellEventArgs(grid.Columns("colDelete").Index, i))
                           End Sub
         Dim listed = Function() String.Join(",", grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colUnterSchluesselNR").Value)))
         Dim seen As New List(Of String)

@@ -39,7 +39,7 @@ Public Class PersonKeyTests
     Private Shared Sub ClickCell(ByVal dg As DataGridView, ByVal column As String, ByVal row As Integer)
         dg.CurrentCell = dg.Rows(row).Cells(dg.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Visible).Index)
         dg.Rows(row).Selected = True
-        GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dg, {New DataGridViewCellEventArgs(dg.Columns(column).Index, row)})
+        Ui.Raise(dg, "OnCellContentClick", New DataGridViewCellEventArgs(dg.Columns(column).Index, row))
     End Sub
 
     ''' <summary>Runs the action after the handler returned, so that a dialog it opens finds the next handler.</summary>
@@ -359,11 +359,11 @@ Public Class PersonKeyTests
         Dim drv = CType(dg.Rows(row).DataBoundItem, DataRowView)
         drv("minfreie") = copies
         If subKey IsNot Nothing Then
-            GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dg, {New DataGridViewCellEventArgs(dg.Columns("colKeyUnternrCmb").Index, row)})
+            Ui.Raise(dg, "OnCellClick", New DataGridViewCellEventArgs(dg.Columns("colKeyUnternrCmb").Index, row))
             dg.Rows(row).Cells("colKeyUnternrCmb").Value = subKey
         End If
         dg.Rows(row).Cells("colCHK").Value = True
-        GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dg, {New DataGridViewCellEventArgs(dg.Columns("colCHK").Index, row)})
+        Ui.Raise(dg, "OnCellContentClick", New DataGridViewCellEventArgs(dg.Columns("colCHK").Index, row))
     End Sub
 
     <Fact>
@@ -449,7 +449,7 @@ Public Class PersonKeyTests
             Dim style = Function(name As String)
                     Dim row = RowOf(dg, "ident", name)
                     Dim e As New DataGridViewCellFormattingEventArgs(dg.Columns("colPnrId").Index, row, dg.Rows(row).Cells("colPnrId").Value, GetType(String), New DataGridViewCellStyle)
-                    GetType(DataGridView).GetMethod("OnCellFormatting", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dg, {e})
+                    Ui.Raise(dg, "OnCellFormatting", e)
                     Return e.CellStyle
                     End Function
             Assert.Equal(Color.Red, style("Extern, Karl").ForeColor)

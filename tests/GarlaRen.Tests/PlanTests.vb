@@ -53,10 +53,6 @@ Public Class PlanTests
         Ui.Pump()
     End Sub
 
-    Private Shared Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
-        target.GetType.GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {e})
-    End Sub
-
     <Fact>
     Public Sub Opening_a_drawing_selects_its_system_and_publishes_all()
         Using ui As New Ui(), host = Ui.OpenMain()
@@ -140,7 +136,7 @@ Public Class PlanTests
         Dim dg = Ui.Find(Of DataGridView)(host.Main, "dgSchluessel")
         Dim row = dg.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("colKeyNr").Value) = nr)
         Dim e = Activator.CreateInstance(GetType(DataGridViewCellContextMenuStripNeededEventArgs), BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public, Nothing, {row.Cells("colKeyNr").ColumnIndex, row.Index}, Nothing)
-        Raise(dg, "OnCellContextMenuStripNeeded", CType(e, EventArgs))
+        Ui.Raise(dg, "OnCellContextMenuStripNeeded", CType(e, EventArgs))
     End Sub
 
     Private Shared Function Item(ByVal host As Start.HostForm, ByVal name As String) As ToolStripMenuItem
@@ -219,7 +215,7 @@ Public Class PlanTests
     Private Shared Function Search(ByVal host As Start.HostForm, ByVal field As String, ByVal text As String) As List(Of String)
         host.cbSuchfeld.SelectedItem = field
         host.tbSuche.Text = text
-        Raise(host.tbSuche, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+        Ui.Raise(host.tbSuche, "OnKeyDown", New KeyEventArgs(Keys.Enter))
         Return host.lbTreffer.Items.Cast(Of Object).Select(Function(o) o.ToString).ToList
     End Function
 
@@ -231,7 +227,7 @@ Public Class PlanTests
             Assert.Equal("Anlage Nord | Z2 | Lager | S2 | Lagerschlüssel", hits(0))
             Assert.Equal(2, hits.Count)
             host.lbTreffer.SelectedIndex = 1
-            Raise(host.lbTreffer, "OnDoubleClick", EventArgs.Empty)
+            Ui.Raise(host.lbTreffer, "OnDoubleClick", EventArgs.Empty)
             Ui.Pump()
             Assert.Equal(CType(host.lbTreffer.Items(1), RKVElement).RKVId, CType(host.lbPlan.SelectedItem, TORTERIO.TORTERIO2DEngine.TORTERIOGraphObjects.TORTERIOGBase).RKVId)
             Assert.Equal(3, Search(host, "Schlüsselnr.", "*").Where(Function(h) h.Contains(" | S")).Count)

@@ -86,7 +86,7 @@ Public Class ReportTests
 
     Private Shared Sub ClickCell(ByVal dg As DataGridView, ByVal col As String, Optional ByVal row As Integer = 0)
         dg.CurrentCell = dg.Rows(row).Cells(col)
-        GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dg, {New DataGridViewCellEventArgs(dg.Columns(col).Index, row)})
+        Ui.Raise(dg, "OnCellContentClick", New DataGridViewCellEventArgs(dg.Columns(col).Index, row))
     End Sub
 
     Private Shared Function Item(ByVal main As SmMain, ByVal name As String) As ToolStripItem

@@ -87,6 +87,15 @@ Public Class Ui
         Next
     End Sub
 
+    ''' <summary>Raises a control's protected On... method (a cell click, a mouse press) as the user's action would.</summary>
+    Public Shared Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
+        Dim t = target.GetType
+        While t.GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {e.GetType}, Nothing) Is Nothing
+            t = t.BaseType
+        End While
+        t.GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {e.GetType}, Nothing).Invoke(target, {e})
+    End Sub
+
     ''' <summary>Finds a control by name below a parent.</summary>
     Public Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
         Return CType(parent.Controls.Find(name, True).FirstOrDefault, T)

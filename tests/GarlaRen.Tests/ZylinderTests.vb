@@ -32,14 +32,6 @@ Public Class ZylinderTests
         Return CType(If(p IsNot Nothing, p.GetValue(o), o.GetType.GetField(name, F).GetValue(o)), T)
     End Function
 
-    Private Shared Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
-        Dim t = target.GetType
-        While t.GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {e.GetType}, Nothing) Is Nothing
-            t = t.BaseType
-        End While
-        t.GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {e.GetType}, Nothing).Invoke(target, {e})
-    End Sub
-
     Private Shared Function Zyl(ByVal host As Start.HostForm) As DataGridView
         Return Ui.Find(Of DataGridView)(host.Main, "dgZylinder")
     End Function
@@ -50,7 +42,7 @@ Public Class ZylinderTests
         Dim row = dg.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.DataBoundItem("zylinder_nr")) = nr)
         dg.ClearSelection()
         row.Selected = True
-        Raise(dg, "OnCellContentClick", New DataGridViewCellEventArgs(dg.Columns(col).Index, row.Index))
+        Ui.Raise(dg, "OnCellContentClick", New DataGridViewCellEventArgs(dg.Columns(col).Index, row.Index))
         Ui.Pump()
     End Sub
 
@@ -100,7 +92,7 @@ Public Class ZylinderTests
 
     Private Shared Sub ContextZyl(ByVal host As Start.HostForm, ByVal text As String)
         Dim menu = Member(Of ContextMenuStrip)(host.Main, "cmnuSMZ")
-        Raise(menu, "OnItemClicked", New ToolStripItemClickedEventArgs(menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = text)))
+        Ui.Raise(menu, "OnItemClicked", New ToolStripItemClickedEventArgs(menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = text)))
         Ui.Pump()
     End Sub
 
@@ -112,7 +104,7 @@ Public Class ZylinderTests
             ui.Add(Later(Of Form)(Sub(f)
                                       SetEdit(f, "Z3", "Lager", "2")
                                       Ui.Find(Of ComboBox)(f, "cbZylinderFarbe").SelectedValue = "NI - Nickel"
-                                      Raise(Ui.Find(Of PictureBox)(f, "pbZylSystem"), "OnClick", EventArgs.Empty)
+                                      Ui.Raise(Ui.Find(Of PictureBox)(f, "pbZylSystem"), "OnClick", EventArgs.Empty)
                                       Ui.Find(Of ComboBox)(f, "cbZylinderSystem").SelectedValue = "KABA"
                                       Ui.Find(Of Button)(f, "cmdEnd").PerformClick()
                                   End Sub))
@@ -136,7 +128,7 @@ Public Class ZylinderTests
                                       nrEnabled = Ui.Find(Of TextBox)(f, "tbZylinderNr").Enabled
                                       SetEdit(f, Nothing, "Lager Ost", "4")
                                       Dim pb = Ui.Find(Of PictureBox)(f, "PictureBox2")
-                                      Raise(pb, "OnClick", EventArgs.Empty)
+                                      Ui.Raise(pb, "OnClick", EventArgs.Empty)
                                       laenge = Ui.Find(Of ComboBox)(f, "cbZylinderLaenge").SelectedValue
                                       Ui.Find(Of Button)(f, "cmdEnd").PerformClick()
                                   End Sub))
@@ -252,13 +244,13 @@ Public Class ZylinderTests
             Assert.Equal("1000010001EG00R001", CStr(Ui.Find(Of DataGridView)(host.Main, "dgSelectedTueren").Rows(0).DataBoundItem("innenTRSNR")))
             SelectInPlan(host, M1, T1, F1)
             SelectInPlan(host, M1)
-            Raise(tz, "OnCellMouseDown", New DataGridViewCellMouseEventArgs(0, 0, 1, 1, New MouseEventArgs(MouseButtons.Right, 1, 1, 1, 0)))
+            Ui.Raise(tz, "OnCellMouseDown", New DataGridViewCellMouseEventArgs(0, 0, 1, 1, New MouseEventArgs(MouseButtons.Right, 1, 1, 1, 0)))
             SelectInPlan(host, M1, F1)
             Member(Of ToolStripMenuItem)(host.Main, "ZoomZurTuerFensterToolStripMenuItem").PerformClick()
             Ui.Pump()
             Assert.Equal({M1}, Selected(host))
             Answers(ui, DialogResult.Yes)
-            Raise(tz, "OnCellContentClick", New DataGridViewCellEventArgs(tz.Columns("colDelZuweisung").Index, 0))
+            Ui.Raise(tz, "OnCellContentClick", New DataGridViewCellEventArgs(tz.Columns("colDelZuweisung").Index, 0))
             Ui.Pump()
             Assert.Equal({"Wollen Sie die Zuweisung wirklich löschen!"}, ui.Messages)
             Assert.Empty(Doors("Z2"))
@@ -406,13 +398,13 @@ Public Class ZylinderTests
                 Dim row = Zyl(host).Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.DataBoundItem("zylinder_nr")) = nr)
                 Zyl(host).ClearSelection()
                 row.Selected = True
-                Raise(menu, "OnOpened", EventArgs.Empty)
+                Ui.Raise(menu, "OnOpened", EventArgs.Empty)
                 If nr = "Z2" Then Assert.Equal(15, menu.Items.Count)
                 If nr = "Z2" Then Assert.Equal("Noch weitere Zuw. vorhanden", menu.Items(14).Text)
             Next
             Assert.Equal(6, menu.Items.Count)
             Assert.Equal(T1 & " Türnummer:0.01 ZU_RAUM_INNEN:1000010001EG00R001 ZU_RAUM_AUSSEN:1000010001EG00R002", menu.Items(5).Text)
-            Raise(menu, "OnItemClicked", New ToolStripItemClickedEventArgs(menu.Items(5)))
+            Ui.Raise(menu, "OnItemClicked", New ToolStripItemClickedEventArgs(menu.Items(5)))
             Ui.Pump()
             Assert.Equal({T1}, Selected(host))
         End Using
@@ -437,7 +429,7 @@ Public Class ZylinderTests
             Ui.Find(Of TextBox)(f, "txtFilterZylinder").Text = "f"
             Assert.Equal("Anzahl: 1", Ui.Find(Of Label)(f, "lbFilter").Text)
             Assert.Equal(F1, dg.Rows(0).DataBoundItem("rkv_id"))
-            Raise(dg, "OnCellContentClick", New DataGridViewCellEventArgs(dg.Columns("colRKVID").Index, 0))
+            Ui.Raise(dg, "OnCellContentClick", New DataGridViewCellEventArgs(dg.Columns("colRKVID").Index, 0))
             Ui.Pump()
             Assert.Equal({F1}, Selected(host))
             f.Close()
