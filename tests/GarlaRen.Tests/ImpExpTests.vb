@@ -44,6 +44,8 @@ Public Class ImpExpTests
         Return Function(f)
                    If f.GetType.Name <> "DialogForm" Then Return False
                    ' Types the name into the dialog's file box and presses "Open".
+                   ' The dialog finishes loading first; it would otherwise reset the typed name.
+                   Ui.Pump(20)
                    Dim flags = BindingFlags.Instance Or BindingFlags.NonPublic
                    Dim dlg = f.GetType.GetField("owner", flags).GetValue(f)
                    CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = path
