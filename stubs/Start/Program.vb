@@ -38,7 +38,7 @@ Public Class Host
         DRARALIOSecurityProvider.DefaultPolicy = New Secure.Interface.DRARALIOSecurityPolicy(CInt(Setting("User_Level", "100")), CBool(Setting("User_Read", "True")), CBool(Setting("User_Write", "True")))
         XMLProject.ActiveProject = New XMLProject
         ' The host's app data folder holds templates\Schliessplan_Template.xltx, which lies beside the program.
-        TORTERIO.PlugInLib.PlugInManager.AppDataPath = AppDomain.CurrentDomain.BaseDirectory
+        TORTERIO.PlugInLib.PlugInManager.AppDataPath = IO.Path.GetDirectoryName(GetType(Host).Assembly.Location)
         XMLProject.ActiveProject.AddDataSource(New TORTERIODataSource(DataSourceName, connectionString))
         IO.Directory.CreateDirectory(IO.Path.Combine(TORTERIO.PlugInLib.PlugInManager.ReportsPath, "Logos"))
     End Sub

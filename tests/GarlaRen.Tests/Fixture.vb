@@ -20,7 +20,7 @@ Public Class DbFixture
     End Sub
 
     Private Shared Function FindRepo() As String
-        Dim d = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        Dim d = New DirectoryInfo(Path.GetDirectoryName(GetType(DbFixture).Assembly.Location))
         While d IsNot Nothing AndAlso Not File.Exists(Path.Combine(d.FullName, "GarlaRen.slnx"))
             d = d.Parent
         End While
