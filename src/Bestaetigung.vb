@@ -69,6 +69,7 @@ Public Class Bestaetigung
 
 
             Dim dt As New DataTable
+            Dim ZuweisungIds As String() = Nothing
             If m_Bestaetigung = "LeereAusgabe" OrElse m_Bestaetigung = "LeereRückgabe" Then
                 dt.Columns.Add("Nummer")
                 dt.Columns.Add("NummerOhneAnzahl")
@@ -336,6 +337,7 @@ Public Class Bestaetigung
                         dt.Columns.Add("Wirtschaftskoerper")
                         dt.Columns.Add("LIEGID")
                         Dim sSchluesselId As String() = m_KeyOrPnr.ToString.Split(",")
+                        ZuweisungIds = sSchluesselId
                         Dim DicNumberCount As Dictionary(Of String, Int32)
                         DicNumberCount = New Dictionary(Of String, Integer)
                         For i2 As Integer = 0 To sSchluesselId.Length - 1
@@ -480,14 +482,17 @@ Public Class Bestaetigung
           left join QRR_Raum TuerAussen on TuerAussen.RKV_ID = Tuer.ZU_RAUM_AUSSEN
           left join QRR_RAUM TuerInnen on TuerInnen.RKV_ID = Tuer.ZU_RAUM_INNEN
 "
-                    If m_KeyNr Is Nothing Then
+                    If ZuweisungIds IsNot Nothing Then
+                        ' The "... Person" variants hand over assignment ids, not key numbers.
+                        Zylinderstring &= "where ZuwPers.ID in (" & String.Join(",", ZuweisungIds.Select(Function(id, i) "@zuw" & i)) & ") and Zyl.ZYLINDER_NR is not null"
+                    ElseIf m_KeyNr Is Nothing Then
                         Zylinderstring &= "where 2=1" & vbCrLf
                     ElseIf m_KeyNr.Contains("'") Then
                         Zylinderstring &= "where ZuwPers.SCHLUESSEL_NR = " & m_KeyNr & " and ZuwPers.ANLAGEN_ID in (" & m_AktuelleSAId & ") and Zyl.ZYLINDER_NR is not null"
                     Else
                         Zylinderstring &= "where ZuwPers.SCHLUESSEL_NR = '" & m_KeyNr & "' and ZuwPers.ANLAGEN_ID in (" & m_AktuelleSAId & ") and Zyl.ZYLINDER_NR is not null"
                     End If
-                    Dim ZylinderData As DataTable = m_datasource.RunQuery(Zylinderstring)
+                    Dim ZylinderData As DataTable = m_datasource.RunQuery(Zylinderstring, If(ZuweisungIds, {}).Select(Function(id, i) m_datasource.GetNewParameter("@zuw" & i, CInt(id))).ToArray)
                     Dim SchluessZylinderZuw As New Microsoft.Reporting.WinForms.ReportDataSource("Schluessel_SchlüsselZylinderZuw", ZylinderData)
                     ReportViewer1.LocalReport.DataSources.Add(SchluessZylinderZuw)
 

@@ -20,7 +20,8 @@ Public Class FUnterschluessel
         m_ds = ds : m_SAId = SAId : m_KNr = KNr
         Text = "Unterschlüsselnummer vergeben - Schlüssel " & KNr & " (" & Anzahl & ") an " & Name
         Size = New Size(520, 360)
-        m_dt = ds.RunQuery("select zuw.id, isnull(pers.ident, firma.firma) as name, zuw.schluessel_unternr as unterschluessel from t_schlm_zuweisung_personal zuw left join t_fms_person pers on pers.pnr = zuw.personal_id left join t_firmenverwaltung firma on firma.autoid = zuw.firmenid where zuw.id in (" & String.Join(",", ZuweisungIds.Select(Function(x) CInt(x)).DefaultIfEmpty(0)) & ") order by zuw.id")
+        Dim ids = ZuweisungIds.Select(Function(x) CInt(x)).DefaultIfEmpty(0).ToList
+        m_dt = ds.RunQuery("select zuw.id, isnull(pers.ident, firma.firma) as name, zuw.schluessel_unternr as unterschluessel from t_schlm_zuweisung_personal zuw left join t_fms_person pers on pers.pnr = zuw.personal_id left join t_firmenverwaltung firma on firma.autoid = zuw.firmenid where zuw.id in (" & String.Join(",", ids.Select(Function(x, i) "@id" & i)) & ") order by zuw.id", ids.Select(Function(x, i) ds.GetNewParameter("@id" & i, x)).ToArray)
         Dim frei As DataTable = ds.RunQuery("select uschluessel_nr from t_schlm_schluessel_unterschluessel where anlagen_id = @said and schluessel_nr = @knr and uschluessel_nr not in (select schluessel_unternr from t_schlm_zuweisung_personal where anlagen_id = @said and schluessel_unternr is not null) order by uschluessel_nr", ds.GetNewParameter("@said", SAId), ds.GetNewParameter("@knr", KNr))
         Dim leer = frei.NewRow() : leer(0) = "" : frei.Rows.InsertAt(leer, 0)
         dgZuweisungen.AutoGenerateColumns = False

@@ -30,7 +30,7 @@ Public Class LookupBearbeiten
         load_lookup()
     End Sub
 
-    Private Sub Enabledbutton(sender As Object, e As EventArgs)
+    Private Sub Enabledbutton(sender As Object, e As EventArgs) Handles dgLookup.CellEndEdit
         cmdSave.Enabled = True
     End Sub
 

@@ -336,16 +336,16 @@ Partial Public Class SMImpExp
                                             Schluesselanzahl = Trim(rngData(SchlAnzahlSpalte, Spalte))
                                         End If
                                     End If
-                                        ' An assignment is written only for an "X" or "x" cell,
-                                        ' and only when both the key and the cylinder count are at
-                                        ' least 1.
-                                        If Schluesselanzahl >= 1 And Zylinderanzahl >= 1 Then
-                                            If rngData(aktZeile, Spalte) = "X" Or rngData(aktZeile, Spalte) = "x" Then
-                                                If schluessel <> "" And zylindernummer <> "" Then
-                                                    insert_zuweisung(schluessel, zylindernummer)
-                                                End If
+                                    ' An assignment is written only for an "X" or "x" cell,
+                                    ' and only when both the key and the cylinder count are at
+                                    ' least 1.
+                                    If Schluesselanzahl >= 1 And Zylinderanzahl >= 1 Then
+                                        If rngData(aktZeile, Spalte) = "X" Or rngData(aktZeile, Spalte) = "x" Then
+                                            If schluessel <> "" And zylindernummer <> "" Then
+                                                insert_zuweisung(schluessel, zylindernummer)
                                             End If
                                         End If
+                                    End If
 
 
                                     '-----------------------

@@ -214,7 +214,7 @@ Partial Public Class SmMain
                     End If
                 Case colDelFirma.Name
                     Dim hersteller_id As String = tRow.Cells("colFirmenAutoId").Value.ToString
-                    If m_datasource.RunQuery("select hersteller_id from t_schlm_anlage where hersteller_id=" & hersteller_id & " or lieferanten_id=" & hersteller_id).Rows.Count > 0 Then
+                    If m_datasource.RunQuery("select hersteller_id from t_schlm_anlage where hersteller_id=" & hersteller_id).Rows.Count > 0 Then
                         MsgBox("Es sind noch Schließanlagen dem Hersteller/Lieferanten zugewiesen", MsgBoxStyle.Exclamation)
                     ElseIf m_datasource.RunQuery("select hersteller_id from t_schlm_zylinder where hersteller_id=" & hersteller_id).Rows.Count > 0 Then
                         MsgBox("Es sind noch Zylinder dem Hersteller/Lieferanten zugewiesen!", MsgBoxStyle.Exclamation)

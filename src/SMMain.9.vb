@@ -95,7 +95,7 @@ Partial Public Class SmMain
     ''' <param name="tpvals"></param>
     ''' <remarks></remarks>
     Private Sub HervorhebungenLoeschen(ByRef tpvals As Dictionary(Of String, PropertyValue))
-        ' Publishes the inner and outer room of every door in the selected system with no property
+        ' Publishes every door in the selected system and its inner and outer room with no property
         ' values, which clears earlier highlighting.
         Try
             Dim sql As String = ""
@@ -111,6 +111,7 @@ Partial Public Class SmMain
             For Each row As DataRow In dt.Rows
                 PlugInManager.PublishInformation("GarlaRen.DRARALIODataCollector", "SMMan2", row.Item("innen").ToString, Nothing)
                 PlugInManager.PublishInformation("GarlaRen.DRARALIODataCollector", "SMMan3", row.Item("aussen").ToString, Nothing)
+                PlugInManager.PublishInformation("GarlaRen.DRARALIODataCollector", "SMManTuer", row.Item("tuer_id").ToString, Nothing)
 
             Next
         Catch ex As Exception

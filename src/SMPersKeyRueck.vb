@@ -123,7 +123,7 @@ Public Class SMPersKeyRueck
             ' the returned box.
             Me.cmbSA = DBLayer.GetComboSA(m_ds, cmbSA, "", m_SecPolicy, "Schluessel", CStr(Me.m_AktuellePnr), False)
 
-            Me.cmbSA.SelectedValue = Me.m_AktuelleSAId
+            Me.cmbSA.SelectedValue = CInt(Me.m_AktuelleSAId)
 
         Catch ex As Exception
             LogHandler.ShowError(GetType(SMPersKeyRueck), "Fehler beim Befüllen der Auswahlbox(Schließanlagen) " & vbNewLine & ex.Message, ex)
@@ -134,10 +134,10 @@ Public Class SMPersKeyRueck
         Try
             If m_ShowAlleSA Then
                 cmbSA.Enabled = True
-                cmbSA.SelectedValue = Me.m_AktuelleSAId
+                cmbSA.SelectedValue = CInt(Me.m_AktuelleSAId)
             Else
                 cmbSA.Enabled = False
-                cmbSA.SelectedValue = Me.m_AktuelleSAId
+                cmbSA.SelectedValue = CInt(Me.m_AktuelleSAId)
             End If
         Catch ex As Exception
             LogHandler.ShowError(GetType(FKeysToPerson), "Fehler beim Laden der Berechtigung " & vbNewLine & ex.Message, ex)
@@ -155,22 +155,22 @@ Public Class SMPersKeyRueck
                 Dim drSchlID As DataRow = m_ds.GetFirstRow(sql)
                 DBLayer.DeletePerson(m_ds, Id, CInt(drSchlID!anlagen_id))
                 Dim bisdatum As String = ""
-                DBLayer.SavePMSchluesselausgabe(m_ds, CInt(m_AktuelleSAId), CStr(drSchlID!schluessel_nr), Me.m_AktuellePnr, bisdatum, CInt(Id))
+                DBLayer.SavePMSchluesselausgabe(m_ds, CInt(drSchlID!anlagen_id), CStr(drSchlID!schluessel_nr), Me.m_AktuellePnr, bisdatum, CInt(Id))
 
                 If radKeyNormal.Checked = True Then
                     DBLayer.InsertHistorie(m_AktuellePnr, lbAngenommenVon2.Text, m_ds, CStr(drSchlID!schluessel_nr), CStr(drSchlID!anlagen_id), "Rückgabe", DateTimePicker1.Value, ckBestaetigung.Checked, CInt(Id), "",
                                        tbAnmerkung.Text.ToString, "Anmerkungstext bei Schlüsselrückgabe(Person->alle Schlüssel) /Normal")
-                    DBLayer.InsertHistorieErweitert(m_ds, CInt(m_AktuelleSAId), "Schlüssel", "Rückgabe/Normal", "", CStr(drSchlID!schluessel_nr), "", m_AktuellePnr)
+                    DBLayer.InsertHistorieErweitert(m_ds, CInt(drSchlID!anlagen_id), "Schlüssel", "Rückgabe/Normal", "", CStr(drSchlID!schluessel_nr), "", m_AktuellePnr)
                 ElseIf radKeyVerlust.Checked = True Then
                     DBLayer.UpdateKeyVerluste(m_ds, CStr(drSchlID!schluessel_nr), CInt(drSchlID!anlagen_id))
                     DBLayer.InsertHistorie(m_AktuellePnr, lbAngenommenVon2.Text, m_ds, CStr(drSchlID!schluessel_nr), CStr(drSchlID!anlagen_id), "Verlust", DateTimePicker1.Value, ckBestaetigung.Checked, CInt(Id), "",
                                            tbAnmerkung.Text.ToString, "Anmerkungstext bei Schlüsselrückgabe(Person->alle Schlüssel) / Verlust")
-                    DBLayer.InsertHistorieErweitert(m_ds, CInt(m_AktuelleSAId), "Schlüssel", "Rückgabe/Verlust", "", CStr(drSchlID!schluessel_nr), "", m_AktuellePnr)
+                    DBLayer.InsertHistorieErweitert(m_ds, CInt(drSchlID!anlagen_id), "Schlüssel", "Rückgabe/Verlust", "", CStr(drSchlID!schluessel_nr), "", m_AktuellePnr)
                 ElseIf radKeyDefekt.Checked = True Then
                     DBLayer.UpdateKeyDefekt(m_ds, CStr(drSchlID!schluessel_nr), CInt(drSchlID!anlagen_id))
                     DBLayer.InsertHistorie(m_AktuellePnr, lbAngenommenVon2.Text, m_ds, CStr(drSchlID!schluessel_nr), CStr(drSchlID!anlagen_id), "Defekt", DateTimePicker1.Value, ckBestaetigung.Checked, CInt(Id), "",
                                            tbAnmerkung.Text.ToString, "Anmerkungstext bei Schlüsselrückgabe(Person->alle Schlüssel) / Defekt")
-                    DBLayer.InsertHistorieErweitert(m_ds, CInt(m_AktuelleSAId), "Schlüssel", "Rückgabe/Defekt", "", CStr(drSchlID!schluessel_nr), "", m_AktuellePnr)
+                    DBLayer.InsertHistorieErweitert(m_ds, CInt(drSchlID!anlagen_id), "Schlüssel", "Rückgabe/Defekt", "", CStr(drSchlID!schluessel_nr), "", m_AktuellePnr)
                 End If
 
                 ' The sub-number is written to the extended history only when it is neither null

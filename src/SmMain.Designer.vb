@@ -2915,8 +2915,6 @@ Partial Class SmMain
         '
         Me.cmsPrinter.ImageScalingSize = New System.Drawing.Size(DocKey, DocKey)
         Me.cmsPrinter.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.cmnuTuerZuweisung, Me.cmnuBerichtSchlPers, Me.cmnuBerichtAnlageSchlHistorie, Me.cmnuBerichtPersSchlHistorie, Me.cmnuRaumhistorie, Me.cmnuReportUebersicht})
-        Me.cmnuReportUebersicht.Name = "cmnuReportUebersicht"
-        Me.cmnuReportUebersicht.Text = "Berichtsübersicht der Schließanlage"
         Me.cmsPrinter.Name = "cmsPrinter"
         Me.cmsPrinter.Size = New System.Drawing.Size(283, 114)
         '
@@ -2949,6 +2947,12 @@ Partial Class SmMain
         Me.cmnuRaumhistorie.Name = "cmnuRaumhistorie"
         Me.cmnuRaumhistorie.Size = New System.Drawing.Size(282, 22)
         Me.cmnuRaumhistorie.Text = "Raumhistorie"
+        '
+        'cmnuReportUebersicht
+        '
+        Me.cmnuReportUebersicht.Name = "cmnuReportUebersicht"
+        Me.cmnuReportUebersicht.Size = New System.Drawing.Size(282, 22)
+        Me.cmnuReportUebersicht.Text = "Berichtsübersicht der Schließanlage"
         '
         'FlowLayoutPanel4
         '

@@ -105,10 +105,12 @@ Namespace Microsoft.Reporting.WinForms
             Return sb.ToString()
         End Function
 
-        ''' <summary>The column's value; names match without regard to case, as the data reader of a local report does.</summary>
+        ''' <summary>The column's value; names match without regard to case, as the data reader of a local report does.
+        ''' A field the data lacks is empty, as the renderer leaves it (with a warning).</summary>
         Private Shared Function FieldValue(row As Object, column As String) As String
             Try
-                Return Convert.ToString(ComponentModel.TypeDescriptor.GetProperties(row).Find(column, True).GetValue(row))
+                Dim p = ComponentModel.TypeDescriptor.GetProperties(row).Find(column, True)
+                Return If(p Is Nothing, "", Convert.ToString(p.GetValue(row)))
             Catch
                 Return "#Error"
             End Try

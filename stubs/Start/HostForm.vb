@@ -22,8 +22,9 @@ Public Class HostForm
 
     Public Sub New()
         Text = "Schlüsselmanagement (Start)"
-        Size = New Size(1400, 850)
-        Dim split As New SplitContainer With {.Dock = DockStyle.Fill, .SplitterDistance = 1000}
+        ' All of SmMain (about 1,207 px under Mono's fonts) beside the plan list, on a 1600 px screen.
+        Size = New Size(1580, 900)
+        Dim split As New SplitContainer With {.Dock = DockStyle.Fill, .SplitterDistance = 1150}
         Main.Dock = DockStyle.Fill
         split.Panel1.Controls.Add(Main)
         split.Panel2.Controls.AddRange({lbPlan, tbEigenschaften, lbTreffer, tbSuche, cbSuchfeld, cbZeichnung})

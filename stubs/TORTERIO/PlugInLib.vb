@@ -38,7 +38,7 @@ Namespace TORTERIO.PlugInLib
         Public Property SecurityProvider As New DRARALIOSecure.DRARALIOSecurityProvider
         Public ReadOnly ElementsDataProviders As New Dictionary(Of String, IElementsDataProvider)
         Public ReadOnly SearchProviders As New Dictionary(Of Guid, TORTERIO.Search.SearchProviderBase)
-        ''' <summary>Published properties per element id: category -> (name -> value).</summary>
+        ''' <summary>Published properties per element id: category -> (name -> value), one value per element and name.</summary>
         Public Shared ReadOnly Published As New Dictionary(Of String, Dictionary(Of String, Dictionary(Of String, PropertyValue)))
         ''' <summary>Raised when an element's published properties change (the plan list shows them).</summary>
         Public Shared Event InformationPublished(ByVal elementId As String)
@@ -52,6 +52,13 @@ Namespace TORTERIO.PlugInLib
             If values Is Nothing Then
                 Published(elementId).Remove(category)
             Else
+                ' The host shows one current value per element and property: a new value replaces the property
+                ' wherever the element had it.
+                For Each c In Published(elementId).Values
+                    For Each name In values.Keys
+                        c.Remove(name)
+                    Next
+                Next
                 Published(elementId)(category) = New Dictionary(Of String, PropertyValue)(values)
             End If
             RaiseEvent InformationPublished(elementId)

@@ -1,7 +1,8 @@
 ' Stand-in for the host's sign-in and rights module (DRARALIOSecure, Secure.Interface). A sign-in service is not
-Imports Secure.Interface
 ' rebuilt: the current user and the policy per right name come from settings that the start program (or a test)
 ' sets; by default a level-100 user with read and write.
+Imports Secure.Interface
+
 Namespace Secure.Interface
     Public Interface ISecurityPolicy
         ReadOnly Property GroupLevel As Integer

@@ -175,7 +175,7 @@ Public Class AnlageFirmaTests
             Assert.Equal("Dokumente (0)", dg.Rows(0).Cells("colDokumente").Value)
             ui.Add(Ui.Dlg(Of TORTERIO.BLL.DRARALIO.FDoc)(Sub(f)
                                                              title = f.Text
-                                                             f.ChooseFile = Function() "/tmp/plan.pdf"
+                                                             ui.Add(Ui.Pick("/tmp/plan.pdf"))
                                                              Later(f, Sub() f.cmdHinzufuegen.PerformClick(), Sub() f.cmdSchliessen.PerformClick())
                                                          End Sub))
             Click(dg, "colDokumente", 0)
@@ -252,12 +252,12 @@ Public Class AnlageFirmaTests
         DbFixture.Exec("insert into t_schlm_schluessel (anlagen_id, schluessel_nr, schl_name, schl_anzahl, hersteller_id) values (4, 'S1', 'Haupt', 1, 6)")
         Using ui As New Ui(), host = Ui.OpenMain()
             Dim dg = Ui.Find(Of DataGridView)(host.Main, "dgFirma")
-            For Each answer In {("Hersteller AG", DialogResult.OK), ("Lieferant KG", DialogResult.OK), ("Zylinderbau", DialogResult.OK), ("Schlüsselbau", DialogResult.OK), ("Bauer Schließtechnik", DialogResult.No), ("Bauer Schließtechnik", DialogResult.Yes)}
+            For Each answer In {("Hersteller AG", DialogResult.OK), ("Zylinderbau", DialogResult.OK), ("Schlüsselbau", DialogResult.OK), ("Bauer Schließtechnik", DialogResult.No), ("Bauer Schließtechnik", DialogResult.Yes)}
                 ui.Add(ui.Msg(answer.Item2))
                 Click(dg, "colDelFirma", Array.IndexOf(Names(dg, "colFirmenName"), answer.Item1))
                 If answer.Item2 = DialogResult.No Then Assert.Equal(5L, DbFixture.Value("select count(*) from t_schlm_hersteller"))
             Next
-            Assert.Equal({"Es sind noch Schließanlagen dem Hersteller/Lieferanten zugewiesen", "Es sind noch Schließanlagen dem Hersteller/Lieferanten zugewiesen", "Es sind noch Zylinder dem Hersteller/Lieferanten zugewiesen!", "Es sind noch Schluessel dem Hersteller/Lieferanten zugewiesen!",
+            Assert.Equal({"Es sind noch Schließanlagen dem Hersteller/Lieferanten zugewiesen", "Es sind noch Zylinder dem Hersteller/Lieferanten zugewiesen!", "Es sind noch Schluessel dem Hersteller/Lieferanten zugewiesen!",
                           "Wollen Sie den Hersteller/Lieferant wirklich löschen?", "Wollen Sie den Hersteller/Lieferant wirklich löschen?"}, ui.Messages)
             Assert.Equal({1, 2, 5, 6}, DbFixture.Ds.RunQuery("select id from t_schlm_hersteller order by id").Rows.Cast(Of DataRow).Select(Function(x) CInt(x(0))))
             Assert.DoesNotContain("Bauer Schließtechnik", Names(dg, "colFirmenName"))

@@ -39,21 +39,6 @@ Public Class ImpExpTests
         Return path
     End Function
 
-    ''' <summary>Answers the next file dialog (Mono's OpenFileDialog form) with the file.</summary>
-    Private Shared Function Pick(ByVal path As String) As Func(Of Form, Boolean)
-        Return Function(f)
-                   If f.GetType.Name <> "DialogForm" Then Return False
-                   ' Types the name into the dialog's file box and presses "Open".
-                   ' The dialog finishes loading first; it would otherwise reset the typed name.
-                   Ui.Pump(20)
-                   Dim flags = BindingFlags.Instance Or BindingFlags.NonPublic
-                   Dim dlg = f.GetType.GetField("owner", flags).GetValue(f)
-                   CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = path
-                   GetType(FileDialog).GetMethod("OnClickOpenSaveButton", flags).Invoke(dlg, {Nothing, EventArgs.Empty})
-                   Return True
-               End Function
-    End Function
-
     ''' <summary>Answers the next "Anzahl ändern..." question with the button.</summary>
     Private Shared Function Ask(ByVal button As String) As Func(Of Form, Boolean)
         Return Ui.Dlg(Of MsgBoxJaAlleNeinKeine)(Sub(m) Ui.Find(Of Button)(m, button).PerformClick())
@@ -83,7 +68,7 @@ Public Class ImpExpTests
     End Function
 
     Private Shared Sub Choose(ByVal f As Form, ByVal button As String, ByVal path As String)
-        Answer(Sub() Ui.Find(Of Button)(f, button).PerformClick(), Pick(path))
+        Answer(Sub() Ui.Find(Of Button)(f, button).PerformClick(), Ui.Pick(path))
     End Sub
 
     Private Shared Function Progress() As String

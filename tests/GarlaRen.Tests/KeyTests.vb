@@ -325,11 +325,11 @@ Public Class KeyTests
     <Fact>
     Public Sub Documents_link_opens_the_key_documents_and_counts_them()
         Open()
-        m_ui.Add(Ui.Dlg(Of TORTERIO.BLL.DRARALIO.FDoc)(Sub(d)
-                                                          d.ChooseFile = Function() "/tmp/Schliessplan.pdf"
-                                                          d.cmdHinzufuegen.PerformClick()
-                                                          Post(Sub() d.Close())
-                                                      End Sub))
+        m_ui.Add(Ui.Dlg(Of TORTERIO.BLL.DRARALIO.FDoc)(Sub(d) Post(Sub()
+                                                                       d.cmdHinzufuegen.PerformClick()
+                                                                       d.Close()
+                                                                   End Sub)))
+        m_ui.Add(Ui.Pick("/tmp/Schliessplan.pdf"))
         ClickKey("S1", "colDokumenteKey")
         Assert.Equal("Schliessplan.pdf", Value("select filename from t_doc_ext where categoryid = 1775 and wid = 20 and rkv_id = '100001-1'"))
         Assert.Equal("Dokumente (1)", KeyRow("S1").Cells("colDokumenteKey").Value)

@@ -87,6 +87,22 @@ Public Class Ui
         Next
     End Sub
 
+    ''' <summary>Answers the next file dialog (Mono's OpenFileDialog form) with the file (written first: the dialog opens only a file that exists).</summary>
+    Public Shared Function Pick(ByVal path As String) As Func(Of Form, Boolean)
+        If Not IO.File.Exists(path) Then IO.File.WriteAllText(path, "")
+        Return Function(f)
+                   If f.GetType.Name <> "DialogForm" Then Return False
+                   ' Types the name into the dialog's file box and presses "Open".
+                   ' The dialog finishes loading first; it would otherwise reset the typed name.
+                   Ui.Pump(20)
+                   Dim flags = BindingFlags.Instance Or BindingFlags.NonPublic
+                   Dim dlg = f.GetType.GetField("owner", flags).GetValue(f)
+                   CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = path
+                   GetType(FileDialog).GetMethod("OnClickOpenSaveButton", flags).Invoke(dlg, {Nothing, EventArgs.Empty})
+                   Return True
+               End Function
+    End Function
+
     ''' <summary>Raises a control's protected On... method (a cell click, a mouse press) as the user's action would.</summary>
     Public Shared Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
         Dim t = target.GetType

@@ -374,10 +374,10 @@ Public Class ZylinderTests
         Dim title = ""
         Using ui As New Ui(Later(Of TORTERIO.BLL.DRARALIO.FDoc)(Sub(d)
                                                                     title = d.Text
-                                                                    d.ChooseFile = Function() "/tmp/zylinder.pdf"
                                                                     d.cmdHinzufuegen.PerformClick()
                                                                     d.Close()
                                                                 End Sub)), host = Ui.OpenMain()
+            ui.Add(Ui.Pick("/tmp/zylinder.pdf"))
             ClickZyl(host, "Z1", "colDokumenteZylinder")
             Dim id = DbFixture.Value("select id from t_schlm_zylinder where zylinder_nr = 'Z1'")
             Assert.EndsWith("(100001-" & id & ")", title)

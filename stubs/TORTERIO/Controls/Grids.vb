@@ -7,6 +7,10 @@ Namespace TORTERIO
         Inherits DataGridView
         Public Property Theme As TORTERIO_Theming.Themes.DefaultTheme
 
+        Public Overrides Sub Sort(ByVal column As DataGridViewColumn, ByVal direction As System.ComponentModel.ListSortDirection)
+            If GridSort.Sortable(Me, column) Then MyBase.Sort(column, direction)
+        End Sub
+
         Protected Overrides Function CreateRowsInstance() As DataGridViewRowCollection
             Return New BoundRows(Me)
         End Function
@@ -23,6 +27,17 @@ Namespace TORTERIO
             End Sub
         End Class
     End Class
+
+    ''' <summary>A header click sorts a bound grid as .NET's grid does: the column's property is found without regard to
+    ''' case (Mono's sort looks it up by the exact name and fails), and an unbound column of a bound grid stays unsorted.</summary>
+    Friend Module GridSort
+        Function Sortable(ByVal grid As DataGridView, ByVal column As DataGridViewColumn) As Boolean
+            If grid.DataSource Is Nothing Then Return True
+            Dim p = CType(grid.BindingContext(grid.DataSource, grid.DataMember), CurrencyManager).GetItemProperties().Find(column.DataPropertyName, True)
+            If p IsNot Nothing Then column.DataPropertyName = p.Name
+            Return p IsNot Nothing
+        End Function
+    End Module
 
     Public Class TORTERIO_LinkColumn
         Inherits DataGridViewLinkColumn
@@ -154,6 +169,17 @@ Namespace TORTERIO.ADGV
         Public Property DefaultCellBehavior As ADGVColumnHeaderCellBehavior
         Public Property DefaultDateTimeGrouping As ADGVFilterMenuDateTimeGrouping
         Public Property SortDescription As Dictionary(Of String, String)
+
+        Public Overrides Sub Sort(ByVal column As DataGridViewColumn, ByVal direction As System.ComponentModel.ListSortDirection)
+            If TORTERIO.GridSort.Sortable(Me, column) Then MyBase.Sort(column, direction)
+        End Sub
+
+        ''' <summary>A right mouse press on a cell asks for the cell's context menu, as .NET's grid does (Mono's never does).</summary>
+        Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+            Dim hit = HitTest(e.X, e.Y)
+            If e.Button = MouseButtons.Right AndAlso hit.Type = DataGridViewHitTestType.Cell Then OnCellContextMenuStripNeeded(New DataGridViewCellContextMenuStripNeededEventArgs(hit.ColumnIndex, hit.RowIndex))
+            MyBase.OnMouseDown(e)
+        End Sub
     End Class
 
 End Namespace

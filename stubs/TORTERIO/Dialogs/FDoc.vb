@@ -38,12 +38,6 @@ Namespace TORTERIO.BLL.DRARALIO
         Public ReadOnly Grid As DataGridView
         Public ReadOnly cmdHinzufuegen As New Button With {.Text = "Hinzufügen", .AutoSize = True}
         Public ReadOnly cmdSchliessen As New Button With {.Text = "Schließen", .DialogResult = DialogResult.Cancel}
-        ''' <summary>Answers the file dialog of "Hinzufügen" (a test may replace it).</summary>
-        Public Property ChooseFile As Func(Of String) = Function()
-                                                            Using ofd As New OpenFileDialog
-                                                                Return If(ofd.ShowDialog(Me) = DialogResult.OK, ofd.FileName, "")
-                                                            End Using
-                                                        End Function
         Private ReadOnly m_ds As TORTERIODataSource
         Private ReadOnly m_Cat, m_Wid As Integer
         Private ReadOnly m_Key As String
@@ -72,8 +66,11 @@ Namespace TORTERIO.BLL.DRARALIO
         End Sub
 
         Private Sub cmdHinzufuegen_Click(ByVal sender As Object, ByVal e As EventArgs)
-            Dim path As String = ChooseFile.Invoke()
-            If path = "" Then Return
+            Dim path As String
+            Using ofd As New OpenFileDialog
+                If ofd.ShowDialog(Me) <> DialogResult.OK Then Return
+                path = ofd.FileName
+            End Using
             FMDocuments.AddDocument(m_ds, m_Cat, m_Wid, m_Key, IO.Path.GetFileName(path), path, "")
             LoadDocuments()
         End Sub
