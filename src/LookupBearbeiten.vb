@@ -172,6 +172,8 @@ Public Class LookupBearbeiten
 
     Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
         Try
+            ' An edit in a row that was never left is still pending in its DataRow.
+            dgLookup.BindingContext(dgLookup.DataSource).EndCurrentEdit()
             m_datasource.OpenConnection()
             Dim SQLCmd As String
             SQLCmd = "update t_schlm_lookup set short=@short, long=@long where short=@s_alt and type=@type"

@@ -186,23 +186,6 @@ Public Class AnlageFirmaTests
     End Sub
 
     <Fact>
-    Public Sub Anlage_blank_forms_open_for_the_selected_system()
-        Dim shown As New List(Of String)
-        Using ui As New Ui(), host = Ui.OpenMain()
-            Dim dg = Ui.Find(Of DataGridView)(host.Main, "dgAnlagen")
-            dg.Rows(0).Selected = True
-            For Each item In {"LeeresFormularAusgabe", "LeeresFormularRückgabe"}
-                ui.Add(Ui.Dlg(Of Form)(Sub(f)
-                                           shown.Add(f.Controls.OfType(Of Bestaetigung).Count & f.Text)
-                                           f.BeginInvoke(New Action(AddressOf f.Close))
-                                       End Sub))
-                Menu(dg, item)
-            Next
-            Assert.Equal({"1RKV-View Schlüsselmanagement", "1RKV-View Schlüsselmanagement"}, shown)
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub Firma_new_and_edit_from_the_companies_tab()
         Using ui As New Ui(), host = Ui.OpenMain()
             Dim dg = Ui.Find(Of DataGridView)(host.Main, "dgFirma")
@@ -311,7 +294,7 @@ Public Class AnlageFirmaTests
     End Sub
 
     <Fact>
-    Public Sub Lookup_close_with_unsaved_changes_asks_before_discarding()
+    Public Sub Lookup_grid_edit_enables_save_and_close_asks_before_discarding()
         DbFixture.Exec("insert into t_schlm_lookup (type, short, long) values ('REG_1_schluesselart', 'GS', 'Generalschlüssel')")
         Using ui As New Ui(), host = Ui.OpenMain()
             ui.Add(Edit(Of SMSchluesselEdit)(Sub(uc)
@@ -319,15 +302,20 @@ Public Class AnlageFirmaTests
                                                        Sub() Ui.Find(Of Button)(uc, "cmdExit").PerformClick())
                                              End Sub, ""))
             ui.Add(Edit(Of LookupBearbeiten)(Sub(uc)
+                                                 ' the only row is edited in the grid and never left
                                                  Dim grid = Ui.Find(Of DataGridView)(uc, "dgLookup")
-                                                 CType(grid.DataSource, DataTable).Rows(0)("long") = "Anders"
-                                                 Later(uc, Sub() Ui.Find(Of Button)(uc, "cmdExit").PerformClick(), Sub() Ui.Find(Of Button)(uc, "cmdExit").PerformClick())
+                                                 Dim exitButton = Sub() Ui.Find(Of Button)(uc, "cmdExit").PerformClick()
+                                                 Later(uc, Sub()
+                                                               grid.CurrentCell = grid.Rows(0).Cells("colWiLong")
+                                                               grid.BeginEdit(True)
+                                                               grid.EditingControl.Text = "Anders"
+                                                               grid.EndEdit()
+                                                           End Sub, exitButton, Sub() Ui.Find(Of Button)(uc, "cmdSave").PerformClick(), exitButton)
                                              End Sub, ""))
-            ui.Add(ui.Msg(DialogResult.No)) : ui.Add(ui.Msg(DialogResult.Yes))
+            ui.Add(ui.Msg(DialogResult.No))
             Menu(Ui.Find(Of DataGridView)(host.Main, "dgSchluessel"), "ToolStripMenuItem1")
-            Assert.Equal(2, ui.Messages.Count)
-            Assert.Equal("Wollen Sie die Änderungen wirklich verwerfen?", ui.Messages(1))
-            Assert.Equal("Generalschlüssel", DbFixture.Value("select long from t_schlm_lookup"))
+            Assert.Equal({"Wollen Sie die Änderungen wirklich verwerfen?"}, ui.Messages)
+            Assert.Equal("Anders", DbFixture.Value("select long from t_schlm_lookup"))
         End Using
     End Sub
 

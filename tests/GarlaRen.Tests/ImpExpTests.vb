@@ -183,7 +183,8 @@ Public Class ImpExpTests
     Public Sub Export_writes_the_plan_into_the_template()
         DbFixture.Exec("delete from t_schlm_zylinder")
         DbFixture.Exec("insert into t_schlm_zylinder (anlagen_id, zylinder_nr, zyl_name, zyl_anzahl) values (1, 'Z1', 'Eingang', 2)")
-        DbFixture.Exec("insert into t_schlm_schluessel (anlagen_id, schluessel_nr, schl_name, schl_anzahl, schl_verlust, schl_defekt) values (1, 'S1', 'Haupt', 3, 0, 0)")
+        ' a key as the imports insert it: no loss or defect count given
+        DbFixture.Exec("insert into t_schlm_schluessel (anlagen_id, schluessel_nr, schl_name, schl_anzahl) values (1, 'S1', 'Haupt', 3)")
         DbFixture.Exec("insert into t_schlm_zuweisung_zylinder (anlagen_id, zylinder_nr, schluessel_nr) values (1, 'Z1', 'S1')")
         Dim msgs As List(Of String) = Nothing
         Run(Sub(f) msgs = Answer(Sub() Link(f, "llexport"), DialogResult.OK)).Dispose()
@@ -192,7 +193,7 @@ Public Class ImpExpTests
         Dim cell = Function(r As Integer, c As Integer) CStr(CType(excel.Controls(0), DataGridView).Rows(r - 1).Cells(c - 1).Value)
         Assert.Equal({"Anlage Nord - ", "Hersteller AG" & vbNewLine & "Lieferant KG", "N1"}, {cell(3, 4), cell(6, 4), cell(2, 7)})
         Assert.Equal({"Z1", "Eingang", "2"}, {cell(9, 10), cell(9, 2), cell(9, 3)})
-        Assert.Equal({"S1", "Haupt", "3", "X"}, {cell(8, 11), cell(7, 11), cell(6, 11), cell(9, 11)})
+        Assert.Equal({"S1", "Haupt", "3", "3", "0", "X"}, {cell(8, 11), cell(7, 11), cell(6, 11), cell(5, 11), cell(4, 11), cell(9, 11)})
         excel.Close()
     End Sub
 

@@ -246,6 +246,7 @@ Public Class KeyTests
                                               End Sub))
         ClickKey("S1", "colKeyVerlust")
         Assert.Equal({"Wurde der Schlüssel wirklich gefunden?", "Wurde der Schlüssel wirklich gefunden?"}, m_ui.Messages)
+        Assert.Contains("Bericht: GarlaRen.ReportKeyGefunden.rdlc", slip)
         Assert.Contains("schluessel_nr = S1", slip)
         Assert.Contains("schliessanlage = Anlage Nord", slip)
         Assert.Equal("0", Value("select schl_verlust from t_schlm_schluessel where schluessel_nr = 'S1'"))

@@ -1,6 +1,7 @@
 Imports System.Drawing
 Imports System.Reflection
 Imports GarlaRen
+Imports TORTERIO
 Imports TORTERIO.BLL
 Imports TORTERIO.BLL.Persons
 
@@ -16,6 +17,10 @@ Public Class PersonKeyTests
         DbFixture.Exec("insert into t_schlm_anlage (id, name, nr, lieg_id, obj_id, inaktiv) values (1, 'Anlage Nord', 'N1', '100001', '0001', false), (2, 'Anlage Süd', 'S1', '100001', '0001', false)")
         DbFixture.Exec("insert into t_schlm_schluessel (id, anlagen_id, schluessel_nr, schl_name, schl_anzahl, schl_verlust, schl_defekt) values (1, 1, 'S1', 'Haupt', 5, 0, 0), (2, 1, 'S2', 'Keller', 1, 0, 0), (3, 2, 'T1', 'Tor', 2, 0, 0)")
         DbFixture.Exec("insert into t_schlm_schluessel_unterschluessel (anlagen_id, schluessel_nr, uschluessel_nr) values (1, 'S1', '1'), (1, 'S1', '2')")
+        ' the confirmations' logo
+        Dim logos = IO.Path.Combine(TORTERIO.PlugInLib.PlugInManager.ReportsPath, "Logos")
+        IO.Directory.CreateDirectory(logos)
+        IO.File.Copy(IO.Path.Combine(DbFixture.Repo, "src", "Resources", "Blank.png"), IO.Path.Combine(logos, "LogoSMKopf.png"), True)
     End Sub
 
     ' ---- helpers ----
@@ -198,40 +203,6 @@ Public Class PersonKeyTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub Issue_again_asks_and_passes_the_report_box_to_the_confirmation()
-        DbFixture.Exec("insert into t_schlm_zuweisung_personal (anlagen_id, schluessel_nr, personal_id, datum) values (1, 'S1', '0001002', '01-02-2026')")
-        Using host = OpenMain(), ui As New Ui()
-            Dim views As New List(Of Bestaetigung)
-            ui.Add(Ui.Dlg(Of Form)(Sub(f)
-                        Later(f, Sub()
-                            Ui.Find(Of Button)(f, "cmdObjManInt").PerformClick()
-                            Ui.Find(Of CheckBox)(f, "chkReservierung").Checked = True
-                            Ui.Find(Of CheckBox)(f, "ckShowZuweisungBericht").Checked = True
-                            Ui.Find(Of Button)(f, "cmdSave").PerformClick()
-                            End Sub)
-                        End Sub))
-            ui.Add(PickPersons("0001001", "0001002"))
-            ui.Add(ui.Msg(DialogResult.No))
-            ui.Add(ui.Msg())
-            For i = 1 To 2
-                ui.Add(Ui.Dlg(Of Form)(Sub(f)
-                        views.Add(f.Controls.OfType(Of Bestaetigung).First)
-                        f.Close()
-                        End Sub))
-            Next
-            Dim dg = Grid(host.Main, "dgSchluessel")
-            ClickCell(dg, "colKeyPerZuweisen", RowOf(dg, "schluessel_nr", "S1"))
-            Assert.StartsWith("An die Person (0001002)", ui.Messages(0))
-            Assert.Equal("Speicherung erfolgreich", ui.Messages(1))
-            Assert.Equal(2, views.Count)
-            Dim field = Function(n As String) GetType(Bestaetigung).GetField(n, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(views(0))
-            Assert.Equal({True, False, "0001001"}, {field("m_ShowZuweisungTable"), field("m_ISFirma"), field("m_pnr")})
-            Assert.Equal(True, DbFixture.Value("select reservierung from t_schlm_zuweisung_personal where personal_id = '0001001'"))
-            Assert.Equal(1, Count("select count(*) from t_schlm_zuweisung_personal where personal_id = '0001002'"))
-        End Using
-    End Sub
-
     ' ---- SM-40, SM-51, SM-15 Rückgabe ----
 
     Private Shared Sub Holders()
@@ -258,23 +229,28 @@ Public Class PersonKeyTests
         Holders()
         Using host = OpenMain(), ui As New Ui()
             Dim dg = Grid(host.Main, "dgSchluessel")
-            Dim nodes As New List(Of String)
+            Dim nodes As New List(Of String), texts As New List(Of String)
             ui.Add(Ui.Dlg(Of Form)(Sub(f)
                         nodes.AddRange(Ui.Find(Of TreeView)(f, "TVKeyRueckgabe").Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
-                        ReturnKeys(f, "TVKeyRueckgabe", "radKeyVerlust", False, "Müller")
+                        ReturnKeys(f, "TVKeyRueckgabe", "radKeyVerlust", True, "Müller")
                         End Sub))
+            ui.Add(Ui.Report(texts))
             ClickCell(dg, "colKeyRueckgabe", RowOf(dg, "schluessel_nr", "S1"))
+            Assert.Contains("Bestaetigung = Verlustbestätigung", texts(0))
+            Assert.Contains("TextEmpfRueck = Verlustmeldung durch", texts(0))
+            Assert.Contains("Nummer=S1 - 1 (Anzahl:1)", texts(0))
             Assert.Equal({"Müller, Hans - 1", "Schmidt, Eva", "Wachdienst GmbH"}, nodes.OrderBy(Function(x) x))
             Assert.Equal(0, Count("select count(*) from t_schlm_zuweisung_personal where id = 1"))
             Assert.Equal(1, Count("select schl_verlust from t_schlm_schluessel where id = 1"))
             Assert.Equal(1, Count("select count(*) from t_schlm_historie where schluesselautoid = 1 and art = 'Verlust' and pnr = '0001001' and newvalue = 'zurück' and unterschluesselnr = '1'"))
             Assert.Equal(0, Count("select count(*) from t_fm_termine"))
             ' the company's key comes back defective, with its confirmation
-            Dim shown As New List(Of String)
             ui.Add(Ui.Dlg(Of Form)(Sub(f) ReturnKeys(f, "TVKeyRueckgabe", "radKeyDefekt", True, "Wachdienst")))
-            ui.Add(CloseWindow(shown))
+            ui.Add(Ui.Report(texts))
             ClickCell(dg, "colKeyRueckgabe", RowOf(dg, "schluessel_nr", "S1"))
-            Assert.Equal({"Bestaetigung"}, shown)
+            Assert.Contains("Bestaetigung = Rückgabebestätigung(Defekt)", texts(1))
+            Assert.Contains("AusgegebenAn = Rückgabe von Wachdienst GmbH", texts(1))
+            Assert.Contains("TextDatum = Datum der Rückgabe", texts(1))
             Assert.Equal(1, Count("select schl_defekt from t_schlm_schluessel where id = 1"))
             Assert.Equal({"2"}, DbFixture.Ds.RunQuery("select id from t_schlm_zuweisung_personal where anlagen_id = 1").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
             Assert.Equal(1, Count("select count(*) from t_schlm_historie_erweitert where pnr = '5' and aktion2 = 'Rückgabe/Defekt'"))
@@ -286,8 +262,10 @@ Public Class PersonKeyTests
         Holders()
         Using host = OpenMain(), ui As New Ui()
             Dim dg = Grid(host.Main, "dgPersonal")
+            Dim shownSystem As Object = Nothing
             ui.Add(Ui.Dlg(Of Form)(Sub(f)
                         Later(f, Sub()
+                            shownSystem = Ui.Find(Of ComboBox)(f, "cmbSA").SelectedValue
                             Ui.Find(Of ComboBox)(f, "cmbSA").SelectedValue = 2
                             Ui.Find(Of TreeView)(f, "TVPersKeyRueck").Nodes(0).Checked = True
                             Ui.Find(Of ComboBox)(f, "cmbSA").SelectedValue = 1
@@ -299,26 +277,9 @@ Public Class PersonKeyTests
             Assert.Equal({"Zuweisung wurde gelöscht"}, ui.Messages)
             Assert.Equal(0, Count("select count(*) from t_schlm_zuweisung_personal where personal_id = '0001001'"))
             Assert.Equal(2, Count("select count(*) from t_schlm_historie where pnr = '0001001' and art = 'Rückgabe'"))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub Toolbar_return_picks_a_company()
-        Holders()
-        Using host = OpenMain(), ui As New Ui()
-            Dim shown As New List(Of String)
-            ui.Add(PickRow("5"))
-            ui.Add(Ui.Dlg(Of Form)(Sub(f) ReturnKeys(f, "TVPersKeyRueck", "radKeyDefekt", True, "S1")))
-            ui.Add(CloseWindow(shown))
-            ui.Add(ui.Msg())
-            Ui.Find(Of Button)(host.Main, "cmdRueckgabe").PerformClick()
-            Assert.Equal({"Bestaetigung"}, shown)
-            Assert.Equal(0, Count("select count(*) from t_schlm_zuweisung_personal where firmenid = 5"))
-            Assert.Equal(1, Count("select schl_defekt from t_schlm_schluessel where id = 1"))
-            ' cancelled picker: nothing opens
-            ui.Add(Ui.Dlg(Of FAuswahl)(Sub(a) a.cmdAbbrechen.PerformClick()))
-            Ui.Find(Of Button)(host.Main, "cmdRueckgabe").PerformClick()
-            Assert.Equal(3, Count("select count(*) from t_schlm_zuweisung_personal"))
+            ' the system box shows the current system; each return is recorded under its key's own system
+            Assert.Equal(1, shownSystem)
+            Assert.Equal({"S1|1", "T1|2"}, DbFixture.Ds.RunQuery("select schluesselnr || '|' || anlagenid from t_schlm_historie_erweitert where aktion2 = 'Rückgabe/Normal' order by 1").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
         End Using
     End Sub
 
@@ -465,8 +426,9 @@ Public Class PersonKeyTests
     <Fact>
     Public Sub Confirmations_list_persons_and_companies_print_and_save_edits()
         Holders()
+        PropertyService.Set("RKVView.Costumer", "OBSARIA")
         Using host = OpenMain(), ui As New Ui()
-            Dim shown As New List(Of String)
+            Dim texts As New List(Of String)
             Dim listed As New List(Of String)
             ui.Add(Ui.Dlg(Of SMPersAusdrucken)(Sub(f)
                             Later(f, Sub()
@@ -475,6 +437,9 @@ Public Class PersonKeyTests
                                 listed.AddRange(table().Rows.Cast(Of DataRow).Select(Function(r) CStr(r("ident")) & "|" & CStr(r("schluessel_nr")) & "|" & If(IsDBNull(r("ErinnerungsDT")), "", CDate(r("ErinnerungsDT")).ToString("dd.MM.yyyy"))))
                                 Ui.Find(Of Button)(f, "cmdAlle").PerformClick()
                                 Ui.Find(Of Button)(f, "cmdAusgabe").PerformClick()
+                                Ui.Find(Of Button)(f, "cmdKeine").PerformClick()
+                                dg.Rows(RowOf(dg, "ident", "Müller, Hans")).Cells("colCkKey").Value = True
+                                Ui.Find(Of Button)(f, "cmdVerlust").PerformClick()
                                 Dim cell = Function(c As String) dg.Rows(RowOf(dg, "ident", "Schmidt, Eva")).Cells(c)
                                 cell("colUkey").Value = "1"
                                 CType(cell("colUkey").OwningRow.DataBoundItem, DataRowView).EndEdit()   ' the user leaves the row
@@ -486,8 +451,8 @@ Public Class PersonKeyTests
                                 Ui.Find(Of Button)(f, "cmdExit").PerformClick()
                                 End Sub)
                             End Sub))
-            For i = 1 To 3
-                ui.Add(CloseWindow(shown))
+            For i = 1 To 4
+                ui.Add(Ui.Report(texts))
             Next
             ui.Add(ui.Msg())
             ui.Add(ui.Msg())
@@ -500,7 +465,13 @@ Public Class PersonKeyTests
             Ui.Find(Of Button)(host.Main, "cmdAlle").PerformClick()
             Ui.Find(Of Button)(host.Main, "cmdBestDrucken").PerformClick()
             Assert.Equal({"Müller, Hans|S1 - 1|13.01.2027", "Schmidt, Eva|S1|", "Wachdienst GmbH|S1|"}, listed.OrderBy(Function(x) x))
-            Assert.Equal(Enumerable.Repeat("BestaetigungPersonenAusgabe", 3), shown)
+            Assert.Equal(4, texts.Count)
+            Assert.All(texts.Take(3), Sub(t) Assert.Contains("Bericht: GarlaRen.ReportAusgabe_OBSARIA.rdlc", t))
+            Assert.All(texts.Take(3), Sub(t) Assert.Contains("Bestaetigung = Ausgabebestätigung", t))
+            Assert.Contains(texts, Function(t) t.Contains("NummerOhneAnzahl=S1 - 1; name=Haupt ; ArtMehrfach=; pnr=0001001; ident=Müller, Hans"))
+            Assert.Contains("Bestaetigung = Verlustbestätigung", texts(3))
+            Assert.Contains("NameAusgabe = Müller, Hans", texts(3))
+            Assert.Contains("AusgegebenVon = admin", texts(3))
             Assert.Contains(ui.Messages, Function(m) m.StartsWith("Die Unteschlüsselnummer (1) ist bereits vergeben."))
             Assert.Equal("Änderungen wurden erfolgreich gespeichert ", ui.Messages.Last)
             Assert.Equal("7", CStr(DbFixture.Value("select schluessel_unternr from t_schlm_zuweisung_personal where id = 2")))
@@ -511,5 +482,6 @@ Public Class PersonKeyTests
             Ui.Find(Of Button)(host.Main, "cmdBestDrucken").PerformClick()
             Assert.Equal("Wählen Sie eine Person oder eine Firma aus", ui.Messages.Last)
         End Using
+        PropertyService.Values.Remove("RKVView.Costumer")
     End Sub
 End Class

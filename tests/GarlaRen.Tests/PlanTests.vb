@@ -134,9 +134,7 @@ Public Class PlanTests
 
     Private Shared Sub RightClickKey(ByVal host As Start.HostForm, ByVal nr As String)
         Dim dg = Ui.Find(Of DataGridView)(host.Main, "dgSchluessel")
-        Dim row = dg.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("colKeyNr").Value) = nr)
-        Dim e = Activator.CreateInstance(GetType(DataGridViewCellContextMenuStripNeededEventArgs), BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public, Nothing, {row.Cells("colKeyNr").ColumnIndex, row.Index}, Nothing)
-        Ui.Raise(dg, "OnCellContextMenuStripNeeded", CType(e, EventArgs))
+        Ui.RightPress(dg, "colKeyNr", dg.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("colKeyNr").Value) = nr).Index)
     End Sub
 
     Private Shared Function Item(ByVal host As Start.HostForm, ByVal name As String) As ToolStripMenuItem
@@ -203,6 +201,10 @@ Public Class PlanTests
             Assert.DoesNotContain(Props("T002"), Function(p) p.StartsWith("Schlüsselzugang"))
             Assert.Equal("Schlüsselmanagement Zugang Tür;SM_KeyzugangTuer", SessionService.Get("PropertyColor_SetColorProperty", ""))
             Assert.Empty(ui.Messages)
+            ' "Hervorhebung löschen" clears the doors too
+            Ui.Find(Of Button)(host.Main, "cmdHervorhebungLoeschen").PerformClick()
+            Assert.DoesNotContain(Props("T001"), Function(p) p.StartsWith("Schlüsselzugang"))
+            Assert.DoesNotContain(Props("T003"), Function(p) p.StartsWith("Schlüsselzugang"))
 
             ' A person without keys: nothing to colour.
             ui.Add(ui.Msg())

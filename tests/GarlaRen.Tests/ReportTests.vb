@@ -49,36 +49,6 @@ Public Class ReportTests
 
     ' ---- helpers ----
 
-    Private Shared Function Viewer(ByVal c As Control) As ReportViewer
-        If TypeOf c Is ReportViewer Then Return CType(c, ReportViewer)
-        For Each ch As Control In c.Controls
-            Dim v = Viewer(ch)
-            If v IsNot Nothing Then Return v
-        Next
-        Return Nothing
-    End Function
-
-    Private Shared Function Text(ByVal v As ReportViewer) As String
-        Return v.Controls.OfType(Of TextBox).First.Text
-    End Function
-
-    ''' <summary>Answers the next window showing a report: once the report is shown, keeps its text and closes it.</summary>
-    Private Shared Function Report(ByVal texts As List(Of String)) As Func(Of Form, Boolean)
-        Return Function(f)
-                   Dim v = Viewer(f)
-                   If v Is Nothing Then Return False
-                   Dim t As New Timer With {.Interval = 50}
-                   AddHandler t.Tick, Sub()
-                                          If Text(v) = "" Then Return
-                                          t.Stop()
-                                          texts.Add(Text(v))
-                                          f.Close()
-                                      End Sub
-                   t.Start()
-                   Return True
-               End Function
-    End Function
-
     ''' <summary>Handles the next plain dialog later, so that the dialogs it opens are answered by the next handlers.</summary>
     Private Shared Function Later(ByVal act As Action(Of Form)) As Func(Of Form, Boolean)
         Return Ui.Dlg(Of Form)(Sub(f) f.BeginInvoke(New Action(Sub() act(f))))
@@ -105,7 +75,7 @@ Public Class ReportTests
                                      Ui.Find(Of CheckBox)(f, "ckBestaetigung").Checked = True
                                      Ui.Find(Of RadioButton)(f, radio).Checked = True
                                      Ui.Find(Of Button)(f, "cmdSave").PerformClick()
-                                 End Sub), Report(texts))
+                                 End Sub), Ui.Report(texts))
             ClickCell(Ui.Find(Of DataGridView)(main, "dgSchluessel"), "colKeyRueckgabe")
             Assert.Empty(ui.Messages)
         End Using
@@ -115,8 +85,8 @@ Public Class ReportTests
     ' ---- RP-01..05 Bestaetigung ----
 
     <Fact>
-    Public Sub Return_loss_and_defect_confirmations_name_holder_key_and_system()
-        DbFixture.Exec("insert into t_schlm_zuweisung_personal (anlagen_id, schluessel_nr, personal_id, datum) select anlagen_id, schluessel_nr, personal_id, datum from t_schlm_zuweisung_personal, generate_series(1, 2)")
+    Public Sub Customer_setting_chooses_the_layout_and_its_parameters()
+        DbFixture.Exec("insert into t_schlm_zuweisung_personal (anlagen_id, schluessel_nr, personal_id, datum) select anlagen_id, schluessel_nr, personal_id, datum from t_schlm_zuweisung_personal, generate_series(1, 3)")
         Using host = Ui.OpenMain()
             Dim t = ReturnKey(host.Main, "radKeyNormal")
             Assert.Contains("Bericht: GarlaRen.ReportAusgabe.rdlc", t)
@@ -129,25 +99,8 @@ Public Class ReportTests
             Assert.Contains("Nummer=S1 (Anzahl:1); NummerOhneAnzahl=S1; name=Haupt ; ArtMehrfach=Wende / ; pnr=0001001; ident=Müller, Hans; dstnrk=Techniker; Organisation=Haustechnik; Email=hans.mueller@example.org", t)
             Assert.Contains("Zylinder_NR=Z1; ZYL_Name=Eingang; TUER_ID=1000010001EG00T001", t)
             Assert.Contains("ShowSchluesselZylinderZuw = False", t)
-            t = ReturnKey(host.Main, "radKeyVerlust")
-            Assert.Contains("Bestaetigung = Verlustbestätigung", t)
-            Assert.Contains("TextEmpfRueck = Verlustmeldung durch", t)
-            Assert.Contains("AusgabeText = Verlusttext", t)
-            t = ReturnKey(host.Main, "radKeyDefekt")
-            Assert.Contains("Bestaetigung = Rückgabebestätigung(Defekt)", t)
-            Assert.Contains("TextDatum = Datum der Rückgabe", t)
-        End Using
-        Assert.Equal(0, CInt(DbFixture.Value("select count(*) from t_schlm_zuweisung_personal")))
-        Assert.Equal(2, CInt(DbFixture.Value("select schl_verlust from t_schlm_schluessel")))
-        Assert.Equal(1, CInt(DbFixture.Value("select schl_defekt from t_schlm_schluessel")))
-    End Sub
-
-    <Fact>
-    Public Sub Customer_setting_chooses_the_layout_and_its_parameters()
-        DbFixture.Exec("insert into t_schlm_zuweisung_personal (anlagen_id, schluessel_nr, personal_id, datum) select anlagen_id, schluessel_nr, personal_id, datum from t_schlm_zuweisung_personal, generate_series(1, 2)")
-        Using host = Ui.OpenMain()
             PropertyService.Set("RKVView.Costumer", "JALLERIX")
-            Dim t = ReturnKey(host.Main, "radKeyNormal")
+            t = ReturnKey(host.Main, "radKeyNormal")
             Assert.Contains("Bericht: GarlaRen.ReportAusgabe_JALLERIX.rdlc", t)
             Assert.DoesNotContain("DatumAusRueckgabe", t)
             PropertyService.Set("RKVView.Costumer", "VELDALIX")
@@ -169,7 +122,7 @@ Public Class ReportTests
     Public Sub Blank_forms_from_the_system_menu_and_the_default_logo()
         File.Delete(m_Logo)
         Dim texts As New List(Of String)
-        Using ui As New Ui(Report(texts)), host = Ui.OpenMain()
+        Using ui As New Ui(Ui.Report(texts)), host = Ui.OpenMain()
             Dim dg = Ui.Find(Of DataGridView)(host.Main, "dgAnlagen")
             dg.Rows(0).Selected = True
             Dim menu = Item(host.Main, "LeeresFormularAusgabe").Owner
@@ -179,13 +132,14 @@ Public Class ReportTests
             Using b As New Bitmap(1, 1)
                 b.Save(m_Logo)
             End Using
-            ui.Add(Report(texts))
+            ui.Add(Ui.Report(texts))
             click.Invoke(menu, {New ToolStripItemClickedEventArgs(Item(host.Main, "LeeresFormularRückgabe"))})
         End Using
         Assert.Contains("Bericht: GarlaRen.LeeresFormular.rdlc", texts(0))
         Assert.Contains("Bestaetigung = Ausgabebestätigung", texts(0))
         Assert.Contains("TextEmpfRueck = Empfänger", texts(0))
         Assert.Contains("Nummer=; NummerOhneAnzahl=vier", texts(0))
+        Assert.Contains("Anmerkung=vier", texts(0))
         Assert.Contains("LogoSMKopf = file://" & Path.GetDirectoryName(m_Logo) & "\LogoSMKopf.png", texts(0))
         Assert.Contains("LogoSMKopf = file://" & m_Logo, texts(1))
         Assert.Contains("Bestaetigung = Rückgabebestätigung", texts(1))
@@ -208,25 +162,33 @@ Public Class ReportTests
                                      Ui.Find(Of Button)(f, "cmdObjManInt").PerformClick()
                                      Ui.Find(Of CheckBox)(f, "ckUebernahme").Checked = True
                                      Ui.Find(Of CheckBox)(f, "ckShowZuweisungBericht").Checked = True
+                                     Ui.Find(Of CheckBox)(f, "chkReservierung").Checked = True
+                                     Ui.Find(Of TextBox)(f, "tbAnmerkung").Text = "neu"
                                      Ui.Find(Of Button)(f, "cmdSave").PerformClick()
                                  End Sub),
                            Ui.Dlg(Of TORTERIO.BLL.Persons.PersonSelector)(Sub(f)
-                                                                              f.Persons.Select("pnr = '0001002'")(0)("auswahl") = True
+                                                                              f.Persons.Select("pnr in ('0001001', '0001002')").ToList.ForEach(Sub(r) r("auswahl") = True)
                                                                               f.cmdOK.PerformClick()
-                                                                          End Sub), Report(texts))
+                                                                          End Sub))
+            ' 0001001 holds the key already: asked, and not issued again
+            u.Add(u.Msg(DialogResult.No)) : u.Add(u.Msg()) : u.Add(Ui.Report(texts)) : u.Add(Ui.Report(texts))
             ClickCell(Ui.Find(Of DataGridView)(host.Main, "dgSchluessel"), "colKeyPerZuweisen")
+            Assert.StartsWith("An die Person (0001001)", u.Messages(0))
         End Using
-        Dim t = texts.Single
+        Dim t = texts.Single(Function(x) x.Contains("Schmidt, Eva"))
         Assert.Contains("Bestaetigung = Ausgabebestätigung", t)
         Assert.Contains("AusgegebenAn = Ausgegeben an Schmidt, Eva", t)
         Assert.Contains("AusgegebenVon = Die Ausgabe erfolgte von admin", t)
         Assert.Contains("Nummer=S1 (Anzahl:1); NummerOhneAnzahl=S1; name=Haupt ; ArtMehrfach=Wende / ; pnr=0001002; ident=Schmidt, Eva", t)
+        Assert.Contains("Anmerkung=neu; Anzahl=1", t)
         Assert.Contains("ShowSchluesselZylinderZuw = True", t)
-        Assert.Equal(1, CInt(DbFixture.Value("select count(*) from t_schlm_zuweisung_personal where personal_id = '0001002'")))
+        Assert.Equal(True, DbFixture.Value("select reservierung from t_schlm_zuweisung_personal where personal_id = '0001002'"))
+        Assert.Equal(1, CInt(DbFixture.Value("select count(*) from t_schlm_zuweisung_personal where personal_id = '0001001'")))
     End Sub
 
     <Fact>
     Public Sub Person_return_confirmation_from_the_toolbar()
+        PropertyService.Set("RKVView.Costumer", "VELDALIX")
         Dim texts As New List(Of String)
         Using ui As New Ui(Ui.Dlg(Of TORTERIO.BLL.FAuswahl)(Sub(f)
                                                               f.Grid.CurrentCell = f.Grid.Rows(0).Cells(0)
@@ -237,66 +199,22 @@ Public Class ReportTests
                                      Ui.Find(Of CheckBox)(f, "ckBestaetigung").Checked = True
                                      Ui.Find(Of RadioButton)(f, "radKeyDefekt").Checked = True
                                      Ui.Find(Of Button)(f, "cmdSave").PerformClick()
-                                 End Sub), Report(texts)), host = Ui.OpenMain()
+                                 End Sub), Ui.Report(texts)), host = Ui.OpenMain()
             Ui.Find(Of Button)(host.Main, "cmdRueckgabe").PerformClick()
             Assert.Equal({"Zuweisung wurde gelöscht"}, ui.Messages)
+            ' a cancelled person picker opens nothing
+            DbFixture.Exec("insert into t_schlm_zuweisung_personal (anlagen_id, schluessel_nr, personal_id, datum) values (1, 'S1', '0001002', '01-02-2026')")
+            ui.Add(Ui.Dlg(Of TORTERIO.BLL.FAuswahl)(Sub(a) a.cmdAbbrechen.PerformClick()))
+            Ui.Find(Of Button)(host.Main, "cmdRueckgabe").PerformClick()
+            Assert.Equal(1, CInt(DbFixture.Value("select count(*) from t_schlm_zuweisung_personal")))
         End Using
         Dim t = texts.Single
+        Assert.Contains("Bericht: GarlaRen.ReportAusgabe_VELDALIX.rdlc", t)
+        Assert.Contains("Zylindernummer = Z1", t)
         Assert.Contains("Bestaetigung = Rückgabebestätigung(Defekt)", t)
         Assert.Contains("AusgegebenAn = Rückgabe von Müller, Hans", t)
         Assert.Contains("Nummer=S1 (Anzahl:1); NummerOhneAnzahl=S1", t)
-        Assert.Equal(0, CInt(DbFixture.Value("select count(*) from t_schlm_zuweisung_personal")))
-    End Sub
-
-    ' ---- RP-06 BestaetigungPersonenAusgabe ----
-
-    <Fact>
-    Public Sub Printed_confirmations_per_person_from_the_staff_tab()
-        Dim texts As New List(Of String)
-        Using host = Ui.OpenMain(), u As New Ui(Later(Sub(f)
-                                     Dim dg = Ui.Find(Of DataGridView)(f, "dgPersonal")
-                                     dg.Rows(0).Cells("colCkKey").Value = True
-                                     Ui.Find(Of Button)(f, "cmdAusgabe").PerformClick()
-                                     Ui.Find(Of Button)(f, "cmdVerlust").PerformClick()
-                                     Ui.Find(Of Button)(f, "cmdExit").PerformClick()
-                                 End Sub), Report(texts))
-            PropertyService.Set("RKVView.Costumer", "OBSARIA")
-            u.Add(Report(texts))
-            Dim dg = Ui.Find(Of DataGridView)(host.Main, "dgPersonal")
-            Dim page = CType(dg.Parent, Control)
-            While Not TypeOf page Is TabPage
-                page = page.Parent
-            End While
-            CType(page.Parent, TabControl).SelectedTab = CType(page, TabPage)
-            Ui.Pump()
-            dg.Rows(0).Cells("colCkPnrID").Value = True
-            Ui.Find(Of Button)(host.Main, "cmdBestDrucken").PerformClick()
-            Assert.Empty(u.Messages)
-        End Using
-        Assert.Contains("Bericht: GarlaRen.ReportAusgabe_OBSARIA.rdlc", texts(0))
-        Assert.Contains("Bestaetigung = Ausgabebestätigung", texts(0))
-        Assert.Contains("AusgegebenVon = admin", texts(0))
-        Assert.Contains("Nummer=S1 (Anzahl:1); NummerOhneAnzahl=S1; name=Haupt ; ArtMehrfach=Wende / ; pnr=0001001; ident=Müller, Hans; dstnrk=Techniker; Organisation=Haustechnik", texts(0))
-        Assert.Contains("Bestaetigung = Verlustbestätigung", texts(1))
-        Assert.Contains("NameAusgabe = Müller, Hans", texts(1))
-    End Sub
-
-    ' ---- RP-07, SM-42 ----
-
-    <Fact>
-    Public Sub Found_key_lowers_the_loss_count_and_shows_the_slip()
-        Dim texts As New List(Of String)
-        Using ui As New Ui(), host = Ui.OpenMain()
-            ui.Add(ui.Msg(DialogResult.Yes))
-            ui.Add(Report(texts))
-            ClickCell(Ui.Find(Of DataGridView)(host.Main, "dgSchluessel"), "colKeyVerlust")
-            Assert.Equal({"Wurde der Schlüssel wirklich gefunden?"}, ui.Messages)
-        End Using
-        Assert.Contains("Bericht: GarlaRen.ReportKeyGefunden.rdlc", texts.Single)
-        Assert.Contains("schluessel_nr = S1", texts.Single)
-        Assert.Contains("schliessanlage = Anlage Nord", texts.Single)
-        Assert.Equal(0, CInt(DbFixture.Value("select schl_verlust from t_schlm_schluessel")))
-        Assert.Equal("Wiedergefunden", DbFixture.Value("select aktion2 from t_schlm_historie_erweitert").ToString)
+        Assert.Equal(1, CInt(DbFixture.Value("select schl_defekt from t_schlm_schluessel")))
     End Sub
 
     ' ---- RP-08 ----
@@ -317,7 +235,7 @@ Public Class ReportTests
             For i = 0 To 7
                 cb.SelectedIndex = i
                 Ui.Find(Of Button)(f, "cmdShow").PerformClick()
-                Dim t = Text(Ui.Find(Of ReportViewer)(f, "repView"))
+                Dim t = Ui.ReportText(Ui.Find(Of ReportViewer)(f, "repView"))
                 Assert.Contains("Bericht: " & CStr(cb.SelectedValue), t)
                 Assert.Contains("Schliessanlage = Anlage Nord", t)
                 Assert.Contains(expected(i), t, StringComparison.OrdinalIgnoreCase)
@@ -335,7 +253,7 @@ Public Class ReportTests
             Ui.Find(Of Button)(f, "cmdShow").PerformClick()
             Ui.Pump()
             Assert.Equal({"Fehler beim Laden des Berichts!Ungültige Schließanlagen-Id."}, ui.Messages)
-            Assert.Equal("", Text(Ui.Find(Of ReportViewer)(f, "repView")))
+            Assert.Equal("", Ui.ReportText(Ui.Find(Of ReportViewer)(f, "repView")))
         End Using
     End Sub
 

@@ -103,6 +103,50 @@ Public Class Ui
                End Function
     End Function
 
+    ''' <summary>The report viewer on a form, if any.</summary>
+    Public Shared Function Viewer(ByVal c As Control) As Microsoft.Reporting.WinForms.ReportViewer
+        If TypeOf c Is Microsoft.Reporting.WinForms.ReportViewer Then Return CType(c, Microsoft.Reporting.WinForms.ReportViewer)
+        For Each ch As Control In c.Controls
+            Dim v = Viewer(ch)
+            If v IsNot Nothing Then Return v
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>The text the report viewer shows.</summary>
+    Public Shared Function ReportText(ByVal v As Microsoft.Reporting.WinForms.ReportViewer) As String
+        Return v.Controls.OfType(Of TextBox).First.Text
+    End Function
+
+    ''' <summary>Answers the next window showing a report: once the report is shown, keeps its text and closes it.</summary>
+    Public Shared Function Report(ByVal texts As List(Of String)) As Func(Of Form, Boolean)
+        Return Function(f)
+                   Dim v = Viewer(f)
+                   If v Is Nothing Then Return False
+                   Dim t As New System.Windows.Forms.Timer With {.Interval = 50}
+                   AddHandler t.Tick, Sub()
+                                          If ReportText(v) = "" Then Return
+                                          t.Stop()
+                                          texts.Add(ReportText(v))
+                                          f.Close()
+                                      End Sub
+                   t.Start()
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>A right mouse press on a cell, beside its text, through the grid's own mouse handling (its tab shown first).</summary>
+    Public Shared Sub RightPress(ByVal dg As DataGridView, ByVal column As String, ByVal row As Integer)
+        Dim page As Control = dg
+        While page IsNot Nothing AndAlso Not TypeOf page Is TabPage
+            page = page.Parent
+        End While
+        If page IsNot Nothing Then CType(page.Parent, TabControl).SelectedTab = CType(page, TabPage)
+        Pump()
+        Dim r = dg.GetCellDisplayRectangle(dg.Columns(column).Index, row, False)
+        Raise(dg, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, r.Right - 2, r.Y + r.Height \ 2, 0))
+    End Sub
+
     ''' <summary>Raises a control's protected On... method (a cell click, a mouse press) as the user's action would.</summary>
     Public Shared Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
         Dim t = target.GetType

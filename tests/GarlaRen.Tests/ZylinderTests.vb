@@ -206,6 +206,8 @@ Public Class ZylinderTests
             Assert.Equal("E.001", CStr(sel.Rows(0).DataBoundItem("innenTRSNR")))
             Assert.Equal("E.002", CStr(sel.Rows(0).DataBoundItem("aussenTRSNR")))
             Assert.Equal({"0.01|Z1"}, tz.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.DataBoundItem("tuer_idAnzeige") & "|" & r.DataBoundItem("zylinder_nr")))
+            ' the plan shows one current value per property: the door's earlier "Nein" is gone
+            Assert.Equal({"Ja"}, TORTERIO.PlugInLib.PlugInManager.Published(T1).Values.SelectMany(Function(c) c.Values).Where(Function(v) v.Caption = "Zylinder zugewiesen").Select(Function(v) CStr(v.Value)))
         End Using
     End Sub
 
@@ -256,6 +258,28 @@ Public Class ZylinderTests
             Assert.Empty(Doors("Z2"))
             Assert.Equal(0, tz.Rows.Count)
             Assert.Equal(1, Count("t_schlm_historie_erweitert where aktion2 = 'Zylinder entfernt' and zylindernr = 'Z2'"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Door_panel_headers_sort_its_columns_and_leave_the_blank_one()
+        DbFixture.Exec("insert into t_schlm_zuweisung_tuer_sonst (anlagen_id, zylinder_nr, tuer_id) values (1, 'Z1', @p0), (1, 'Z2', @p1)", T1, T2)
+        Using ui As New Ui(), host = OpenWithPlan(T1, T2)
+            Dim tz = Ui.Find(Of DataGridView)(host.Main, "dgTuerZylinder")
+            Dim order = Function() tz.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.DataBoundItem("zylinder_nr"))).ToArray
+            ' a click on a header through the grid's own mouse handling
+            Dim click = Sub(col As String)
+                            Dim r = tz.GetCellDisplayRectangle(tz.Columns(col).Index, -1, False)
+                            Dim e As New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)
+                            Ui.Raise(tz, "OnMouseDown", e) : Ui.Raise(tz, "OnMouseUp", e) : Ui.Raise(tz, "OnMouseClick", e)
+                            Ui.Pump()
+                        End Sub
+            click("colZylZylinderID") : click("colZylZylinderID")
+            Assert.Equal({"Z2", "Z1"}, order())
+            click("colZylFill")
+            Assert.Equal({"Z2", "Z1"}, order())
+            Assert.Equal(SortOrder.None, tz.Columns("colZylFill").HeaderCell.SortGlyphDirection)
+            Assert.Empty(ui.Messages)
         End Using
     End Sub
 
