@@ -124,8 +124,11 @@ Public Class Ui
                    Dim v = Viewer(f)
                    If v Is Nothing Then Return False
                    Dim t As New System.Windows.Forms.Timer With {.Interval = 50}
+                   Dim ticks = 0
+                   ' A report that stays empty (its data failed) is taken as it is after five seconds.
                    AddHandler t.Tick, Sub()
-                                          If ReportText(v) = "" Then Return
+                                          ticks += 1
+                                          If ReportText(v) = "" AndAlso ticks < 100 Then Return
                                           t.Stop()
                                           texts.Add(ReportText(v))
                                           f.Close()
