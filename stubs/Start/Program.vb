@@ -1,6 +1,7 @@
 ' The start program: does the facility-management host's part, which is not available here. It sets the de-DE
-' culture, reads the settings (database, user, the host's customer layout and signing), creates the host's project with its data source and the plug-in
-' manager, puts a new SmMain on a form beside the plan list (the CAD stand-in) and runs.
+' culture, reads the settings (database, user, the host's customer layout and signing), creates the host's project
+' with its data source and the plug-in manager, puts a new SmMain on a form beside the plan list (the CAD stand-in)
+' and runs.
 Imports System.Configuration
 Imports System.Globalization
 Imports System.Threading
