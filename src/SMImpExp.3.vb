@@ -101,8 +101,8 @@ Partial Public Class SMImpExp
 
                 ' Free keys = total − lost − personnel assignments; for example 10 − 1 − 3 = 6.
                 ' The assignment count is also returned as ver_key.
-                querylsschlliste = "select schluessel_nr,mehrfach,id,schl_name,art,schl_anzahl,schl_verlust,schl_defekt, (schl_anzahl-schl_verlust-(select count(schluessel_nr) as cnt_vergeben from  t_schlm_zuweisung_personal where t_schlm_zuweisung_personal.schluessel_nr="
-                querylsschlliste = querylsschlliste & "t_schlm_schluessel.schluessel_nr)) as freie_schluessel,(select count(schluessel_nr) as cnt_vergeben from  t_schlm_zuweisung_personal where t_schlm_zuweisung_personal.schluessel_nr= t_schlm_schluessel.schluessel_nr) as ver_key from t_schlm_schluessel where anlagen_id = " & m_SAId
+                querylsschlliste = "select schluessel_nr,mehrfach,id,schl_name,art,schl_anzahl,schl_verlust,schl_defekt, (schl_anzahl-schl_verlust-(select count(schluessel_nr) as cnt_vergeben from  t_schlm_zuweisung_personal where t_schlm_zuweisung_personal.anlagen_id=t_schlm_schluessel.anlagen_id and t_schlm_zuweisung_personal.schluessel_nr="
+                querylsschlliste = querylsschlliste & "t_schlm_schluessel.schluessel_nr)) as freie_schluessel,(select count(schluessel_nr) as cnt_vergeben from  t_schlm_zuweisung_personal where t_schlm_zuweisung_personal.anlagen_id=t_schlm_schluessel.anlagen_id and t_schlm_zuweisung_personal.schluessel_nr= t_schlm_schluessel.schluessel_nr) as ver_key from t_schlm_schluessel where anlagen_id = " & m_SAId
                 dt_schlliste = m_ds.RunQuery(querylsschlliste)
                 ' Keys are laid out across the sheet, one column each from column K (11), with
                 ' their attributes in rows 2 to 8.

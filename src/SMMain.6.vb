@@ -192,6 +192,7 @@ Partial Public Class SmMain
         If e.ClickedItem.Text = "Hinzufügen" Then
             Dim fKeyEdit = New SMSchluesselEdit(m_datasource, ModeEnum.Neu, "", cbSchliessanlage.SelectedValue)
             Dim fKeyEditForm = CreateForm4UserControl("RKV-View Schlüsselmanagement", My.Resources.alsavex_24, fKeyEdit, FormBorderStyle.FixedDialog)
+            cmnuSMK.Close()
             If fKeyEditForm.ShowDialog(Me) = DialogResult.OK Then
                 FillSMSchluesselliste()
             End If
@@ -236,6 +237,7 @@ Partial Public Class SmMain
         If e.ClickedItem.Text = "Hinzufügen" Then
             Dim fFirma = New SMFirma(m_datasource, ModeEnum.Neu, "", cbSchliessanlage.SelectedValue)
             Dim fFirmaForm = CreateForm4UserControl("RKV-View Schlüsselmanagement", My.Resources.alsavex_24, fFirma, FormBorderStyle.FixedDialog)
+            cmnuSMF.Close()
             If fFirmaForm.ShowDialog(Me) = DialogResult.OK Then
                 FillSMSchluesselliste()
                 FillSMFirmenliste()

@@ -330,6 +330,7 @@ Partial Public Class SmMain
         If e.ClickedItem.Text = "Hinzufügen" Then
             Dim saEdit As New SMAnalgeEdit(m_datasource, ModeEnum.Neu, "")
             Dim frmSA = CreateForm4UserControl("RKV-View Schlüsselmanagement", My.Resources.alsavex_24, saEdit, FormBorderStyle.FixedDialog)
+            cmnuSM.Close()
             If frmSA.ShowDialog(Me) = DialogResult.OK Then
                 FillSMAnlagenliste()
                 m_alteSAId = cbSchliessanlage.SelectedValue
@@ -344,6 +345,7 @@ Partial Public Class SmMain
                 ' One blank hand-out form is opened per selected locking system.
                 Dim f As New Bestaetigung("LeereAusgabe", "0000", "0000", m_datasource, trow.DataBoundItem("ID"), Now, Nothing, "", 1, Nothing, False, False)
                 Dim frm As Form = CreateForm4UserControl("RKV-View Schlüsselmanagement", My.Resources.alsavex_24, f, FormBorderStyle.FixedDialog)
+                cmnuSM.Close()
                 frm.ShowDialog(Me)
             Next
 
@@ -352,6 +354,7 @@ Partial Public Class SmMain
             ' Only the first selected row is used for the blank return form.
             Dim f As New Bestaetigung("LeereRückgabe", "0000", "0000", m_datasource, dgAnlagen.SelectedRows(0).DataBoundItem("ID"), Now, Nothing, "", 1, Nothing, False, False)
             Dim frm As Form = CreateForm4UserControl("RKV-View Schlüsselmanagement", My.Resources.alsavex_24, f, FormBorderStyle.FixedDialog)
+            cmnuSM.Close()
             frm.ShowDialog(Me)
         End If
 

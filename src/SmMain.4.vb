@@ -181,11 +181,11 @@ Partial Public Class SmMain
 
     Private Sub dgZylinder_ColumnHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgZylinder.ColumnHeaderMouseClick
         Try
-            If e.RowIndex >= 0 AndAlso dgZylinder.Columns(e.ColumnIndex).Name = "colZylinderNr" Then
+            If e.RowIndex = -1 AndAlso dgZylinder.Columns(e.ColumnIndex).Name = "colZylinderNr" Then
 
                 Dim dv As DataView
                 dv = CType(dgZylinder.DataSource, DataView)
-                ' The first click (no sort stored yet) sorts descending, and later clicks toggle.
+                ' The first click sorts ascending, and later clicks toggle.
                 ' Sorting uses zylinderSort, not the displayed number.
                 If m_SortZylinder = "DESC" Then
 
@@ -419,6 +419,7 @@ Partial Public Class SmMain
             If e.ClickedItem.Text = "Hinzufügen" Then
                 Dim tform As New SMZylinderEdit(m_datasource, ModeEnum.Neu, "", cbSchliessanlage.SelectedValue)
                 Dim f As Form = CreateForm4UserControl("RKV-View Schlüsselmanagement", My.Resources.alsavex_24, tform, FormBorderStyle.FixedDialog)
+                cmnuSMZ.Close()
                 If f.ShowDialog(Me) = DialogResult.OK Then
                     FillSMZylinderliste()
                 End If

@@ -157,3 +157,4 @@ create table t_schlm_lookup (
     short citext,
     long citext
 );
+insert into t_schlm_lookup (type, short) values ('REG_1_mehrfach_sperrbar', 'Ja'), ('REG_1_mehrfach_sperrbar', 'Nein');

@@ -235,6 +235,8 @@ Public Class AnlageFirmaTests
         DbFixture.Exec("insert into t_schlm_schluessel (anlagen_id, schluessel_nr, schl_name, schl_anzahl, hersteller_id) values (4, 'S1', 'Haupt', 1, 6)")
         Using ui As New Ui(), host = Ui.OpenMain()
             Dim dg = Ui.Find(Of DataGridView)(host.Main, "dgFirma")
+            ' a right click on the delete image asks nothing
+            Ui.GridClick(dg, "colDelFirma", Array.IndexOf(Names(dg, "colFirmenName"), "Bauer Schließtechnik"), MouseButtons.Right)
             For Each answer In {("Hersteller AG", DialogResult.OK), ("Zylinderbau", DialogResult.OK), ("Schlüsselbau", DialogResult.OK), ("Bauer Schließtechnik", DialogResult.No), ("Bauer Schließtechnik", DialogResult.Yes)}
                 ui.Add(ui.Msg(answer.Item2))
                 Click(dg, "colDelFirma", Array.IndexOf(Names(dg, "colFirmenName"), answer.Item1))
@@ -289,7 +291,7 @@ Public Class AnlageFirmaTests
             Assert.Equal({"Einzelschlüssel", "Generalschlüssel"}, listed.OrderBy(Function(x) x))
             Assert.Equal({"Speicherung erfolgreich", "Eintrag schon vorhanden", "Wollen Sie den Lookupwert wirklich löschen?"}, ui.Messages)
             Assert.Equal({"REG_1_schluesselart:GS=Generalhauptschlüssel", "REG_1_schluesselart:HS=Hauptschlüssel", "REG_1_zylinderart:ES=Einsteckzylinder", "REG_1_zylinderart:GS=Gusszylinder"},
-                         DbFixture.Ds.RunQuery("select type || ':' || short || '=' || long from t_schlm_lookup order by 1").Rows.Cast(Of DataRow).Select(Function(x) CStr(x(0))))
+                         DbFixture.Ds.RunQuery("select type || ':' || short || '=' || long from t_schlm_lookup where long is not null order by 1").Rows.Cast(Of DataRow).Select(Function(x) CStr(x(0))))
         End Using
     End Sub
 
@@ -315,7 +317,7 @@ Public Class AnlageFirmaTests
             ui.Add(ui.Msg(DialogResult.No))
             Menu(Ui.Find(Of DataGridView)(host.Main, "dgSchluessel"), "ToolStripMenuItem1")
             Assert.Equal({"Wollen Sie die Änderungen wirklich verwerfen?"}, ui.Messages)
-            Assert.Equal("Anders", DbFixture.Value("select long from t_schlm_lookup"))
+            Assert.Equal("Anders", DbFixture.Value("select long from t_schlm_lookup where type = 'REG_1_schluesselart'"))
         End Using
     End Sub
 

@@ -27,7 +27,7 @@ Public Class DbFixture
         Return d.FullName
     End Function
 
-    ''' <summary>Empties the plug-in's and the host's tables that tests fill; sets the de-DE culture.</summary>
+    ''' <summary>Empties the plug-in's and the host's tables that tests fill, keeping the rows the schema ships; sets the de-DE culture.</summary>
     Public Shared Sub Clear()
         ' The runner may start a test on another thread or culture than the fixture's: each test gets de-DE.
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
@@ -35,6 +35,9 @@ Public Class DbFixture
         TORTERIO.XMLStructure.XMLDocument.XMLDoc.CurrentXMLDoc = New TORTERIO.XMLStructure.XMLDocument.XMLDoc
         For Each t In Ds.RunQuery("select table_schema || '.' || table_name from information_schema.tables where table_type = 'BASE TABLE' and table_schema in ('public', 'rkv')").Rows
             Ds.ExcecuteNonQuery("truncate table " & t(0).ToString & " restart identity cascade")
+        Next
+        For Each line In File.ReadAllLines(Path.Combine(Repo, "src", "Database", "schlm.sql")).Where(Function(l) l.StartsWith("insert into"))
+            Ds.ExcecuteNonQuery(line)
         Next
     End Sub
 

@@ -186,6 +186,8 @@ Public Class ImpExpTests
         ' a key as the imports insert it: no loss or defect count given
         DbFixture.Exec("insert into t_schlm_schluessel (anlagen_id, schluessel_nr, schl_name, schl_anzahl) values (1, 'S1', 'Haupt', 3)")
         DbFixture.Exec("insert into t_schlm_zuweisung_zylinder (anlagen_id, zylinder_nr, schluessel_nr) values (1, 'Z1', 'S1')")
+        ' the same key number issued in another system is not counted here
+        DbFixture.Exec("insert into t_schlm_zuweisung_personal (anlagen_id, schluessel_nr, personal_id, datum) values (2, 'S1', '0001001', '01-02-2026'), (2, 'S1', '0001002', '01-02-2026')")
         Dim msgs As List(Of String) = Nothing
         Run(Sub(f) msgs = Answer(Sub() Link(f, "llexport"), DialogResult.OK)).Dispose()
         Assert.Equal({"Export wurde durchgeführt."}, msgs)

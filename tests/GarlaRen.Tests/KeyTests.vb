@@ -92,9 +92,17 @@ Public Class KeyTests
     <Fact>
     Public Sub Edit_checks_and_saves_a_changed_number_into_assignments_and_history()
         Open()
-        Dim ed As Control = Nothing
+        Dim ed As Control = Nothing, whole = True
         m_ui.Add(Ui.Dlg(Of Form)(Sub(f)
                                      ed = f
+                                     ' the lowest row, Mehrfach, lies whole inside the dialog and offers the schema's values
+                                     Dim mehrfach = Ui.Find(Of ComboBox)(f, "cbKeyMehrfach")
+                                     Dim c As Control = mehrfach
+                                     While c.Parent IsNot Nothing
+                                         c = c.Parent
+                                         whole = whole AndAlso c.RectangleToScreen(c.ClientRectangle).Contains(mehrfach.RectangleToScreen(mehrfach.ClientRectangle))
+                                     End While
+                                     If CType(mehrfach.DataSource, DataTable).Select("short = 'Ja'").Any Then mehrfach.SelectedValue = "Ja"
                                      SetText(f, "tbKeyAnzahl", "4")
                                      Post(Sub() Press(f, "cmdEnd"))
                                  End Sub))
@@ -110,8 +118,9 @@ Public Class KeyTests
                                          End Sub))
         m_ui.Add(m_ui.Msg())
         ClickKey("S1", "colKeyName")
+        Assert.True(whole)
         Assert.Equal({"Anzahl der Schlüssel darf sich nicht verringern!", "Schlüsselnummer ist in dieser Schließanlage bereits vorhanden", "Speicherung erfolgreich"}, m_ui.Messages)
-        Assert.Equal("S1N|Haupttür|6", Value("select schluessel_nr || '|' || schl_name || '|' || schl_anzahl from t_schlm_schluessel where id = 1"))
+        Assert.Equal("S1N|Haupttür|6|Ja", Value("select schluessel_nr || '|' || schl_name || '|' || schl_anzahl || '|' || mehrfach from t_schlm_schluessel where id = 1"))
         Assert.Equal("S1N", Value("select schluessel_nr from t_schlm_zuweisung_personal"))
         Assert.Equal("S1N", Value("select schluessel_nr from t_schlm_zuweisung_zylinder"))
         Assert.Equal("Haupt>Haupttür, 5>6", Value("select string_agg(oldvalue || '>' || newvalue, ', ' order by aenderungstyp desc) from t_schlm_historie where schluesselautoid = 1"))

@@ -134,7 +134,7 @@ Public Class PlanTests
 
     Private Shared Sub RightClickKey(ByVal host As Start.HostForm, ByVal nr As String)
         Dim dg = Ui.Find(Of DataGridView)(host.Main, "dgSchluessel")
-        Ui.RightPress(dg, "colKeyNr", dg.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("colKeyNr").Value) = nr).Index)
+        Ui.GridClick(dg, "colKeyNr", dg.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("colKeyNr").Value) = nr).Index, MouseButtons.Right)
     End Sub
 
     Private Shared Function Item(ByVal host As Start.HostForm, ByVal name As String) As ToolStripMenuItem

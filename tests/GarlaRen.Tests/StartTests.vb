@@ -96,18 +96,25 @@ Public Class StartTests
     <Fact>
     Public Sub Context_search_looks_in_the_right_clicked_column()
         Using ui As New Ui(), host = Ui.OpenMain()
+            Dim editorOpened = False
+            ui.Add(Ui.Dlg(Of Form)(Sub(f)
+                                       editorOpened = True
+                                       f.Close()
+                                   End Sub))
             Ui.Find(Of ComboBox)(host.Main, "cbSchliessanlage").SelectedValue = 1
             Ui.Pump()
             Dim dg = Ui.Find(Of DataGridView)(host.Main, "dgZylinder")
             Dim row = Function(nr As String) dg.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.DataBoundItem("zylinder_nr")) = nr)
-            Ui.RightPress(dg, "colZylName", row("Z1").Index)
+            ' a right click on the name's link text opens the menu, not the editor
+            Ui.GridClick(dg, "colZylName", row("Z1").Index, MouseButtons.Right)
+            Assert.False(editorOpened)
             Dim box = CType(GetType(SmMain).GetProperty("ToolStripTextBoxZyl", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(host.Main), ToolStripTextBox)
             box.Text = "kel*"
             Ui.Raise(box, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
             Assert.True(row("Z2").Selected)
             Assert.Empty(ui.Messages)
             ' no match: the user is told
-            Ui.RightPress(dg, "colZylName", row("Z1").Index)
+            Ui.GridClick(dg, "colZylName", row("Z1").Index, MouseButtons.Right)
             box.Text = "z*"
             Ui.Raise(box, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
             Ui.Pump()

@@ -138,8 +138,9 @@ Public Class Ui
                End Function
     End Function
 
-    ''' <summary>A right mouse press on a cell, beside its text, through the grid's own mouse handling (its tab shown first).</summary>
-    Public Shared Sub RightPress(ByVal dg As DataGridView, ByVal column As String, ByVal row As Integer)
+    ''' <summary>A click on a cell's content, or on the column's header (row -1), down, up and click through the grid's own
+    ''' mouse handling (its tab shown first).</summary>
+    Public Shared Sub GridClick(ByVal dg As DataGridView, ByVal column As String, ByVal row As Integer, Optional ByVal button As MouseButtons = MouseButtons.Left)
         Dim page As Control = dg
         While page IsNot Nothing AndAlso Not TypeOf page Is TabPage
             page = page.Parent
@@ -147,7 +148,13 @@ Public Class Ui
         If page IsNot Nothing Then CType(page.Parent, TabControl).SelectedTab = CType(page, TabPage)
         Pump()
         Dim r = dg.GetCellDisplayRectangle(dg.Columns(column).Index, row, False)
-        Raise(dg, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, r.Right - 2, r.Y + r.Height \ 2, 0))
+        If row >= 0 Then
+            Dim c = dg.Rows(row).Cells(column).ContentBounds
+            r = New Drawing.Rectangle(r.X + c.X, r.Y + c.Y, c.Width, c.Height)
+        End If
+        Dim e As New MouseEventArgs(button, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)
+        Raise(dg, "OnMouseDown", e) : Raise(dg, "OnMouseUp", e) : Raise(dg, "OnMouseClick", e)
+        Pump()
     End Sub
 
     ''' <summary>Raises a control's protected On... method (a cell click, a mouse press) as the user's action would.</summary>

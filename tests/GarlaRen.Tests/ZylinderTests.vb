@@ -267,18 +267,25 @@ Public Class ZylinderTests
         Using ui As New Ui(), host = OpenWithPlan(T1, T2)
             Dim tz = Ui.Find(Of DataGridView)(host.Main, "dgTuerZylinder")
             Dim order = Function() tz.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.DataBoundItem("zylinder_nr"))).ToArray
-            ' a click on a header through the grid's own mouse handling
-            Dim click = Sub(col As String)
-                            Dim r = tz.GetCellDisplayRectangle(tz.Columns(col).Index, -1, False)
-                            Dim e As New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)
-                            Ui.Raise(tz, "OnMouseDown", e) : Ui.Raise(tz, "OnMouseUp", e) : Ui.Raise(tz, "OnMouseClick", e)
-                            Ui.Pump()
-                        End Sub
-            click("colZylZylinderID") : click("colZylZylinderID")
+            Ui.GridClick(tz, "colZylZylinderID", -1) : Ui.GridClick(tz, "colZylZylinderID", -1)
             Assert.Equal({"Z2", "Z1"}, order())
-            click("colZylFill")
+            Ui.GridClick(tz, "colZylFill", -1)
             Assert.Equal({"Z2", "Z1"}, order())
             Assert.Equal(SortOrder.None, tz.Columns("colZylFill").HeaderCell.SortGlyphDirection)
+            Assert.Empty(ui.Messages)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Cylinder_number_header_sorts_by_the_padded_number_and_a_second_click_reverses()
+        DbFixture.Exec("insert into t_schlm_zylinder (anlagen_id, zylinder_nr, zyl_name, zyl_anzahl) values (1, 'Z100', 'Lager', 1), (1, 'Z10', 'Flur', 1)")
+        Using ui As New Ui(), host = Ui.OpenMain()
+            Dim dg = Zyl(host)
+            Dim order = Function() dg.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.DataBoundItem("zylinder_nr"))).ToArray
+            Ui.GridClick(dg, "colZylinderNr", -1)
+            Assert.Equal({"Z1", "Z2", "Z10", "Z100"}, order())
+            Ui.GridClick(dg, "colZylinderNr", -1)
+            Assert.Equal({"Z100", "Z10", "Z2", "Z1"}, order())
             Assert.Empty(ui.Messages)
         End Using
     End Sub

@@ -11,6 +11,19 @@ Namespace TORTERIO
             If GridSort.Sortable(Me, column) Then MyBase.Sort(column, direction)
         End Sub
 
+        Private m_rightClick As Boolean
+
+        ''' <summary>A click of the right button on a cell's content is no content click, as in .NET's grid (Mono's raises one for any button).</summary>
+        Protected Overrides Sub OnMouseClick(ByVal e As MouseEventArgs)
+            m_rightClick = e.Button = MouseButtons.Right
+            MyBase.OnMouseClick(e)
+            m_rightClick = False
+        End Sub
+
+        Protected Overrides Sub OnCellContentClick(ByVal e As DataGridViewCellEventArgs)
+            If Not m_rightClick Then MyBase.OnCellContentClick(e)
+        End Sub
+
         Protected Overrides Function CreateRowsInstance() As DataGridViewRowCollection
             Return New BoundRows(Me)
         End Function
@@ -179,6 +192,19 @@ Namespace TORTERIO.ADGV
             Dim hit = HitTest(e.X, e.Y)
             If e.Button = MouseButtons.Right AndAlso hit.Type = DataGridViewHitTestType.Cell Then OnCellContextMenuStripNeeded(New DataGridViewCellContextMenuStripNeededEventArgs(hit.ColumnIndex, hit.RowIndex))
             MyBase.OnMouseDown(e)
+        End Sub
+
+        Private m_rightClick As Boolean
+
+        ''' <summary>A click of the right button on a cell's content is no content click, as in .NET's grid (Mono's raises one for any button).</summary>
+        Protected Overrides Sub OnMouseClick(ByVal e As MouseEventArgs)
+            m_rightClick = e.Button = MouseButtons.Right
+            MyBase.OnMouseClick(e)
+            m_rightClick = False
+        End Sub
+
+        Protected Overrides Sub OnCellContentClick(ByVal e As DataGridViewCellEventArgs)
+            If Not m_rightClick Then MyBase.OnCellContentClick(e)
         End Sub
     End Class
 
