@@ -66,7 +66,7 @@ Public Class DBLayer
                 If Not row.Item("Tuernummer").ToString = String.Empty Then
                     row.Item("rkv_id") = row.Item("Tuernummer").ToString
                 End If
-                If "51,63,127,4001,".Contains(row.Item("gewerk_id").ToString + ",") Then
+                If ",51,63,127,4001,".Contains("," + row.Item("gewerk_id").ToString + ",") Then
                     row.Item("innenTRSNR") = row.Item("zu_raum_id")
                 End If
             Next
@@ -322,8 +322,8 @@ Public Class DBLayer
 
                     ElseIf secp.GroupLevel > 500 Then
                         If ZuLoeschen <> String.Empty AndAlso dr.Item("LIEG_ID").ToString = ZuLoeschen.Substring(0, 6) Then
-                            secp = DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend("Schluessel", dr.Item("LIEG_ID").ToString)
-                            If Not secp.AllowRead Then
+                            Dim hmsecp As Secure.Interface.DRARALIOSecurityPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend("Schluessel", dr.Item("LIEG_ID").ToString)
+                            If Not hmsecp.AllowRead Then
                                 ZuLoeschenList.Add(dr)
                             End If
                         Else
@@ -566,7 +566,7 @@ Public Class DBLayer
                 Dim strSQL As String = "select * from T_SCHLM_HISTORIE_ERWEITERT where anlagenid=" & AnlagenID & vbCrLf
                 strSQL &= "  and aktion='Zylinder/Schlüssel' and Zylindernr='" & Replace(dr.Item("zylindernr").ToString, "'", "''") & "'" & vbCrLf
                 strSQL &= " and schluesselnr='" & Replace(dr.Item("schluesselnr").ToString, "'", "''") & "'" & vbCrLf
-                strSQL &= " and  crdat  < convert(datetime,'" & dtp & "')"
+                strSQL &= " and  crdat  < convert(datetime,'" & dtp & "',103)"
                 Dim dtGueltigTest As DataTable = m_ds.RunQuery(strSQL)
 
                 For Each drtmp As DataRow In dtGueltigTest.Rows
@@ -834,8 +834,8 @@ Public Class DBLayer
 
     Public Shared Function GetReservierteKeyFromPNR(ds As TORTERIODataSource, pnr As String) As DataTable
 
-        Dim strSQL As String = "select SCHLUESSEL_NR,anlagen_id from t_schlm_zuweisung_personal " & vbCrLf
-        strSQL &= "where PERSONAL_ID like '%" & Replace(pnr, "'", "''") & "%'  and Reservierung = 1" & vbCrLf
+        Dim strSQL As String = "select id,SCHLUESSEL_NR,anlagen_id from t_schlm_zuweisung_personal " & vbCrLf
+        strSQL &= "where PERSONAL_ID = '" & Replace(pnr, "'", "''") & "'  and Reservierung = 1" & vbCrLf
         Return ds.RunQuery(strSQL)
 
     End Function
@@ -859,6 +859,7 @@ Public Class DBLayer
             Dim strSQL As String = "select isnull(MAX(uschluessel_nr),0) +1 as NextNr" & vbCrLf
             strSQL &= "from T_SCHLM_SCHLUESSEL_unterschluessel" & vbCrLf
             strSQL &= "where isnumeric(uschluessel_nr) = 1" & vbCrLf
+            strSQL &= "and anlagen_id = " & AnlagenID & vbCrLf
             strSQL &= "and schluessel_nr ='" & Replace(SchluesselNR, "'", "''") & "'" & vbCrLf
 
             Dim nextNr As Integer = ds.RunQuery(strSQL).Rows(0).Item("Nextnr")

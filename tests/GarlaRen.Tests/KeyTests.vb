@@ -348,7 +348,16 @@ Public Class KeyTests
 
     <Fact>
     Public Sub Sub_keys_add_range_and_text_refuse_duplicates_and_issued_and_save_edits()
+        ' a sub-key of the same key number in another system does not move the next number
+        DbFixture.Exec("insert into t_schlm_schluessel_unterschluessel (anlagen_id, schluessel_nr, uschluessel_nr) values (2, 'S1', '7')")
         Open()
+        Dim firstNext As Decimal = 0
+        m_ui.Add(Ui.Dlg(Of FUnterschluesselEdit)(Sub(f)
+                                                     firstNext = Ui.Find(Of NumericUpDown)(f, "NumericUpDownNext").Value
+                                                     Post(Sub() f.Close())
+                                                 End Sub))
+        ClickKey("S1", "colUnterschluessel")
+        Assert.Equal(1D, firstNext)
         Dim dlg As Form = Nothing
         Dim grid As DataGridView = Nothing
         Dim rowOf = Function(nr As String) grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("colUnterSchluesselNR").Value) = nr).Index
