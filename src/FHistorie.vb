@@ -211,7 +211,7 @@ Public Class FHistorie
                     stQuery &= " and aktion='Schlüssel' and Schluesselnr='" & SqlText(cmbSchluessel.SelectedValue) & "'" & vbNewLine
                     ' The comparison is strict, so a history entry stamped exactly at the chosen
                     ' time is not counted.
-                    stQuery &= " and  crdat  < convert(datetime,'" & DateTimePicker1.Value.ToString & "')"
+                    stQuery &= " and  crdat  < convert(datetime,'" & DateTimePicker1.Value.ToString("yyyy-MM-dd'T'HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "',126)"
                     Dim patt As DataTable = m_ds.RunQuery(stQuery)
                     For Each row As DataRow In patt.Rows
                         ' Ausgabe is tested first, so an aktion2 text containing both words counts
