@@ -52,9 +52,9 @@ Public Class FKeyCopy
 
                     'max id aus t_schlm_schluessel holen
                     Dim maxzylID As Integer = TORTERIO.BLL.FMCommon.GetMaxAutoIDFromTable(m_ds, "t_schlm_schluessel", "id")
-                    ' maxzylID is read after the insert. The same maxzylID + 1 is reused for every
+                    ' maxzylID is read after the insert. The same maxzylID is reused for every
                     ' cylinder history row below, while person history rows pass 0.
-                    DBLayer.InsertHistorie("", "", m_ds, Me.tbKeyNrNeu.Text, m_AnlagenId, "Schlüssel Neu(Kopie) von Schlüssel " & tbKeyAlt.Text, Now, False, maxzylID + 1, "", "", "Schlüssel neu von Kopie")
+                    DBLayer.InsertHistorie("", "", m_ds, Me.tbKeyNrNeu.Text, m_AnlagenId, "Schlüssel Neu(Kopie) von Schlüssel " & tbKeyAlt.Text, Now, False, maxzylID, "", "", "Schlüssel neu von Kopie")
                     DBLayer.InsertHistorieErweitert(m_ds, m_AnlagenId, "Schlüssel", "Neu", "", tbKeyNrNeu.Text, "", "")
                     If chkZylCopy.Checked = True Then
                         'Zylinderzuweisung übernehmen wenn gewollt
@@ -65,7 +65,7 @@ Public Class FKeyCopy
                             'Für den neuen Schlüssel neue Zuweisung aufnehmen
                             Dim str_sqlInsZylZU As String = "insert into T_SCHLM_ZUWEISUNG_ZYLINDER (schluessel_nr,zylinder_nr,anlagen_id) values('" & SqlText(Me.tbKeyNrNeu.Text) & "','" & SqlText(dr_Zyl("zylinder_nr")) & "'," & m_AnlagenId & ") "
                             m_ds.ExcecuteNonQuery(str_sqlInsZylZU)
-                            DBLayer.InsertHistorie("", "", m_ds, tbKeyNrNeu.Text, m_AnlagenId, "Schlüssel Zylinder zuweisung (Kopie)", Now, False, maxzylID + 1, "", "", "Schlüsselzuweisung(Kopie)")
+                            DBLayer.InsertHistorie("", "", m_ds, tbKeyNrNeu.Text, m_AnlagenId, "Schlüssel Zylinder zuweisung (Kopie)", Now, False, maxzylID, "", "", "Schlüsselzuweisung(Kopie)")
                             DBLayer.InsertHistorieErweitert(m_ds, m_AnlagenId, "Zylinder/Schlüssel", "Zuweisung", dr_Zyl("zylinder_nr"), tbKeyNrNeu.Text, "", "")
                         Next
                     End If
