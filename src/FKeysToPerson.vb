@@ -165,13 +165,15 @@ Public Class FKeysToPerson
             sResList = ""
             Dim anlagenliste As String
             anlagenliste = ""
+            Dim sReservedIds As String = ""
             ' Reserved keys are collected before ReservierungAusgabe runs. This puts their key
-            ' numbers and system ids into the confirmation query's lists.
+            ' numbers, ids and system ids into the confirmation query's lists.
             If Me.chkAusReservierung.Checked Then
                 Dim dt As DataTable
                 dt = DBLayer.GetReservierteKeyFromPNR(m_ds, m_PNR)
                 For Each zeile As DataRow In dt.Rows
                     sResList &= "'" & zeile("schluessel_nr").ToString.Replace("'", "''") & "',"
+                    sReservedIds &= "," & zeile("id")
                     anlagenliste &= zeile("anlagen_id") & ","
                 Next
                 DBLayer.ReservierungAusgabe(m_ds, m_PNR, m_FirmenID)
@@ -197,10 +199,10 @@ Public Class FKeysToPerson
 
                     ' A typed sub-key takes precedence over one picked in the combo. With a
                     ' quantity above one, every unit gets the same sub-key number.
-                    If zeile("unterschluessel") <> String.Empty Then
+                    If zeile("unterschluessel").ToString <> String.Empty Then
                         QBase.AddDataParameter("schluessel_unternr", zeile("unterschluessel"))
 
-                    ElseIf zeile("unterschluesselauswahl") <> String.Empty Then
+                    ElseIf zeile("unterschluesselauswahl").ToString <> String.Empty Then
                         QBase.AddDataParameter("schluessel_unternr", zeile("unterschluesselauswahl"))
                     End If
 
@@ -309,7 +311,7 @@ Public Class FKeysToPerson
                 ' Without this filter, earlier handovers of the same keys to the same recipient
                 ' would also be printed.
                 If m_DicKeyForUser?.ContainsKey(m_PNR) Then
-                    sSql &= " and id in (" & m_DicKeyForUser(m_PNR) & ")"
+                    sSql &= " and id in (" & m_DicKeyForUser(m_PNR) & sReservedIds & ")"
                 End If
 
                 Dim dt As DataTable
@@ -366,8 +368,9 @@ Public Class FKeysToPerson
                         LogHandler.LogError(GetType(SMPersAusdrucken), "Fehler beim Ausgeben", ex)
                     End Try
                 End If
-                ' Reloading refreshes the free counts. The selection dictionary is not cleared, so
-                ' keys that are still available stay ticked.
+                ' Reloading refreshes the free counts. The selection dictionary is cleared first,
+                ' so saved keys are not issued again.
+                m_DicOFSelectedKeys.Clear()
                 Me.LoadDaten()
                 cmdSave.Enabled = False
             Else
@@ -439,12 +442,6 @@ Public Class FKeysToPerson
 
     Private Sub dataGridView1_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgZuweisungen.CellClick
         If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
-            ' Opening the editor and dropping the list lets a combo open with a single click.
-            If TypeOf dgZuweisungen.Columns(e.ColumnIndex) Is DataGridViewComboBoxColumn Then
-                dgZuweisungen.CurrentCell = CType(dgZuweisungen(e.ColumnIndex, e.RowIndex), DataGridViewComboBoxCell)
-                Me.dgZuweisungen.BeginEdit(True)
-                CType(dgZuweisungen.EditingControl, DataGridViewComboBoxEditingControl).DroppedDown = True
-            End If
 
             If dgZuweisungen.Columns(e.ColumnIndex).Name = "colFreieCMB" Then
                 Dim freie As Integer
@@ -460,6 +457,7 @@ Public Class FKeysToPerson
                 Next
                 Dim newCMBcolumn As New DataGridViewComboBoxCell
                 CType(dgZuweisungen.Rows(e.RowIndex).Cells("colFreieCMB"), DataGridViewComboBoxCell).DataSource = dt
+                OpenComboEditor(e.ColumnIndex, e.RowIndex)
                 Exit Sub
             End If
 
@@ -474,6 +472,7 @@ Public Class FKeysToPerson
                 If dt.Rows.Count > 0 Then
                     Dim newCMBcolumn As New DataGridViewComboBoxCell
                     CType(dgZuweisungen.Rows(e.RowIndex).Cells("colKeyUnternrCmb"), DataGridViewComboBoxCell).DataSource = dt
+                    OpenComboEditor(e.ColumnIndex, e.RowIndex)
                     Exit Sub
                 Else
                     ' If there is no free sub-key in the list, the text column is made editable so
@@ -481,6 +480,16 @@ Public Class FKeysToPerson
                     dgZuweisungen.Rows(e.RowIndex).Cells("colKeyUnternr").ReadOnly = False
                 End If
             End If
+            OpenComboEditor(e.ColumnIndex, e.RowIndex)
+        End If
+    End Sub
+
+    ' Opening the editor and dropping the list lets a combo open with a single click.
+    Private Sub OpenComboEditor(ByVal columnIndex As Integer, ByVal rowIndex As Integer)
+        If TypeOf dgZuweisungen.Columns(columnIndex) Is DataGridViewComboBoxColumn Then
+            dgZuweisungen.CurrentCell = CType(dgZuweisungen(columnIndex, rowIndex), DataGridViewComboBoxCell)
+            Me.dgZuweisungen.BeginEdit(True)
+            CType(dgZuweisungen.EditingControl, DataGridViewComboBoxEditingControl).DroppedDown = True
         End If
     End Sub
 
