@@ -142,6 +142,7 @@ Partial Class FSchliessanlageSuche
         Me.dgAlleSchliessanlagen.AllowUserToDeleteRows = False
         Me.dgAlleSchliessanlagen.AllowUserToResizeRows = False
         DataGridViewCellStyle4.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgAlleSchliessanlagen.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle4
         Me.dgAlleSchliessanlagen.BackgroundColor = System.Drawing.Color.White
         Me.dgAlleSchliessanlagen.BorderStyle = System.Windows.Forms.BorderStyle.None
         DataGridViewCellStyle5.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -151,6 +152,7 @@ Partial Class FSchliessanlageSuche
         DataGridViewCellStyle5.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle5.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle5.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgAlleSchliessanlagen.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle5
         Me.dgAlleSchliessanlagen.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.TableLayoutPanel3.SetColumnSpan(Me.dgAlleSchliessanlagen, 2)
         Me.dgAlleSchliessanlagen.DefaultCellBehavior = TORTERIO.ADGV.ADGVColumnHeaderCellBehavior.Both
@@ -161,6 +163,7 @@ Partial Class FSchliessanlageSuche
         DataGridViewCellStyle6.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle6.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle6.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgAlleSchliessanlagen.DefaultCellStyle = DataGridViewCellStyle6
         Me.dgAlleSchliessanlagen.DefaultDateTimeGrouping = TORTERIO.ADGV.ADGVFilterMenuDateTimeGrouping.MonthOverYear
         Me.dgAlleSchliessanlagen.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgAlleSchliessanlagen.EnableHeadersVisualStyles = False
@@ -174,6 +177,7 @@ Partial Class FSchliessanlageSuche
         DataGridViewCellStyle7.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle7.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle7.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgAlleSchliessanlagen.RowHeadersDefaultCellStyle = DataGridViewCellStyle7
         Me.dgAlleSchliessanlagen.RowHeadersWidth = 25
         Me.dgAlleSchliessanlagen.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgAlleSchliessanlagen.ShowEditingIcon = False
