@@ -7,6 +7,7 @@ Public Class FSchluesselPlusMinus
     Dim m_SchluesselAutoid As Integer
     Dim m_Schliessanlage As String
     Dim m_ZylinderNr As String
+    Dim m_AnzahlAlt As Decimal
     Public Sub New(ds As TORTERIO.XMLStructure.TORTERIODataSource, SchluesselAutoid As Integer, SAID As Integer, SchluesselNr As String, Schliessanlage As String, ZylinderNr As String)
 
         ' Dieser Aufruf ist für den Designer erforderlich.
@@ -51,6 +52,7 @@ Public Class FSchluesselPlusMinus
                 ' A stored count below the minimum makes this throw, which the handler below
                 ' reports.
                 tbAnzahl.Value = Val(r("schl_anzahl").ToString)
+                m_AnzahlAlt = tbAnzahl.Value
             End If
         Catch ex As Exception
             TORTERIO.LogHandler.ShowError(GetType(FSchluesselPlusMinus), "Fehler " & vbNewLine & ex.Message, ex)
@@ -65,8 +67,9 @@ Public Class FSchluesselPlusMinus
                 ' success.
                 If DBLayer.UpdateSchluesselAnzahl(m_ds, CStr(m_SchluesselAutoid), CInt(tbAnzahl.Value.ToString)) Then
                     MsgBox("Anzahl geändert", MsgBoxStyle.Information)
-                    DBLayer.InsertHistorie("", "", m_ds, DBLayer.GetKeyNrFromID(m_ds, CStr(m_SchluesselAutoid)), CStr(m_SAID), "Anzahl wurde erhöht(" & tbAnzahl.Value & ")", Now, False, m_SchluesselAutoid, "", "", "")
-                    DBLayer.InsertHistorieErweitert(m_ds, m_SAID, "Schlüssel", "Anzahl Erhöhung", m_ZylinderNr, "", "", "")
+                    Dim bVerringert As Boolean = tbAnzahl.Value < m_AnzahlAlt
+                    DBLayer.InsertHistorie("", "", m_ds, DBLayer.GetKeyNrFromID(m_ds, CStr(m_SchluesselAutoid)), CStr(m_SAID), If(bVerringert, "Anzahl wurde verringert(", "Anzahl wurde erhöht(") & tbAnzahl.Value & ")", Now, False, m_SchluesselAutoid, "", "", "")
+                    DBLayer.InsertHistorieErweitert(m_ds, m_SAID, "Schlüssel", If(bVerringert, "Anzahl Verringerung", "Anzahl Erhöhung"), m_ZylinderNr, "", "", "")
                     Me.DialogResult = DialogResult.OK
                 End If
 
