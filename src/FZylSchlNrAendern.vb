@@ -65,6 +65,7 @@ Public Class FZylSchlNrAendern
             FAuswahl.RueckgabeNumericOrString = EnumRueckgabeNumericOrString.String
             FAuswahl.ShowDialog()
             cmbZylinderVon.SelectedValue = FAuswahl.AuswahlString
+            FAuswahl.Dispose()
 
         Catch ex As Exception
             LogHandler.ShowError(GetType(FZylSchlNrAendern), "Fehler bei der Auswahl " & ex.Message, ex)
@@ -82,6 +83,7 @@ Public Class FZylSchlNrAendern
             FAuswahl.RueckgabeNumericOrString = EnumRueckgabeNumericOrString.String
             FAuswahl.ShowDialog()
             cmbSchluesselnrVon.SelectedValue = FAuswahl.AuswahlString
+            FAuswahl.Dispose()
 
         Catch ex As Exception
             LogHandler.ShowError(GetType(FZylSchlNrAendern), "Fehler bei der Auswahl " & ex.Message, ex)
