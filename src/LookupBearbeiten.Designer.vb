@@ -210,6 +210,7 @@ Partial Class LookupBearbeiten
         Me.dgLookup.AllowUserToDeleteRows = false
         Me.dgLookup.AllowUserToResizeRows = false
         DataGridViewCellStyle7.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgLookup.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle7
         Me.dgLookup.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left)  _
             Or System.Windows.Forms.AnchorStyles.Right),System.Windows.Forms.AnchorStyles)
         Me.dgLookup.BackgroundColor = System.Drawing.Color.White
@@ -221,6 +222,7 @@ Partial Class LookupBearbeiten
         DataGridViewCellStyle8.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252,Byte),Integer), CType(CType(185,Byte),Integer), CType(CType(151,Byte),Integer))
         DataGridViewCellStyle8.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle8.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgLookup.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle8
         Me.dgLookup.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgLookup.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colKategorie, Me.colWiShort, Me.colWiLong, Me.colDelLookup, Me.DataGridViewTextBoxColumn10, Me.colLookupShortH})
         Me.TableLayoutPanel1.SetColumnSpan(Me.dgLookup, 3)
@@ -231,6 +233,7 @@ Partial Class LookupBearbeiten
         DataGridViewCellStyle9.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle9.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle9.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgLookup.DefaultCellStyle = DataGridViewCellStyle9
         Me.dgLookup.EnableHeadersVisualStyles = false
         Me.dgLookup.Location = New System.Drawing.Point(15, 96)
         Me.dgLookup.Margin = New System.Windows.Forms.Padding(0)
