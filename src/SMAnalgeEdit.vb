@@ -55,6 +55,8 @@ Public Class SMAnalgeEdit
 
         Catch ex As Exception
             MsgBox("Laden der Daten war nicht erfolgreich", MsgBoxStyle.Critical)
+        Finally
+            Panel1.ResumeLayout()
         End Try
     End Sub
 
@@ -94,6 +96,7 @@ Public Class SMAnalgeEdit
     End Function
 
     Private Function SaveNeueAnlage() As Boolean
+        Dim cmdUeber As DbCommand = Nothing
         Try
             m_datasource.OpenConnection()
             ' The duplicate number check exists only for new systems. Updates do not repeat it.
@@ -114,7 +117,7 @@ Public Class SMAnalgeEdit
                 dr("ID") = 1
             End If
 
-            Dim cmdUeber As DbCommand = m_datasource.Connection.CreateCommand
+            cmdUeber = m_datasource.Connection.CreateCommand
 
             Dim verantwortliche As String = ""
             ' Without a selection from the person picker, an empty string is stored as the
@@ -167,6 +170,9 @@ Public Class SMAnalgeEdit
         Catch ex As Exception
             MsgBox("Fehler beim Anlegen. " & ex.Message, MsgBoxStyle.Critical)
         Finally
+            If cmdUeber IsNot Nothing Then
+                cmdUeber.Dispose()
+            End If
             ' This also runs on the early return for a duplicate number, so the connection never
             ' stays open.
             If m_datasource IsNot Nothing Then
@@ -280,6 +286,7 @@ Public Class SMAnalgeEdit
             cbObjekttyp.DataSource = dt
             m_datasource.CloseConnection()
         Catch ex As Exception
+            TORTERIO.LogHandler.ShowError(GetType(SMAnalgeEdit), "Fehler beim Laden der Objekttypen " & vbNewLine & ex.Message, ex)
 
         Finally
             If m_datasource IsNot Nothing Then
@@ -339,9 +346,9 @@ Public Class SMAnalgeEdit
             Dim comma As String = "select  objid,bez +' - ' + nutz as bez" & vbCrLf
             comma = comma & "from  t_liegenschaft lieg" & vbCrLf
             comma = comma & "left join T_OBJEKT obj on obj.LIEGID = lieg.LIEGID " & vbCrLf
-            ' This is a prefix match, so a property id A1 also selects objects of A10.
+            ' Only objects of exactly the selected property are listed.
             If cbLiegenschaft.SelectedValue <> "xxx" Then
-                comma = comma & " where lieg.liegid like('" & Replace(cbLiegenschaft.SelectedValue & "", "'", "''") & "%')"
+                comma = comma & " where lieg.liegid = '" & Replace(cbLiegenschaft.SelectedValue & "", "'", "''") & "'"
             End If
             Dim dt As DataTable
             dt = m_datasource.RunQuery(comma)
@@ -354,6 +361,7 @@ Public Class SMAnalgeEdit
             dt.Rows.InsertAt(dr, 0)
             cbObjekt.DataSource = dt
         Catch ex As Exception
+            TORTERIO.LogHandler.ShowError(GetType(SMAnalgeEdit), "Fehler beim Laden der Objekte " & vbNewLine & ex.Message, ex)
 
         End Try
     End Sub
@@ -384,6 +392,7 @@ Public Class SMAnalgeEdit
             cbLieferant.DataSource = m_datasource.RunQuery(My.Resources.sqlSMFirmenliste & " where kategorie=2")
             m_datasource.CloseConnection()
         Catch ex As Exception
+            MsgBox("Fehler beim Laden der Firmenliste", MsgBoxStyle.Information)
 
         Finally
             If m_datasource IsNot Nothing Then
