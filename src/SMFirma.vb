@@ -11,6 +11,7 @@ Public Class SMFirma
     Private m_AktuelleFId As String
     Private m_AktuelleSAId As String
     Private m_Mode As ModeEnum
+    Private m_BearbeitenOk As Boolean
     ''' <summary>
     ''' SelectedFautoId is the row id and is used only in Bearbeiten mode.
     ''' </summary>
@@ -80,9 +81,9 @@ Public Class SMFirma
     End Sub
 
     ''' <summary>
-    ''' Returns False only for a validation failure or a failed SaveNeueFirma. An exception in this
-    ''' body is reported and then falls through to Return True. SaveBestehendeFirma reports its
-    ''' outcome only by message box, so an edit that passes validation always returns True.
+    ''' Returns False only for a validation failure, a failed SaveNeueFirma or a failed
+    ''' SaveBestehendeFirma. An exception in this body is reported and then falls through to
+    ''' Return True.
     ''' </summary>
     Private Function saveFirma() As Boolean
         Dim Firmakategorie As Integer
@@ -116,6 +117,9 @@ Public Class SMFirma
                                                                     End If
                                                                 ElseIf m_Mode = ModeEnum.Bearbeiten Then
                                                                     SaveBestehendeFirma(Firmakategorie)
+                                                                    If Not m_BearbeitenOk Then
+                                                                        Return False
+                                                                    End If
                                                                 End If
                                                             Else
                                                                 MsgBox("Ansprechpartner 4 darf kein ' beinhalten", MsgBoxStyle.Exclamation)
@@ -211,10 +215,11 @@ Public Class SMFirma
         End Try
     End Function
     ''' <summary>
-    ''' Updates the row with id m_AktuelleFId and reports success or failure only through a message
-    ''' box.
+    ''' Updates the row with id m_AktuelleFId, reports success or failure through a message box
+    ''' and records the outcome in m_BearbeitenOk.
     ''' </summary>
     Public Sub SaveBestehendeFirma(kategorie As Integer)
+        m_BearbeitenOk = False
         Try
             Dim paraID, paraName, paraAdresse, paraPLZ, paraOrt, paraTel, paraFax, paramobil, paraEmail, paraKategorie, parapers1, parapers2, parapers3, parapers4 As DbParameter
             Dim myTrans As System.Data.Common.DbTransaction
@@ -250,6 +255,7 @@ Public Class SMFirma
             myCommand.Transaction = myTrans
             myCommand.ExecuteNonQuery()
             myTrans.Commit()
+            m_BearbeitenOk = True
             myCommand.Dispose()
             myCommand = Nothing
             MsgBox("Speicherung erfolgreich", MsgBoxStyle.Information)
