@@ -54,10 +54,16 @@ Partial Public Class SMImpExp
                 ' Only the sheet count is needed here, so the workbook is closed right after
                 ' counting.
                 Exl.ActiveWorkbook.Close()
+                Exl.Quit()
                 Exl = Nothing
             End If
         Catch ex As Exception
-
+            If Exl IsNot Nothing Then
+                Exl.Quit()
+                Exl = Nothing
+            End If
+            tbImport.Text = ""
+            MsgBox("Fehler beim Laden der Excel-Datei. " & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
@@ -150,7 +156,8 @@ Partial Public Class SMImpExp
 
             End If
         Catch ex As Exception
-
+            tbEVVAImport.Text = ""
+            MsgBox("Fehler beim Laden der Übersicht/EVVA", vbExclamation)
         End Try
     End Sub
 
@@ -186,10 +193,15 @@ Partial Public Class SMImpExp
 
                 CheckedListBox1.SetItemChecked(0, True)
                 Exl.ActiveWorkbook.Close()
+                Exl.Quit()
                 Exl = Nothing
 
             End If
         Catch ex As Exception
+            If Exl IsNot Nothing Then
+                Exl.Quit()
+                Exl = Nothing
+            End If
             MsgBox("Fehler beim Import der Daten. " & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
@@ -214,17 +226,22 @@ Partial Public Class SMImpExp
                 Dim z As Integer
 
                 z = Exl.ActiveWorkbook.Sheets.Count
-
+                CheckedListBox1.Items.Clear()
                 For i As Integer = 1 To z
                     CheckedListBox1.Items.Add("Blatt" & i)
                 Next
 
                 CheckedListBox1.SetItemChecked(0, True)
                 Exl.ActiveWorkbook.Close()
+                Exl.Quit()
                 Exl = Nothing
 
             End If
         Catch ex As Exception
+            If Exl IsNot Nothing Then
+                Exl.Quit()
+                Exl = Nothing
+            End If
             MsgBox("Fehler beim Import der Daten. " & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
@@ -248,16 +265,22 @@ Partial Public Class SMImpExp
                 Dim z As Integer
 
                 z = Exl.ActiveWorkbook.Sheets.Count
+                CheckedListBox1.Items.Clear()
                 For i As Integer = 1 To z
                     CheckedListBox1.Items.Add("Blatt" & i)
                 Next
 
                 CheckedListBox1.SetItemChecked(0, True)
                 Exl.ActiveWorkbook.Close()
+                Exl.Quit()
                 Exl = Nothing
 
             End If
         Catch ex As Exception
+            If Exl IsNot Nothing Then
+                Exl.Quit()
+                Exl = Nothing
+            End If
             MsgBox("Fehler beim Import der Daten. " & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
@@ -390,7 +413,8 @@ Partial Public Class SMImpExp
                     tformProgress.tbMeldung.Text = tformProgress.tbMeldung.Text & "" & vbNewLine & tbText
                 End If
             End If
-            tformProgress.tbMeldung.SelectionStart = tformProgress.tbMeldung.SelectionLength
+            tformProgress.tbMeldung.SelectionStart = tformProgress.tbMeldung.Text.Length
+            tformProgress.tbMeldung.ScrollToCaret()
             tformProgress.Refresh()
         Catch ex As Exception
 
