@@ -158,12 +158,12 @@ Partial Public Class SMImpExp
                                 If zylindername = "" Then
                                     zylindername = "_"
                                 End If
-                                If IsNumeric(rngData(aktZeile, Zylinderanzahlspalte)) = True And rngData(aktZeile, Zylinderanzahlspalte) > 0 Then
+                                If IsNumeric(rngData(aktZeile, Zylinderanzahlspalte)) = True AndAlso rngData(aktZeile, Zylinderanzahlspalte) > 0 Then
                                     Zylinderanzahl = rngData(aktZeile, Zylinderanzahlspalte)
-                                ElseIf rngData(aktZeile, Zylinderanzahlspalte) = 0 Or FragenMehrereSchluessel = "Keine" Then
+                                ElseIf Not IsNumeric(rngData(aktZeile, Zylinderanzahlspalte)) OrElse rngData(aktZeile, Zylinderanzahlspalte) = 0 Or FragenMehrereSchluessel = "Keine" Then
                                     WriteToProgressbar(oProgress, "Zylinder " & zylindernummer & " Anzahl = 0")
                                     If FragenMehrereSchluessel = "Keine" Then
-                                        Zylinderanzahl = (Exl.ActiveSheet.Cells(aktZeile, Zylinderanzahlspalte).value)
+                                        Zylinderanzahl = Val(Exl.ActiveSheet.Cells(aktZeile, Zylinderanzahlspalte).value & "")
                                     End If
 
                                     If FragenMehrereSchluessel = "Alle" Then
@@ -205,7 +205,7 @@ Partial Public Class SMImpExp
                             End If
 
 
-                            If FragenMehrereSchluessel = "Ja" Or FragenMehrereSchluessel = "Alle" Or Zylinderanzahl >= 1 Or FragenMehrereSchluessel = "" Then
+                            If (FragenMehrereSchluessel = "Ja" Or FragenMehrereSchluessel = "Alle" Or Zylinderanzahl >= 1 Or FragenMehrereSchluessel = "") AndAlso (dt.Rows.Count = 0 OrElse Zylindernummerangepasst) Then
 
                                 ' The cylinder type always comes from column 6, not from a dialog
                                 ' setting.
@@ -378,8 +378,14 @@ Partial Public Class SMImpExp
                 Exl = Nothing
             End If
         Finally
-            ' Runs on every exit path, including the Exit Sub calls inside the loops.
+            ' Runs on every exit path, including the Exit Sub calls inside the loops; Excel is
+            ' still open only after those.
             If Not m_ds Is Nothing Then m_ds.CloseConnection()
+            If Exl IsNot Nothing Then
+                If Exl.ActiveWorkbook IsNot Nothing Then Exl.ActiveWorkbook.Close()
+                Exl.Quit()
+                Exl = Nothing
+            End If
         End Try
     End Sub
 

@@ -272,12 +272,14 @@ Public Class ImpExpTests
 
     <Fact>
     Public Sub Freier_import_reads_the_columns_chosen_or_stops()
-        Dim path = Book(Kaba())
+        ' row 11 repeats Z1, which is only reported while duplicates are not numbered
+        Dim path = Book(Kaba("B11", "Doppelt", "C11", "1", "G11", "Z1"))
         Dim msgs As New List(Of String), afterAbort As String() = Nothing
         Run(Sub(f)
                 Choose(f, "cmdFreierImport", path)
                 msgs.AddRange(Answer(Sub() Link(f, "lbFreierImport"), DialogResult.Yes, Ui.Dlg(Of FImpStartrowStartcol)(Sub(d) Ui.Find(Of Button)(d, "cmdAbbrechen").PerformClick())))
                 afterAbort = Cylinders()
+                Ui.Find(Of CheckBox)(f, "chkDoppelteZylinder").Checked = False
                 msgs.AddRange(Answer(Sub() Link(f, "lbFreierImport"), DialogResult.Yes, Ui.Dlg(Of FImpStartrowStartcol)(Sub(d)
                                                                                                                          Ui.Find(Of ComboBox)(d, "cmbZylindernr").Text = "G"
                                                                                                                          Ui.Find(Of Button)(d, "cmdWeiter").PerformClick()
