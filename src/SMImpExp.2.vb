@@ -28,10 +28,9 @@ Partial Public Class SMImpExp
             ' Hersteller holen
             m_ds.OpenConnection()
             ' Long.Parse accepts only an integer, so a non-numeric or empty id throws before any
-            ' query runs. The empty Catch then swallows it, the form stays open and m_HerstellerId
-            ' stays 0.
+            ' query runs. The Catch then reports it and closes the form.
             Dim str As String = "select hersteller_id from t_schlm_anlage where id=" & Long.Parse(m_SAId).ToString()
-            ' If no locking system matches the id, Item(0) throws and ends up in the same empty
+            ' If no locking system matches the id, Item(0) throws and ends up in the same
             ' Catch.
             Dim dr As DataRow = m_ds.RunQuery(str).Rows.Item(0)
             ' A maker id of 0 means no maker is assigned. Close inside Load stops the dialog from
@@ -45,7 +44,8 @@ Partial Public Class SMImpExp
             m_ds.CloseConnection()
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+            Me.Close()
         Finally
             ' Finally closes the connection even when parsing or the query fails. On the normal
             ' path it runs after the explicit close above.
