@@ -143,7 +143,7 @@ Partial Public Class SMImpExp
                     Next
                 Next
                 ' Nothing reaches the sheet before this single assignment.
-                objArbeitsblatt.Range("A1:XX5000").Value2 = arr
+                objArbeitsblatt.Range("A1:BIO5000").Value2 = arr
                 MsgBox("Export wurde durchgeführt.",vbInformation)
             Else
                 MsgBox("Filetemplate ist nicht vorhanden!",vbExclamation)
