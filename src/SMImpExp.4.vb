@@ -1,6 +1,10 @@
 Partial Public Class SMImpExp
     Inherits Form
 
+    <System.Runtime.InteropServices.DllImport("user32.dll")> _
+    Private Shared Function DestroyIcon(ByVal hIcon As IntPtr) As Boolean
+    End Function
+
 
     ''' <summary>
     ''' Imports a locking plan from the selected sheet. Row 8 holds key numbers from column 11
@@ -13,6 +17,7 @@ Partial Public Class SMImpExp
         Dim answer As MsgBoxResult
         Dim command As System.Data.Common.DbCommand
         Dim verloren As Integer
+        Dim verloren_sp(150) As Integer
         Dim anzahl As Integer
 
         answer = AskImport("Wollen Sie wirklich einen Neuimport dürchführen?" & Chr(13) & Chr(10) & _
@@ -43,7 +48,6 @@ Partial Public Class SMImpExp
                         ' inserted so far, and the earlier deletion is not undone here.
                         delete_SA()
 
-                        Exl = GetObject("", "Excel.Application")
                         Exl.Workbooks.Open(tbImport.Text)
 
                         Exl.ActiveWorkbook.Sheets(cbExcelImport.SelectedItem).Select()
@@ -102,8 +106,8 @@ Partial Public Class SMImpExp
                             Dim sel As String = "select zylinder_nr from t_schlm_zylinder where zylinder_nr='" & Replace(Zylindernummer, "'", "''") & "' and anlagen_Id=" & m_SAId
 
                             ' A cylinder already present for this system is not inserted again.
-                            ' The key columns of that row are still processed, with anzahl left
-                            ' over from the previous row.
+                            ' The key columns of that row are still processed, with this row's
+                            ' count.
                             If m_ds.RunQuery(sel).Rows.Count <= 0 Then
 
                                 Zylindername = CStr(Exl.ActiveSheet.Cells(zeile, 2).value)
@@ -113,8 +117,11 @@ Partial Public Class SMImpExp
 
                                 ' A positive numeric count is used as it is. A count of 0 asks the
                                 ' user, unless "Alle" was chosen before.
-                                If IsNumeric(Exl.ActiveSheet.Cells(zeile, 3).value) And Exl.ActiveSheet.Cells(zeile, 3).value > 0 Then
+                                If IsNumeric(Exl.ActiveSheet.Cells(zeile, 3).value) AndAlso Exl.ActiveSheet.Cells(zeile, 3).value > 0 Then
                                     anzahl = Exl.ActiveSheet.Cells(zeile, 3).value
+
+                                ElseIf Not IsNumeric(Exl.ActiveSheet.Cells(zeile, 3).value) AndAlso CStr(Exl.ActiveSheet.Cells(zeile, 3).value) <> "" Then
+                                    anzahl = 0
 
                                 ElseIf Exl.ActiveSheet.Cells(zeile, 3).value = 0 Then
 
@@ -126,10 +133,13 @@ Partial Public Class SMImpExp
 
                                         Dim dlgx As Form
                                         dlgx = New MsgBoxJaAlleNeinKeine(m_ds, "Die Anzahl der Zylinder darf nicht 0 sein!")
-                                        dlgx.Icon = System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon())
+                                        Dim hIcon As IntPtr = My.Resources.PlugInIcon.GetHicon()
+                                        dlgx.Icon = System.Drawing.Icon.FromHandle(hIcon)
                                         dlgx.StartPosition = FormStartPosition.CenterParent
                                         dlgx.Text = "Anzahl ändern..."
                                         dlgx.ShowDialog(Me)
+                                        dlgx.Dispose()
+                                        DestroyIcon(hIcon)
 
                                         ' Yes sets this row to 1, OK sets this and every later
                                         ' zero count to 1 without asking, No and Ignore set 0, and
@@ -164,7 +174,7 @@ Partial Public Class SMImpExp
                                 ' An empty weiter_s means the count came from the sheet for this
                                 ' row. "Nein" and "Keine" leave anzahl at 0, so the cylinder is
                                 ' skipped.
-                                If weiter_s = "Ja" Or weiter_s = "Alle" Or anzahl = 1 Or weiter_s = "" Then
+                                If weiter_s = "Ja" Or weiter_s = "Alle" Or anzahl >= 1 Or weiter_s = "" Then
 
                                     Art_z = Exl.ActiveSheet.Cells(zeile, 6).value
 
@@ -178,7 +188,8 @@ Partial Public Class SMImpExp
                                             AndAlso SmMain.sonderzeichen(system_z, "System") _
                                             AndAlso SmMain.sonderzeichen(laenge, "Länge") _
                                             AndAlso SmMain.sonderzeichen(farbe, "Farbe") Then
-
+                                    Else
+                                        Exit Sub
                                     End If
 
                                     ' anzahl is an Integer, so only the "> 0" part decides. A zero
@@ -201,6 +212,8 @@ Partial Public Class SMImpExp
 
                                 End If
 
+                            Else
+                                anzahl = Val(Exl.ActiveSheet.Cells(zeile, 3).value & "")
                             End If
 
                             ' Key columns start at 11 and stop at the first empty key number in
@@ -240,10 +253,13 @@ Partial Public Class SMImpExp
 
                                             Dim dlgx As Form
                                             dlgx = New MsgBoxJaAlleNeinKeine(m_ds, "Die Anzahl der Schlüssel darf nicht 0 sein!")
-                                            dlgx.Icon = System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon())
+                                            Dim hIcon As IntPtr = My.Resources.PlugInIcon.GetHicon()
+                                            dlgx.Icon = System.Drawing.Icon.FromHandle(hIcon)
                                             dlgx.StartPosition = FormStartPosition.CenterParent
                                             dlgx.Text = "Anzahl ändern..."
                                             dlgx.ShowDialog(Me)
+                                            dlgx.Dispose()
+                                            DestroyIcon(hIcon)
 
                                             If dlgx.DialogResult = System.Windows.Forms.DialogResult.Yes Then
                                                 weiter_z = "Ja"
@@ -283,8 +299,9 @@ Partial Public Class SMImpExp
                                         Dim sel_s As String = "select schluessel_nr from t_schlm_schluessel where schluessel_nr='" & Replace(Schluesselnummer, "'", "''") & "' and anlagen_id=" & m_SAId
                                         erstellt = m_ds.RunQuery(sel_s)
 
-                                        ' Mehrfach_s still holds the value read for the previous
-                                        ' key, and it is empty for the first key.
+                                        ' Mehrfach_s holds the value read from row 2 for this
+                                        ' key.
+                                        Mehrfach_s = Exl.ActiveSheet.Cells(2, spalte).value
                                         If UCase(Mehrfach_s) = "JA" Or UCase(Mehrfach_s) = "NEIN" Or Mehrfach_s = "" Then
 
                                             If erstellt.Rows.Count <= 0 Then
@@ -341,7 +358,8 @@ Partial Public Class SMImpExp
                                 End If
 
                                 ' insert the assignment
-                                If (verloren >= 1 And anzahl >= 1) Then
+                                If zeile = 9 Then verloren_sp(spalte) = verloren
+                                If (verloren_sp(spalte) >= 1 And anzahl >= 1) Then
                                     ' Only an upper- or lower-case X marks an assignment, and any
                                     ' other content is ignored.
                                     If Exl.ActiveSheet.Cells(zeile, spalte).value = "X" Or Exl.ActiveSheet.Cells(zeile, spalte).value = "x" Then
@@ -396,9 +414,13 @@ Partial Public Class SMImpExp
 
         Finally
             ' Also runs after each Exit Sub inside the Try block, so every abort path closes the
-            ' connection.
+            ' connection and Excel.
             If m_ds IsNot Nothing Then
                 m_ds.CloseConnection()
+            End If
+            If Exl IsNot Nothing Then
+                Exl.Quit()
+                Exl = Nothing
             End If
         End Try
 
