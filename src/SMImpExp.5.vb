@@ -83,25 +83,28 @@ Partial Public Class SMImpExp
                             ' Names are never stored empty. An empty cell becomes "_", which is
                             ' also what the comparison in the existence check expects.
                             If strZname = "" Then strZname = "_"
-                            iSanzahl = CInt(Exl.ActiveSheet.Cells(i, 3).value)
+                            iSanzahl = Val(Exl.ActiveSheet.Cells(i, 3).value & "")
                             strZart = Exl.ActiveSheet.Cells(i, 6).value
                             strZSystem = Exl.ActiveSheet.Cells(i, 7).value
                             strZlaenge = Exl.ActiveSheet.Cells(i, 8).value
                             strZfarbe = Exl.ActiveSheet.Cells(i, 9).value
 
                             abfrage_Zylinder_lookupWerte(Trim(strZart), Trim(strZSystem), Trim(strZlaenge), Trim(strZfarbe))
-                            If IsNumeric(Exl.ActiveSheet.Cells(i, 3).value) And Exl.ActiveSheet.Cells(i, 3).value > 0 Then
+                            If IsNumeric(Exl.ActiveSheet.Cells(i, 3).value) AndAlso Exl.ActiveSheet.Cells(i, 3).value > 0 Then
                                 iSanzahl = CInt(Exl.ActiveSheet.Cells(i, 3).value)
-                            ElseIf Exl.ActiveSheet.Cells(i, 3).value = 0 Then
+                            ElseIf Not IsNumeric(Exl.ActiveSheet.Cells(i, 3).value) OrElse Exl.ActiveSheet.Cells(i, 3).value = 0 Then
                                 If strZmehrfach = "Alle" Then
                                     iSanzahl = 1
                                 Else
                                     Dim Frm As Form
                                     Frm = New MsgBoxJaAlleNeinKeine(m_ds, "Die Anzahl der Zylinder darf nicht 0 sein!")
-                                    Frm.Icon = Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
+                                    Dim hIcon As IntPtr = My.Resources.PlugInIcon.GetHicon
+                                    Frm.Icon = Icon.FromHandle(hIcon)
                                     Frm.StartPosition = FormStartPosition.CenterParent
                                     Frm.Text = "Anzahl ändern..."
                                     Frm.ShowDialog(Me)
+                                    Frm.Dispose()
+                                    DestroyIcon(hIcon)
                                     If Frm.DialogResult = Windows.Forms.DialogResult.Yes Then
                                         strZmehrfach = "Ja"
                                         iSanzahl = 1
@@ -128,10 +131,10 @@ Partial Public Class SMImpExp
                                 ' A row is written only when it had a positive count (empty
                                 ' answer) or the user chose to set it to 1. After "Nein" the count
                                 ' is 0 and the row is skipped.
-                                If strZmehrfach = "Ja" Or strZmehrfach = "Alle" Or iSanzahl = 1 Or strZmehrfach = "" Then
+                                If strZmehrfach = "Ja" Or strZmehrfach = "Alle" Or iSanzahl >= 1 Or strZmehrfach = "" Then
                                     ' The update runs only when no cylinder of this plan already
                                     ' has exactly these values, so unchanged rows cause no write.
-                                    Dim myds3 As DataTable = m_ds.RunQuery("select zylinder_nr from t_schlm_zylinder where zyl_anzahl=" & iSanzahl & " and zylinderart='" & SqlText(strZart) & "' and zylindersystem='" & SqlText(strZSystem) & "' and zylinderlaenge='" & SqlText(strZlaenge) & "' and zylinderfarbe='" & SqlText(strZfarbe) & "' and zyl_name='" & SqlText(strZname) & "' and anlagen_id=" & m_SAId)
+                                    Dim myds3 As DataTable = m_ds.RunQuery("select zylinder_nr from t_schlm_zylinder where zylinder_nr='" & SqlText(strZnr) & "' and zyl_anzahl=" & iSanzahl & " and zylinderart='" & SqlText(strZart) & "' and zylindersystem='" & SqlText(strZSystem) & "' and zylinderlaenge='" & SqlText(strZlaenge) & "' and zylinderfarbe='" & SqlText(strZfarbe) & "' and zyl_name='" & SqlText(strZname) & "' and anlagen_id=" & m_SAId)
                                     If myds3.Rows.Count = 0 Then
                                         Dim sqlstring As String = "update t_schlm_zylinder set zyl_anzahl=" & iSanzahl & ", zylinderart='" & SqlText(strZart) & "',zylindersystem='" & SqlText(strZSystem) & "', zylinderlaenge='" & SqlText(strZlaenge) & "', zylinderfarbe='" & SqlText(strZfarbe) & "', zyl_name='" & SqlText(strZname) & "' where zylinder_nr ='" & SqlText(strZnr) & "' and anlagen_id=" & m_SAId
                                         oledbcommand.CommandText = sqlstring
@@ -139,7 +142,7 @@ Partial Public Class SMImpExp
                                     End If
                                 End If
                             Else
-                                If strZmehrfach = "Ja" Or strZmehrfach = "Alle" Or iSanzahl = 1 Or strZmehrfach = "" Then
+                                If strZmehrfach = "Ja" Or strZmehrfach = "Alle" Or iSanzahl >= 1 Or strZmehrfach = "" Then
                                     ' Special-character checks run only before inserting a new
                                     ' cylinder. Any failure ends the whole import.
                                     If Not SmMain.sonderzeichen(strZnr, "Zylindernummer") Then Exit Sub
@@ -180,10 +183,13 @@ Partial Public Class SMImpExp
                                     Else
                                         Dim Frm As Form
                                         Frm = New MsgBoxJaAlleNeinKeine(m_ds, "Die Anzahl der Schlüssel darf nicht 0 sein!")
-                                        Frm.Icon = Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
+                                        Dim hIcon As IntPtr = My.Resources.PlugInIcon.GetHicon
+                                        Frm.Icon = Icon.FromHandle(hIcon)
                                         Frm.StartPosition = FormStartPosition.CenterParent
                                         Frm.Text = "Anzahl ändern..."
                                         Frm.ShowDialog(Me)
+                                        Frm.Dispose()
+                                        DestroyIcon(hIcon)
                                         ' Yes sets this one to 1, OK sets all to 1, No sets this
                                         ' one to 0, Ignore sets all to 0. Abort ends the whole
                                         ' import.
@@ -206,13 +212,15 @@ Partial Public Class SMImpExp
 
                                     End If
                                 Else
-                                    ' A filled count marks the key as "Ja" so it is written below.
-                                    strSverloren = "Ja"
+                                    ' A filled count marks the key as "Ja" unless "Alle" or "Keine" is in
+                                    ' force; it is written below either way.
+                                    If strSverloren <> "Alle" And strSverloren <> "Keine" Then strSverloren = "Ja"
                                     iSverloren = Exl.ActiveSheet.Cells(6, y).value
                                 End If
 
+                                strSnr = Trim(Exl.ActiveSheet.Cells(8, y).value)
                                 ' Keys with count 0 are not written to the key table.
-                                If strSverloren = "Ja" Or strSverloren = "Alle" Then
+                                If strSverloren = "Ja" Or strSverloren = "Alle" Or (strSverloren = "Keine" And iSverloren <> 0) Then
 
 
                                     strSnr = Trim(Exl.ActiveSheet.Cells(8, y).value)
@@ -250,7 +258,7 @@ Partial Public Class SMImpExp
                                         If myds.Rows.Count > 0 Then
                                             ' Update only when no key of this plan already holds
                                             ' exactly these values.
-                                            Dim myds3 As DataTable = m_ds.RunQuery("select schluessel_nr from t_schlm_schluessel where schl_anzahl=" & iSverloren & " and art='" & SqlText(strSart) & "' and art='" & SqlText(strSart) & "' and mehrfach='" & SqlText(strSmehrfach) & "' and schl_name='" & SqlText(strSname) & "' and schl_verlust=" & iB & " and anlagen_id=" & m_SAId)
+                                            Dim myds3 As DataTable = m_ds.RunQuery("select schluessel_nr from t_schlm_schluessel where schl_anzahl=" & iSverloren & " and art='" & SqlText(strSart) & "' and schluessel_nr='" & SqlText(strSnr) & "' and mehrfach='" & SqlText(strSmehrfach) & "' and schl_name='" & SqlText(strSname) & "' and schl_verlust=" & iB & " and anlagen_id=" & m_SAId)
                                             If myds3.Rows.Count = 0 Then
                                                 Dim sqlstring As String = "update t_schlm_schluessel set schl_anzahl=" & iSverloren & ", art='" & SqlText(strSart) & "', mehrfach='" & SqlText(strSmehrfach) & "',schl_name='" & SqlText(strSname) & "',schl_verlust=" & iB & " where schluessel_nr ='" & SqlText(strSnr) & "' and anlagen_id=" & m_SAId
                                                 oledbcommand.CommandText = sqlstring
@@ -288,6 +296,7 @@ Partial Public Class SMImpExp
 
                         ' The workbook is closed with SaveChanges set to True.
                         Exl.ActiveWorkbook.Close(SaveChanges:=True)
+                        Exl.Quit()
                         Exl = Nothing
                         m_ds.CloseConnection()
 
@@ -310,6 +319,10 @@ Partial Public Class SMImpExp
                 ' Runs on every path, including the early Exit Sub on abort or failed checks, so
                 ' the connection is always closed.
                 If m_ds IsNot Nothing Then m_ds.CloseConnection()
+                If Exl IsNot Nothing Then
+                    Exl.Quit()
+                    Exl = Nothing
+                End If
             End Try
         End If
     End Sub
