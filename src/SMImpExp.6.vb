@@ -9,6 +9,8 @@ Imports OfficeOpenXml
 Partial Public Class SMImpExp
     Inherits System.Windows.Forms.Form
 
+    Private Declare Function DestroyIconHandle Lib "user32.dll" Alias "DestroyIcon" (ByVal hIcon As IntPtr) As Boolean
+
     Private Sub llbKabaImport_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles llbKabaImport.LinkClicked
         If AskImport("Wollen Sie wirklich einen Kaba Import dürchführen?" & vbCrLf & "Alle bereits vorhandenen Daten dieser Anlage werden gelöscht!") <> MsgBoxResult.No Then
             Try
@@ -76,6 +78,7 @@ Partial Public Class SMImpExp
                             Dim strZylTypId As String = ""
                             Dim AllesKopieren As String = "Ja"
                             Dim AlleKopieren_anzahl_schluessel As String = "Ja"
+                            Dim keyanzahl As New Dictionary(Of Integer, Integer)
 
                             For irow As Integer = startZaehler To lastrow
 
@@ -137,6 +140,7 @@ Partial Public Class SMImpExp
 
                                 If drZyl.Rows.Count > 0 AndAlso Not blNummerZylExists Then
                                     WriteToProgressbar(ProgressBar, "Zylinder " & Zylinder & " bereits vorhanden")
+                                    iAnzZylinder = Val(ws.Cells(irow, startAnzSchluessel).Value & "")
                                 Else
 
 
@@ -154,47 +158,50 @@ Partial Public Class SMImpExp
                                     End If
 
                                     ' anzahl für zylinder holen
-                                    If IsNumeric(ws.Cells(irow, startAnzSchluessel).Value) And ws.Cells(irow, startAnzSchluessel).Value > 0 Then
+                                    If IsNumeric(ws.Cells(irow, startAnzSchluessel).Value) AndAlso ws.Cells(irow, startAnzSchluessel).Value > 0 Then
                                         iAnzZylinder = CInt(ws.Cells(irow, startAnzSchluessel).Value)
-                                    ElseIf ws.Cells(irow, startAnzSchluessel).Value = 0 Or AllesKopieren = "Keine" Then
+                                    ElseIf Not IsNumeric(ws.Cells(irow, startAnzSchluessel).Value) OrElse ws.Cells(irow, startAnzSchluessel).Value = 0 Or AllesKopieren = "Keine" Then
                                         WriteToProgressbar(ProgressBar, "Zylinder " & Zylinder & " Anzahl = 0")
                                         If AllesKopieren = "Keine" Then
-                                            iAnzZylinder = ws.Cells(irow, startAnzSchluessel).Value
+                                            iAnzZylinder = Val(ws.Cells(irow, startAnzSchluessel).Value & "")
                                         End If
 
                                         If AllesKopieren = "Alle" Then
                                             iAnzZylinder = 1
                                         ElseIf Not (AllesKopieren = "Keine" And iAnzZylinder = 0) AndAlso Not (AllesKopieren = "Keine" And iAnzZylinder >= 1) Then
-                                            Dim Msg As Form = New MsgBoxJaAlleNeinKeine(m_ds, "Die Anzahl der Zylinder darf nicht 0 sein!")
-                                            Msg.TopMost = True
-                                            Msg.Icon = System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
-                                            Msg.StartPosition = FormStartPosition.CenterParent
-                                            Msg.Text = "Anzahl ändern..."
-                                            Msg.ShowDialog(Me)
-                                            ' Yes means count 1 for this row, OK means count 1 for
-                                            ' every later zero row, No means count 0 for this row,
-                                            ' Ignore means leave zero rows at 0 without asking
-                                            ' again, and Abort ends the import and rolls back.
-                                            If Msg.DialogResult = System.Windows.Forms.DialogResult.Yes Then
-                                                AllesKopieren = "Ja"
-                                                iAnzZylinder = 1
-                                            ElseIf Msg.DialogResult = System.Windows.Forms.DialogResult.OK Then
-                                                'Alle
-                                                AllesKopieren = "Alle"
-                                                iAnzZylinder = 1
-                                            ElseIf Msg.DialogResult = System.Windows.Forms.DialogResult.No Then
-                                                ' Nein
-                                                AllesKopieren = "Nein"
-                                                iAnzZylinder = 0
-                                            ElseIf Msg.DialogResult = System.Windows.Forms.DialogResult.Ignore Then
-                                                'Keine
-                                                AllesKopieren = "Keine"
-                                                iAnzZylinder = 0
-                                            ElseIf Msg.DialogResult = System.Windows.Forms.DialogResult.Abort Then
-                                                'Abbruch
-                                                MsgBox("Abbruch durch Benutzer!", MsgBoxStyle.Information)
-                                                Exit Sub
-                                            End If
+                                            Using Msg As Form = New MsgBoxJaAlleNeinKeine(m_ds, "Die Anzahl der Zylinder darf nicht 0 sein!")
+                                                Dim hMsgIcon As IntPtr = My.Resources.PlugInIcon.GetHicon
+                                                Msg.TopMost = True
+                                                Msg.Icon = System.Drawing.Icon.FromHandle(hMsgIcon)
+                                                Msg.StartPosition = FormStartPosition.CenterParent
+                                                Msg.Text = "Anzahl ändern..."
+                                                Msg.ShowDialog(Me)
+                                                DestroyIconHandle(hMsgIcon)
+                                                ' Yes means count 1 for this row, OK means count 1 for
+                                                ' every later zero row, No means count 0 for this row,
+                                                ' Ignore means leave zero rows at 0 without asking
+                                                ' again, and Abort ends the import and rolls back.
+                                                If Msg.DialogResult = System.Windows.Forms.DialogResult.Yes Then
+                                                    AllesKopieren = "Ja"
+                                                    iAnzZylinder = 1
+                                                ElseIf Msg.DialogResult = System.Windows.Forms.DialogResult.OK Then
+                                                    'Alle
+                                                    AllesKopieren = "Alle"
+                                                    iAnzZylinder = 1
+                                                ElseIf Msg.DialogResult = System.Windows.Forms.DialogResult.No Then
+                                                    ' Nein
+                                                    AllesKopieren = "Nein"
+                                                    iAnzZylinder = 0
+                                                ElseIf Msg.DialogResult = System.Windows.Forms.DialogResult.Ignore Then
+                                                    'Keine
+                                                    AllesKopieren = "Keine"
+                                                    iAnzZylinder = 0
+                                                ElseIf Msg.DialogResult = System.Windows.Forms.DialogResult.Abort Then
+                                                    'Abbruch
+                                                    MsgBox("Abbruch durch Benutzer!", MsgBoxStyle.Information)
+                                                    Exit Sub
+                                                End If
+                                            End Using
 
                                         End If
                                     End If
@@ -231,8 +238,7 @@ Partial Public Class SMImpExp
                                     'Schlüsselanzahl holen
                                     iSnr = ws.Cells(startAnzZylinder, jcol).Value
                                     ' Key counts are checked and asked about only on the first
-                                    ' data row. Later rows recompute the count from the cell
-                                    ' without a dialog.
+                                    ' data row. Later rows reuse the count decided there.
                                     If irow = startZaehler Then
                                         If AlleKopieren_anzahl_schluessel = "Ja" Or AlleKopieren_anzahl_schluessel = "Nein" Then
                                             AlleKopieren_anzahl_schluessel = ""
@@ -249,11 +255,14 @@ Partial Public Class SMImpExp
                                                 iSnr = 1
                                             ElseIf AlleKopieren_anzahl_schluessel <> "Keine" AndAlso Not (AlleKopieren_anzahl_schluessel = "Keine" And iSnr = 0) AndAlso Not (AlleKopieren_anzahl_schluessel = "Keine" And iSnr >= 1) Then
                                                 Dim Msg As Form = New MsgBoxJaAlleNeinKeine(m_ds, "Die Anzahl der Schlüssel darf nicht 0 sein!")
+                                                Dim hMsgIcon As IntPtr = My.Resources.PlugInIcon.GetHicon
                                                 Msg.TopMost = True
-                                                Msg.Icon = System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
+                                                Msg.Icon = System.Drawing.Icon.FromHandle(hMsgIcon)
                                                 Msg.StartPosition = FormStartPosition.CenterParent
                                                 Msg.Text = "Anzahl ändern..."
                                                 Msg.ShowDialog(Me)
+                                                Msg.Dispose()
+                                                DestroyIconHandle(hMsgIcon)
                                                 If Msg.DialogResult = System.Windows.Forms.DialogResult.Yes Then
                                                     AlleKopieren_anzahl_schluessel = "Ja"
                                                     iSnr = 1
@@ -310,6 +319,9 @@ Partial Public Class SMImpExp
                                             End If
 
                                         End If
+                                        keyanzahl(jcol) = iSnr
+                                    ElseIf keyanzahl.ContainsKey(jcol) Then
+                                        iSnr = keyanzahl(jcol)
                                     Else
 
                                         ' After the first row, a zero key count becomes 1 only
