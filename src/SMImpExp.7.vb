@@ -67,6 +67,7 @@ Partial Public Class SMImpExp
                         '##progress
                         progress.ProgressBar1.Maximum = rows + offsetsfixcells
                         progress.ProgressBar1.Minimum = 0
+                        progress.ProgressBar1.Value = 0
 
                         Dim zylindernr As String = ""
                         Dim zylindername As String = ""
@@ -79,6 +80,7 @@ Partial Public Class SMImpExp
                         Dim insertZyl As String = "Ja"
                         Dim insertKey As String = "Ja"
                         Dim zylanzahl As Integer
+                        Dim keyanzahl As New Dictionary(Of Integer, Integer)
 
                         For row As Integer = offsetsfixcells To rows 'für Zeilen
 
@@ -138,6 +140,7 @@ Partial Public Class SMImpExp
                                 If dtz.Rows.Count > 0 AndAlso isonbutok = False Then ' immer schon vorhanden-->überspringen
 
                                     WriteToProgressbar(progress, "Zylinder " & zylindernr & " ist bereits vorhanden.")
+                                    zylanzahl = Val(ws.Cells(row, offsetzylindernr).Value() & "")
 
                                 Else ' noch nicht vorhanden
 
@@ -174,10 +177,12 @@ Partial Public Class SMImpExp
                                                 Dim myNewDialog As Form
                                                 myNewDialog = New MsgBoxJaAlleNeinKeine(m_ds, "Die Anzahl der Zylinder darf nicht 0 sein!")
                                                 myNewDialog.TopMost = True
-                                                myNewDialog.Icon = Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
+                                                Dim hIcon As IntPtr = My.Resources.PlugInIcon.GetHicon
+                                                myNewDialog.Icon = Icon.FromHandle(hIcon)
                                                 myNewDialog.StartPosition = FormStartPosition.CenterParent
                                                 myNewDialog.Text = "Anzahl ändern..."
                                                 myNewDialog.ShowDialog(Me)
+                                                DestroyIcon(hIcon)
                                                 If myNewDialog.DialogResult = DialogResult.Yes Then
                                                     insertZyl = "Ja"
                                                     zylanzahl = 1
@@ -201,6 +206,7 @@ Partial Public Class SMImpExp
                                     ' An empty insertZyl means the quantity was positive or no
                                     ' answer applies, so the cylinder is inserted.
                                     If insertZyl = "Ja" Or insertZyl = "Alle" Or zylanzahl >= 1 Or insertZyl = "" Then
+                                        zylinderNummer = ws.Cells(row, 7).Value & ""
                                         If Not ws.Cells(row, offsetzylindernr).Value() Is Nothing Then
                                             If ws.Cells(row, offsetzylindernr).Value() > 0 Then
                                                 ' The quantity is re-read with Val, so a numeric
@@ -257,7 +263,7 @@ Partial Public Class SMImpExp
 
                                     ' Keys are created only while the first data row is processed,
                                     ' so the quantity question is asked once per key column. Later
-                                    ' rows only re-read the quantity and set assignments.
+                                    ' rows reuse the quantity decided there and only set assignments.
                                     If row = offsetsfixcells Then
                                         ' Same reset rule as for cylinders: only "Alle" and
                                         ' "Keine" survive from one key column to the next.
@@ -281,10 +287,12 @@ Partial Public Class SMImpExp
                                                 Dim myNewDialog As Form
                                                 myNewDialog = New MsgBoxJaAlleNeinKeine(m_ds, "Die Anzahl der Schlüssel darf nicht 0 sein!")
                                                 myNewDialog.TopMost = True
-                                                myNewDialog.Icon = Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
+                                                Dim hIcon As IntPtr = My.Resources.PlugInIcon.GetHicon
+                                                myNewDialog.Icon = Icon.FromHandle(hIcon)
                                                 myNewDialog.StartPosition = FormStartPosition.CenterParent
                                                 myNewDialog.Text = "Anzahl ändern..."
                                                 myNewDialog.ShowDialog(Me)
+                                                DestroyIcon(hIcon)
                                                 If myNewDialog.DialogResult = DialogResult.Yes Then
                                                     insertKey = "Ja"
                                                     anzahl = 1
@@ -336,6 +344,9 @@ Partial Public Class SMImpExp
                                             End If
                                         End If
 
+                                        keyanzahl(column) = anzahl
+                                    ElseIf keyanzahl.ContainsKey(column) Then
+                                        anzahl = keyanzahl(column)
                                     End If
 
                                     ' An assignment is written only when both quantities are at
