@@ -80,11 +80,13 @@ Partial Public Class SMImpExp
                         ' meaning ask.
                         Dim question_zyl As String = "Ja"
                         Dim question_schl As String = "Ja"
+                        Dim schluesselAngelegt As Boolean = False
 
                         vsSheet = Exl.ActiveWorkbook.Sheets(BlattNr)
                         ' icols holds the row count, kl the column count.
                         icols = Exl.ActiveWorkbook.Sheets(BlattNr).UsedRange.Rows.Count             'Anzahl der Zeilen im Arbeitsblatt
                         kl = Exl.ActiveWorkbook.Sheets(BlattNr).UsedRange.Columns.Count          'Anzahl der Spalten im Arbeitsblatt
+                        Dim iKeysSpalte As Integer() = New Integer(kl) {}
                         vsRange = vsSheet.Range(vsSheet.Cells(1, 1), vsSheet.Cells(icols, kl))
                         ' The value of a multi-cell range is a 1-based array indexed (row,
                         ' column).
@@ -144,7 +146,7 @@ Partial Public Class SMImpExp
                                 ' Zyl_Anz is not reset per row. A cylinder skipped here keeps the
                                 ' previous row's count for the type lookup and the X check below.
                                 If dt.Rows.Count > 0 And Not doppelte Then
-                                    question_zyl = "Nein"
+                                    If question_zyl <> "Alle" And question_zyl <> "Keine" Then question_zyl = "Nein"
                                     WriteToProgressbar(pbf, "Zylinder " & Zylinder & " bereits vorhanden")
                                 Else
                                     Zyl_Bez = vsTable(i, S_ZylinderName)
@@ -176,10 +178,13 @@ Partial Public Class SMImpExp
                                             ' rows already written stay.
                                             Dim frmFrage As Form = New MsgBoxJaAlleNeinKeine(m_ds, "Die Anzahl der Zylinder darf nicht 0 sein(Zylindername:" & Zyl_Bez & " (" & Zylinder & "))!")
                                             frmFrage.TopMost = True
-                                            frmFrage.Icon = System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
+                                            Dim hFrageIcon As IntPtr = My.Resources.PlugInIcon.GetHicon
+                                            frmFrage.Icon = System.Drawing.Icon.FromHandle(hFrageIcon)
                                             frmFrage.StartPosition = FormStartPosition.CenterParent
                                             frmFrage.Text = "Anzahl ändern..."
                                             frmFrage.ShowDialog(Me)
+                                            frmFrage.Dispose()
+                                            ImpDestroyIcon(hFrageIcon)
                                             If frmFrage.DialogResult = DialogResult.Yes Then
                                                 question_zyl = "Ja"
                                                 Zyl_Anz = 1
@@ -194,15 +199,18 @@ Partial Public Class SMImpExp
                                                 Zyl_Anz = 0
                                             ElseIf frmFrage.DialogResult = DialogResult.Abort Then
                                                 MsgBox("Abbruch durch Benutzer!", MsgBoxStyle.Information)
+                                                ImpExcelSchliessen()
                                                 Return
                                             End If
                                         End If
                                     End If
 
                                     'Daten in die DB übertragen
+                                    Art = vsTable(i, S_Art)
                                     If Not SmMain.sonderzeichen(Zylinder, "Zylindernummer") OrElse Not SmMain.sonderzeichen(Zyl_Bez, "Zylindername") OrElse Not SmMain.sonderzeichen(Art, "Art") Then
                                         MsgBox("Abbruch aufgrund von Sonderzeichen im Zylindernamen oder in der Zylindernummer", MsgBoxStyle.Exclamation)
                                         WriteToProgressbar(pbf, "Sonderzeichen im Zylindernamen " & Zylinder)
+                                        ImpExcelSchliessen()
                                         Return
 
                                     End If
@@ -224,7 +232,7 @@ Partial Public Class SMImpExp
                                     iKeys = 0
                                     H_SchluesselNr = Trim(vsTable(R_SchluesselZeile, j))
                                     'With die Schliessung
-                                    If i = R_SchliessGrType Then
+                                    If Not schluesselAngelegt Then
                                         ' Same reset as for cylinders. A single answer lasts for
                                         ' one key, while "Alle" and "Keine" last for the sheet.
                                         If question_schl = "Ja" Or question_schl = "Nein" Then
@@ -251,10 +259,13 @@ Partial Public Class SMImpExp
                                             Else
                                                 Dim frmFrage As Form = New MsgBoxJaAlleNeinKeine(m_ds, "Die Anzahl der Schlüssel darf nicht 0 sein!")
                                                 frmFrage.TopMost = True
-                                                frmFrage.Icon = System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
+                                                Dim hFrageIcon As IntPtr = My.Resources.PlugInIcon.GetHicon
+                                                frmFrage.Icon = System.Drawing.Icon.FromHandle(hFrageIcon)
                                                 frmFrage.StartPosition = FormStartPosition.CenterParent
                                                 frmFrage.Text = "Anzahl ändern..."
                                                 frmFrage.ShowDialog(Me)
+                                                frmFrage.Dispose()
+                                                ImpDestroyIcon(hFrageIcon)
                                                 If frmFrage.DialogResult = DialogResult.Yes Then
                                                     question_schl = "Ja"
                                                     iKeys = 1
@@ -269,6 +280,7 @@ Partial Public Class SMImpExp
                                                     iKeys = 0
                                                 ElseIf frmFrage.DialogResult = DialogResult.Abort Then
                                                     MsgBox("Abbruch durch Benutzer!", MsgBoxStyle.Information)
+                                                    ImpExcelSchliessen()
                                                     Return
                                                 End If
                                             End If
@@ -293,8 +305,9 @@ Partial Public Class SMImpExp
                                                 If Not SmMain.sonderzeichen(H_SchluesselNr, "Schlüsselnummer") OrElse Not SmMain.sonderzeichen(H_SchluesselBez, "Schlüsselname") Then
                                                     ' The button pressed is not read, and the import
                                                     ' stops either way.
-                                                    MsgBox("Abbruch aufgrund von Sonderzeichen im Schlüsselnamen oder Schlüsselnummer.", MsgBoxStyle.Critical + MsgBoxStyle.OkCancel + MsgBoxStyle.Question)
+                                                    MsgBox("Abbruch aufgrund von Sonderzeichen im Schlüsselnamen oder Schlüsselnummer.", MsgBoxStyle.Critical + MsgBoxStyle.OkCancel)
                                                     WriteToProgressbar(pbf, "Im Schlüsselnamen oder Schlüsselnummer befindet sich ein Sonderzeichen (" & H_SchluesselNr & ")")
+                                                    ImpExcelSchliessen()
                                                     Return
                                                 End If
                                                 If IsNumeric(iKeys) And iKeys > 0 Then
@@ -304,15 +317,11 @@ Partial Public Class SMImpExp
                                                 End If
                                             End If
                                         End If
+                                        iKeysSpalte(j) = iKeys
                                     ElseIf Trim(vsTable(R_SchlOderSchlGr, j)) <> String.Empty AndAlso (vsTable(R_SchlOderSchlGr, j) = 0 Or (question_schl = "Keine")) Then
-                                        If question_schl = "Keine" Then
-                                            If Trim(vsTable(R_SchluesselNr, j)) <> "" Then   'Schlüssel prüfen
-                                                iKeys = vsTable(R_SchlOderSchlGr, j)
-                                            End If
-                                        End If
-                                        If question_schl = "Alle" Then
-                                            iKeys = 1
-                                        End If
+                                        ' Later rows keep the count decided for this key on the
+                                        ' first row.
+                                        iKeys = iKeysSpalte(j)
                                     Else        'Schlüsselzuweisung mit 1 übernehmen
                                         iKeys = 1
                                     End If
@@ -327,6 +336,7 @@ Partial Public Class SMImpExp
                                         End If
                                     End If
                                 Next j
+                                schluesselAngelegt = True
                             End If
                         Next i
                     Next
@@ -358,6 +368,20 @@ Partial Public Class SMImpExp
             End If
         End Try
 
+    End Sub
+
+    <DllImport("user32.dll", EntryPoint:="DestroyIcon")>
+    Private Shared Function ImpDestroyIcon(ByVal hIcon As IntPtr) As Boolean
+    End Function
+
+    Private Sub ImpExcelSchliessen()
+        If Not Exl Is Nothing Then
+            If Not Exl.ActiveWorkbook Is Nothing Then
+                Exl.ActiveWorkbook.Close(SaveChanges:=False)
+            End If
+            Exl.Quit()
+            Exl = Nothing
+        End If
     End Sub
 
 End Class
