@@ -54,6 +54,7 @@ Partial Public Class SMImpExp
                             ' and row 4 the key number. Column A holds the cylinder name, B its
                             ' number, C its count and D its type.
                             ZahlA = 5 'Nummer der ersten Zeile für Zylinder
+                            Dim ErsteZeile As Boolean = True
                             Dim Reihen As Integer
                             Dim Spalten As Integer
 
@@ -67,6 +68,7 @@ Partial Public Class SMImpExp
                             ' column). All further reads use this array instead of individual COM
                             ' calls.
                             SheetText = Sheet.Range(Sheet.Cells(1, 1), Sheet.Cells(Reihen, Spalten)).Value
+                            Dim AnzahlS As Integer() = New Integer(Spalten) {}
 
                             Fortschritt = New FProgress() 'dialog
                             Fortschritt.Show()
@@ -103,23 +105,23 @@ Partial Public Class SMImpExp
                                         WriteToProgressbar(Fortschritt, "Zylinder " & NrA & " ist bereits vorhanden.")
                                     Else
                                         ' An empty name is stored as "_".
-                                        NameA = SheetText(row, 1).ToString.Trim(" ")
+                                        NameA = Trim(SheetText(row, 1) & "")
                                         If NameA = "" Then
                                             NameA = "_"
                                         End If
 
                                         If (IsNumeric(SheetText(row, 3)) AndAlso SheetText(row, 3) > 0) Then
                                             Anz = SheetText(row, 3)
-                                        ElseIf SheetText(row, 3) = 0 Or MehrfachS = "Keine" Then
+                                        ElseIf Val(SheetText(row, 3) & "") = 0 Or MehrfachS = "Keine" Then
                                             Anz = 0
                                         End If
 
                                         If MehrfachS = "Ja" Or MehrfachS = "Alle" Or Anz >= 1 Or MehrfachS = "" Then
+                                            ZylT = SheetText(row, 4)
                                             If SheetText(row, 3) Is Nothing = False Then
                                                 ' Val reads only the leading number, e.g. "3 Stk"
                                                 ' gives 3 and "abc" gives 0.
                                                 Anz = Val(SheetText(row, 3) & "")
-                                                ZylT = SheetText(row, 4)
                                             End If
 
                                             'Sonderzeichen prüfen
@@ -165,7 +167,7 @@ Partial Public Class SMImpExp
 
 
                                         'Übersicht-Teil
-                                        If row = ZahlA Then
+                                        If ErsteZeile Then
                                             ' "Ja" and "Nein" apply to one key only and are reset
                                             ' to "" so the next zero count asks again. "Alle" and
                                             ' "Keine" stay in force until the next sheet, where
@@ -198,10 +200,13 @@ Partial Public Class SMImpExp
                                                     ' Abort ends the whole import.
                                                     Dim mKey As Form = New MsgBoxJaAlleNeinKeine(m_ds, "Die Anzahl der Schlüssel darf nicht 0 sein!")
                                                     mKey.TopMost = True
-                                                    mKey.Icon = System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon())
+                                                    Dim hIcon As IntPtr = My.Resources.PlugInIcon.GetHicon()
+                                                    mKey.Icon = System.Drawing.Icon.FromHandle(hIcon)
                                                     mKey.StartPosition = FormStartPosition.CenterParent
                                                     mKey.Text = "Anzahl ändern..."
                                                     mKey.ShowDialog(Me)
+                                                    mKey.Dispose()
+                                                    DestroyIconHandle(hIcon)
                                                     If mKey.DialogResult = DialogResult.Yes Then
                                                         'Return-Werte hier, nicht in der MsgBox!!!
                                                         MehrfachSNeu = "Ja"
@@ -258,6 +263,9 @@ Partial Public Class SMImpExp
                                                     End If
                                                 End If
                                             End If
+                                            AnzahlS(I) = AnzahlZ
+                                        Else
+                                            AnzahlZ = AnzahlS(I)
                                         End If
 
                                         'Abgleich Sheet(2)=Zylindersheet
@@ -272,6 +280,7 @@ Partial Public Class SMImpExp
                                             End If
                                         End If
                                     Next
+                                    ErsteZeile = False
                                 End If
                             Next
                         Next
@@ -300,6 +309,13 @@ Partial Public Class SMImpExp
                 End If
                 Exl = Nothing
             Finally
+                If Not Exl Is Nothing Then
+                    If Not Exl.ActiveWorkbook Is Nothing Then
+                        Exl.ActiveWorkbook.Close(SaveChanges:=False)
+                    End If
+                    Exl.Quit()
+                    Exl = Nothing
+                End If
                 If m_ds Is Nothing = False Then
                     m_ds.CloseConnection()
                 End If
@@ -307,6 +323,7 @@ Partial Public Class SMImpExp
 
         End If
     End Sub
+
     ''' <summary>
     ''' Adds the value to t_schlm_lookup with the same text as short and long name, unless a row
     ''' with this type and short name already exists. Errors are only shown, so the import
