@@ -11,6 +11,7 @@ Imports TORTERIO.Win.Enumerations
 Imports TORTERIO.Modulkommunikation
 Partial Public Class SmMain
     Inherits AbstractPlugInUC
+    Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
 #Region "dgSchluessel_*"
     Private Sub dgSchluessel_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgSchluessel.CellContentClick
         Try
@@ -55,7 +56,7 @@ Partial Public Class SmMain
                         Else
                             iDefekt = tablKey("schl_defekt")
                         End If
-                        If tablAnlage("cnt") + iDefekt + iVerlust = tablKey("schl_anzahl").ToString Then
+                        If CLng(tablAnlage("cnt")) + iDefekt + iVerlust >= CLng(tablKey("schl_anzahl")) Then
                             MsgBox("Es wurden bereits alle Schlüssel vergeben", MsgBoxStyle.Exclamation)
                             Exit Sub
                         End If
@@ -67,6 +68,7 @@ Partial Public Class SmMain
                             m_DataProvider.PublishIntern(cbSchliessanlage.SelectedValue, m_PublishMaxAnzahl)
                         End If
                     Catch ex As Exception
+                        MsgBox("Fehler bei der Schlüsselzuweisung! " & ex.Message, MsgBoxStyle.Critical)
                     End Try
                 Case colKeyRueckgabe.Name
                     Dim fKeyRueck = New SMSchluesselRueck(m_datasource, tRow.Cells("colKAutoId").Value.ToString, cbSchliessanlage.SelectedValue)
@@ -102,8 +104,10 @@ Partial Public Class SmMain
                                     Dim iHeight As Integer = fReport.Height - fReport.DisplayRectangle.Height
                                     fReport.Text = "Schlüssel wiedergefunden..."
                                     fReport.Dock = DockStyle.Fill
-                                    fReport.Icon = Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
+                                    Dim hReportIcon As IntPtr = My.Resources.PlugInIcon.GetHicon
+                                    fReport.Icon = Icon.FromHandle(hReportIcon)
                                     fReport.ShowDialog()
+                                    DestroyIcon(hReportIcon)
                                     FillSMSchluesselliste()
                                 Catch ex As Exception
                                     MsgBox("Fehler bei Schlüssel wiedergefunden! " & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkCancel)
@@ -168,11 +172,14 @@ Partial Public Class SmMain
                 Case colUnterschluessel.Name
                     Dim FUnterschlüsselliste As New FUnterschluesselEdit(m_datasource, cbSchliessanlage.SelectedValue, KeyNr)
                     FUnterschlüsselliste.Text = "Unterschlüssel bearbeiten (" & KeyNr & ")"
-                    FUnterschlüsselliste.Icon = Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
+                    Dim hUnterIcon As IntPtr = My.Resources.PlugInIcon.GetHicon
+                    FUnterschlüsselliste.Icon = Icon.FromHandle(hUnterIcon)
                     FUnterschlüsselliste.StartPosition = FormStartPosition.CenterParent
                     FUnterschlüsselliste.ShowDialog()
+                    DestroyIcon(hUnterIcon)
             End Select
         Catch ex As Exception
+            MsgBox("Fehler bei der Schlüsselbearbeitung! " & ex.Message, MsgBoxStyle.Critical)
         Finally
             If Not m_datasource Is Nothing Then
                 Me.m_datasource.CloseConnection()
@@ -226,6 +233,7 @@ Partial Public Class SmMain
                     End If
             End Select
         Catch ex As Exception
+            MsgBox("Fehler bei der Bearbeitung der Firma! " & ex.Message, MsgBoxStyle.Critical)
         Finally
             If Not m_datasource Is Nothing Then
                 Me.m_datasource.CloseConnection()
@@ -247,13 +255,13 @@ Partial Public Class SmMain
 
     Private Sub DelFirma(ByVal hersteller_id As String, ByVal tRow As DataGridViewRow)
         Try
-            Dim sqlCmd = m_datasource.Connection.CreateCommand
+            Using sqlCmd = m_datasource.Connection.CreateCommand
 
-            sqlCmd.CommandText = "delete from t_schlm_hersteller where id=" & hersteller_id
+                sqlCmd.CommandText = "delete from t_schlm_hersteller where id=" & hersteller_id
 
-            sqlCmd.ExecuteNonQuery()
-            dgFirma.Rows.Remove(tRow)
-            sqlCmd.Dispose()
+                sqlCmd.ExecuteNonQuery()
+                dgFirma.Rows.Remove(tRow)
+            End Using
         Catch ex As Exception
             MsgBox("Fehler beim Löschen der Firma", MsgBoxStyle.Critical + MsgBoxStyle.OkCancel)
         Finally

@@ -200,6 +200,12 @@ Public Class PersonKeyTests
             Assert.Equal("Ein Unterschlüssel kann nur einmal vergeben werden.", ui.Messages(1))
             Assert.Equal("Die Speicherung war erfolgreich", ui.Messages(2))
             Assert.Equal("1,2", CStr(DbFixture.Value("select string_agg(schluessel_unternr, ',' order by schluessel_unternr) from t_schlm_zuweisung_personal where personal_id = '0001001'")))
+            ' issued and lost copies above the count are refused too
+            DbFixture.Exec("update t_schlm_schluessel set schl_verlust = 1 where schluessel_nr = 'S2'")
+            ui.Add(ui.Msg())
+            ui.Add(Ui.Dlg(Of Form)(Sub(f) f.Close()))
+            ClickCell(dg, "colKeyPerZuweisen", RowOf(dg, "schluessel_nr", "S2"))
+            Assert.Equal("Es wurden bereits alle Schlüssel vergeben", ui.Messages.Last)
         End Using
     End Sub
 
