@@ -155,16 +155,20 @@ Public Class SMManSearchProvider
                     If Not IsDBNull(zeile.Item("tuer_id")) _
                       AndAlso Not zeile.Item("tuer_id").ToString = String.Empty Then
                         Dim link As New RKVElement("Gehe zu Tür (" & zeile.Item("tuer_id").ToString & ")", zeile.Item("tuer_id").ToString, 47)
-                        SearchResEntry = New SearchResultEntryForDataRow(zeile, {link})
+                        Dim links As New List(Of RKVElement)
+                        links.Add(link)
+                        SearchResEntry = New SearchResultEntryForDataRow(zeile, links.ToArray)
 
                         If Not IsDBNull(zeile.Item("innen")) Then
                             link = New RKVElement("Raum Innen (" & zeile.Item("innen").ToString & ")", zeile.Item("innen").ToString, 49)
-                            SearchResEntry = New SearchResultEntryForDataRow(zeile, {link})
+                            links.Add(link)
+                            SearchResEntry = New SearchResultEntryForDataRow(zeile, links.ToArray)
                         End If
 
                         If Not IsDBNull(zeile.Item("aussen")) Then
                             link = New RKVElement("Raum Außen (" & zeile.Item("aussen").ToString & ")", zeile.Item("aussen").ToString, 49)
-                            SearchResEntry = New SearchResultEntryForDataRow(zeile, {link})
+                            links.Add(link)
+                            SearchResEntry = New SearchResultEntryForDataRow(zeile, links.ToArray)
                         End If
                     End If
 

@@ -227,7 +227,7 @@ Public Class PlanTests
             Assert.Equal({"Schlüsselnr.", "Zylindernr.", "Schließanlage"}, host.cbSuchfeld.Items.Cast(Of String))
             Dim hits = Search(host, "Schlüsselnr.", "s2")
             Assert.Equal("Anlage Nord | Z2 | Lager | S2 | Lagerschlüssel", hits(0))
-            Assert.Equal(2, hits.Count)
+            Assert.Equal(4, hits.Count)
             host.lbTreffer.SelectedIndex = 1
             Ui.Raise(host.lbTreffer, "OnDoubleClick", EventArgs.Empty)
             Ui.Pump()
