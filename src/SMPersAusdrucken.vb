@@ -97,7 +97,7 @@ Public Class SMPersAusdrucken
                 ' than UNION ALL drops rows that are identical in every column.
                 strSql &= "union select case when len(zuw.SCHLUESSEL_UNTERNR) > 0 then zuw.SCHLUESSEL_NR + ' - ' + zuw.SCHLUESSEL_UNTERNR else zuw.schluessel_nr end  as schluessel_nr" & vbCrLf
                 strSql &= " ,convert(nvarchar,firmenid) as pnr,firma.firma as ident,zuw.id,schluessel_unternr,zuw.ANLAGEN_ID,anlage.NAME as schliessanlagenname,anlage.NR as sanr,'Firma'" & vbCrLf
-                strSql &= ",zuw.schluessel_nr as Schluessel_nrOhneUnterschluessel, ErinnerungsDT, REPLACE(zuw.DATUM,'-','.') as AusgabeDatum" & vbCrLf
+                strSql &= ",zuw.schluessel_nr as Schluessel_nrOhneUnterschluessel, Convert(varchar(10),ErinnerungsDT,104) as ErinnerungsDT, REPLACE(zuw.DATUM,'-','.') as AusgabeDatum" & vbCrLf
                 strSql &= " from t_schlm_zuweisung_personal zuw  " & vbCrLf
                 strSql &= "left join T_FIRMENVERWALTUNG firma on firma.AutoId = zuw.firmenid" & vbCrLf
                 strSql &= "left join T_SCHLM_ANLAGE anlage on anlage.id = zuw.ANLAGEN_ID" & vbCrLf
@@ -514,17 +514,22 @@ Public Class SMPersAusdrucken
                             changes = True
                         Else
 
+                            Dim nurEigeneZeile As Boolean = True
                             For Each dtRow As DataRow In dt.Rows
                                 ' The row's own id is skipped. If the only hit is the row itself,
-                                ' nothing is written and no message appears, because that
+                                ' nothing is written and no duplicate message appears, because that
                                 ' sub-number is already stored for this id.
                                 If row.Item("ID").ToString <> dtRow("ID").ToString Then
+                                    nurEigeneZeile = False
                                     ' Only one message is shown per edited row, however many other
                                     ' assignments hold the sub-number.
                                     MsgBox("Die Unteschlüsselnummer (" & row.Item("schluessel_unternr") & ") ist bereits vergeben." & vbNewLine & " Konnte nicht gespeichert werden (Schlüssel:" & row.Item("schluessel_nrOhneUnterschluessel") & ")", MsgBoxStyle.Information)
                                     Exit For
                                 End If
                             Next
+                            If nurEigeneZeile Then
+                                changes = True
+                            End If
 
                         End If
 
@@ -553,10 +558,9 @@ Public Class SMPersAusdrucken
 
                     Dim schlNr As String = row.Item("schluessel_nr").ToString
 
-                    ' This strips the sub-number from the combined display value, for example "A12
-                    ' - 3" becomes "A12 " and then "A12". The part before the first hyphen is
-                    ' kept.
-                    schlNr = schlNr.Split("-")(0).ToString
+                    ' The bare key number without the sub-number is used, for example "A12
+                    ' - 3" gives "A12".
+                    schlNr = row.Item("Schluessel_nrOhneUnterschluessel").ToString
                     schlNr = schlNr.TrimEnd()
 
                     ' For company rows the PNR column holds the company id.
@@ -567,8 +571,8 @@ Public Class SMPersAusdrucken
             Next
 
             ' The success message, AcceptChanges and disabling Save only happen when at least one
-            ' sub-number update ran. If every edited row hit an existing duplicate, the dates are
-            ' still written but Save stays enabled.
+            ' sub-number update ran or was already stored for its row. If every edited row hit an
+            ' existing duplicate, the dates are still written but Save stays enabled.
             If changes Then
                 If checkDublikateNotifi Then
                     Me.m_dt.AcceptChanges()
