@@ -15,6 +15,7 @@ Public Class SMSchluesselEdit
     Private m_SAHersteller As String
     Private m_schluessel_nr_alt As String
     Private m_dr As DataRow
+    Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
 
 
     Public Sub New(ByVal Datasource As TORTERIODataSource, ByVal Mode As ModeEnum, ByVal SelectedKautoId As String, ByVal AktuelleSAId As String)
@@ -168,6 +169,7 @@ Public Class SMSchluesselEdit
             End If
         Catch ex As Exception
             MsgBox("Speicherung war nicht erfolgreich", MsgBoxStyle.Critical)
+            Return False
 
         Finally
             If Not Me.m_datasource Is Nothing Then
@@ -207,7 +209,7 @@ Public Class SMSchluesselEdit
             sqlInsert &= "('" & Me.tbKeyNr.Text.Replace("'", "''") & "'," & Me.cbHersteller.SelectedValue & ",'" & art.Replace("'", "''") & "','" & Me.tbKeyName.Text.Replace("'", "''") & "','" & mehrfach.Replace("'", "''") & "'," & Me.cbAnlage.SelectedValue & "," & Me.tbKeyAnzahl.Text & ",'" & Me.tbSchluesselbeschreibung.Text.Replace("'", "''") & "')"
             Me.m_datasource.ExcecuteNonQuery(sqlInsert)
             Dim LastID As Integer = FMCommon.GetMaxAutoIDFromTable(Me.m_datasource, "t_schlm_schluessel", "id")
-            DBLayer.InsertHistorie("", "", Me.m_datasource, Me.tbKeyNr.Text, Me.cbAnlage.SelectedValue, "Schlüssel-Neu", Now, False, LastID + 1, "", "", "neuer Schlüssel angelegt (" & Me.tbKeyNr.Text & ")")
+            DBLayer.InsertHistorie("", "", Me.m_datasource, Me.tbKeyNr.Text, Me.cbAnlage.SelectedValue, "Schlüssel-Neu", Now, False, LastID, "", "", "neuer Schlüssel angelegt (" & Me.tbKeyNr.Text & ")")
             DBLayer.InsertHistorieErweitert(m_datasource, Me.cbAnlage.SelectedValue, "Schlüssel", "Neu", "", Me.tbKeyNr.Text, "", "")
 
             MsgBox("Speicherung erfolgreich", MsgBoxStyle.Information)
@@ -436,7 +438,7 @@ Public Class SMSchluesselEdit
             If Me.m_Mode = ModeEnum.Neu Then
                 Me.picPlusMinus.Visible = False
             ElseIf Me.m_Mode = ModeEnum.Bearbeiten Then
-                Me.picPlusMinus.Visible = True
+                Me.picPlusMinus.Visible = Me.m_SecPolicySchluesselAnzahlAendern.GroupLevel <= 500
             End If
 
         Catch ex As Exception
@@ -448,15 +450,15 @@ Public Class SMSchluesselEdit
         Try
             'Name
             If If(IsDBNull(Me.m_dr("schl_name", DataRowVersion.Original)), "", Me.m_dr("schl_name", DataRowVersion.Original)) <> Me.tbKeyName.Text Then
-                DBLayer.InsertHistorie("", "", Me.m_datasource, Me.m_AktuelleKId, Me.m_AktuelleSAId, "", Now, False, Me.m_AktuelleKId, Convert.ToString(Me.m_dr("schl_name", DataRowVersion.Original)), Me.tbKeyName.Text.ToString, "Änderung des Schlüsselnamen")
+                DBLayer.InsertHistorie("", "", Me.m_datasource, Me.tbKeyNr.Text, Me.m_AktuelleSAId, "", Now, False, Me.m_AktuelleKId, Convert.ToString(Me.m_dr("schl_name", DataRowVersion.Original)), Me.tbKeyName.Text.ToString, "Änderung des Schlüsselnamen")
             End If
             'Hersteller
             If If(IsDBNull(Me.m_dr("hersteller_id", DataRowVersion.Original)), "", Me.m_dr("hersteller_id", DataRowVersion.Original)) <> Me.cbHersteller.SelectedValue Then
-                DBLayer.InsertHistorie("", "", Me.m_datasource, Me.m_AktuelleKId, Me.m_AktuelleSAId, "", Now, False, Me.m_AktuelleKId, Convert.ToString(Me.m_dr("hersteller_id", DataRowVersion.Original)), Me.cbHersteller.SelectedValue, "Änderung des Herstellers")
+                DBLayer.InsertHistorie("", "", Me.m_datasource, Me.tbKeyNr.Text, Me.m_AktuelleSAId, "", Now, False, Me.m_AktuelleKId, Convert.ToString(Me.m_dr("hersteller_id", DataRowVersion.Original)), Me.cbHersteller.SelectedValue, "Änderung des Herstellers")
             End If
             'Anzahl
             If If(IsDBNull(Me.m_dr("schl_anzahl", DataRowVersion.Original)), "", Me.m_dr("schl_anzahl", DataRowVersion.Original)) <> Me.tbKeyAnzahl.Text Then
-                DBLayer.InsertHistorie("", "", Me.m_datasource, Me.m_AktuelleKId, Me.m_AktuelleSAId, "", Now, False, Me.m_AktuelleKId, Convert.ToString(Me.m_dr("schl_anzahl", DataRowVersion.Original)), Me.tbKeyAnzahl.Text.ToString, "Änderung der Schlüsselanzahl")
+                DBLayer.InsertHistorie("", "", Me.m_datasource, Me.tbKeyNr.Text, Me.m_AktuelleSAId, "", Now, False, Me.m_AktuelleKId, Convert.ToString(Me.m_dr("schl_anzahl", DataRowVersion.Original)), Me.tbKeyAnzahl.Text.ToString, "Änderung der Schlüsselanzahl")
             End If
             'Art 
             DBLayer.SpeichernComboWertHistorie(Me.m_datasource, Me.cbKeyArt.SelectedValue, Me.m_dr("art", DataRowVersion.Original).ToString, Me.m_AktuelleSAId, "Änderung der Schlüsselart", Me.m_dr, "art")
@@ -475,8 +477,10 @@ Public Class SMSchluesselEdit
         Try
             Dim formSAAnzahl As New FSchluesselPlusMinus(Me.m_datasource, Me.m_AktuelleKId, Me.m_AktuelleSAId, Me.tbKeyNr.Text.ToString, Me.cbAnlage.SelectedValue, Me.tbKeyNr.Text)
             formSAAnzahl.StartPosition = FormStartPosition.CenterParent
-            formSAAnzahl.Icon = Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
+            Dim hIcon As IntPtr = My.Resources.PlugInIcon.GetHicon
+            formSAAnzahl.Icon = Icon.FromHandle(hIcon)
             Dim ergebnis As DialogResult = formSAAnzahl.ShowDialog
+            DestroyIcon(hIcon)
             If ergebnis = Windows.Forms.DialogResult.OK Then
                 Me.SMKey_Load(Me, Nothing)
             End If
