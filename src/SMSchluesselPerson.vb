@@ -66,7 +66,9 @@ Public Class SMSchluesselPerson
             End If
 
         Catch ex As Exception
-            MsgBox("Fehler beim Laden der Liste", MsgBoxStyle.Critical)
+            cmdSave.Enabled = False
+            cmdSaveAndSigne.Enabled = False
+            LogHandler.ShowError(GetType(SMSchluesselPerson), "Fehler beim Laden der Liste" & vbNewLine & ex.Message, ex)
         End Try
     End Sub
 
@@ -149,7 +151,6 @@ Public Class SMSchluesselPerson
                                 If result = MsgBoxResult.No Then
                                     personAutoid = DBLayer.GetAutoIDFromKeyByPerson(m_datasource, m_AktuelleKNr, PNrA(i), m_AktuelleSAId)
                                     ListAutoidsKey.Add(personAutoid)
-                                    Me.m_datasource.CommitTransaction()
                                     Continue For
                                 Else
                                     personAutoid = DBLayer.GetAutoIDFromKeyByPerson(m_datasource, m_AktuelleKNr, PNrA(i), m_AktuelleSAId)
@@ -213,10 +214,12 @@ Public Class SMSchluesselPerson
                     Return True
                 Else
                     m_datasource.RollbackTransaction()
+                    m_AusgabeAnPerson = False
                     MsgBox("Die Speicherung nicht erfolgreich" & Chr(13) & Chr(10) & "Es wurde kein Schlüssel ausgegeben", MsgBoxStyle.Information)
                     Return False
                 End If
             ElseIf listFromPNum.Count > 0 Then
+                m_datasource.CommitTransaction()
                 MsgBox("Die folgenden Personen haben bereits einen Schlüssel zugewiesen bekommen." & vbNewLine &
                        "Eine erneute Zuweisung ist nicht möglich: " & vbNewLine &
                        String.Join(", ", listFromPNum), MsgBoxStyle.Information, "Doppelte Zuweisung")
@@ -228,6 +231,7 @@ Public Class SMSchluesselPerson
         Catch ex As Exception
             ' Any exception undoes every insert made in this call.
             m_datasource.RollbackTransaction()
+            m_AusgabeAnPerson = False
             LogHandler.ShowError(GetType(SMSchluesselPerson), "Zuweisung war nicht erfolgreich" & vbNewLine & ex.Message, ex)
             Return False
         End Try
@@ -271,8 +275,8 @@ Public Class SMSchluesselPerson
             MsgBox("Bitte wählen Sie eine Person oder eine Firma aus", MsgBoxStyle.Information)
             Exit Sub
         End If
-        ' Or evaluates both sides. m_AusgabeAnPerson is set after any insert and is never reset,
-        ' so the form also closes when SaveAusgabe returns False after at least one insert.
+        ' Or evaluates both sides. m_AusgabeAnPerson is set after any insert and cleared on rollback,
+        ' so the form also closes when SaveAusgabe returns False after at least one committed insert.
         If SaveAusgabe(ListAutoidsKey) Or m_AusgabeAnPerson Then
             Me.ParentForm.DialogResult = DialogResult.OK
             Me.ParentForm.Close()

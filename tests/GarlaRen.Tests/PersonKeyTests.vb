@@ -137,7 +137,7 @@ Public Class PersonKeyTests
     Public Sub Issue_checks_and_sub_key_cancel_roll_back()
         Using host = OpenMain(), ui As New Ui()
             Dim dg = Grid(host.Main, "dgSchluessel")
-            ' no person; two persons with two copies; sub-keys cancelled (the window still closes and prints)
+            ' no person; two persons with two copies; sub-keys cancelled (nothing saved, the window stays open)
             ui.Add(Ui.Dlg(Of Form)(Sub(f)
                         Later(f, Sub()
                             Dim save = Ui.Find(Of Button)(f, "cmdSave")
@@ -148,6 +148,7 @@ Public Class PersonKeyTests
                             Ui.Find(Of NumericUpDown)(f, "tbAnzahl").Value = 1
                             Ui.Find(Of CheckBox)(f, "chkUnterschluessel").Checked = True
                             save.PerformClick()
+                            Ui.Find(Of Button)(f, "cmdExit").PerformClick()
                             End Sub)
                         End Sub))
             ui.Add(ui.Msg())
@@ -155,8 +156,6 @@ Public Class PersonKeyTests
             ui.Add(ui.Msg())
             ui.Add(Ui.Dlg(Of FUnterschluessel)(Sub(u) UButton(u, "Abbrechen").PerformClick()))
             ui.Add(ui.Msg())
-            ui.Add(CloseWindow(New List(Of String)))
-            ui.Add(CloseWindow(New List(Of String)))
             ClickCell(dg, "colKeyPerZuweisen", RowOf(dg, "schluessel_nr", "S1"))
             Assert.Equal("Bitte wählen Sie eine Person oder eine Firma aus", ui.Messages(0))
             Assert.StartsWith("Mehrfachschlüsselausgabe ist nur möglich", ui.Messages(1))
