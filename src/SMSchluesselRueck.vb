@@ -55,8 +55,8 @@ Public Class SMSchluesselRueck
 
             KeyPersonDaten = m_datasource.RunQuery(sqlstring_Personen)
 
-            ' Node Name is always the assignment id, and DeletePerson uses it. Tag is the same id,
-            ' except for rows with no ident and no company, where it holds the personnel number.
+            ' Node Name and Tag are both the assignment id, which DeletePerson, the history and
+            ' the slips use.
             For Each AktuellePerson As DataRow In KeyPersonDaten.Rows
                 If IsDBNull(AktuellePerson.Item("ident")) Then
                     ' AndAlso keeps the > 0 comparison from running on a DBNull company id.
@@ -68,9 +68,9 @@ Public Class SMSchluesselRueck
                         End If
                     Else
                         If Not IsDBNull(AktuellePerson.Item("reservierung")) AndAlso AktuellePerson.Item("reservierung") = True Then
-                            TVKeyRueckgabe.Nodes.Add(AktuellePerson.Item("id"), "Person ist nicht mehr in der IPA-Datenbank  (Reservierung)").Tag = AktuellePerson.Item("pnr")
+                            TVKeyRueckgabe.Nodes.Add(AktuellePerson.Item("id"), "Person ist nicht mehr in der IPA-Datenbank  (Reservierung)").Tag = AktuellePerson.Item("id")
                         Else
-                            TVKeyRueckgabe.Nodes.Add(AktuellePerson.Item("id"), "Person ist nicht mehr in der IPA-Datenbank").Tag = AktuellePerson.Item("pnr")
+                            TVKeyRueckgabe.Nodes.Add(AktuellePerson.Item("id"), "Person ist nicht mehr in der IPA-Datenbank").Tag = AktuellePerson.Item("id")
                         End If
                     End If
                 Else
@@ -105,8 +105,9 @@ Public Class SMSchluesselRueck
 
     End Sub
     ''' <summary>
-    ''' Returns False only when an exception reaches this Catch. DeletePerson and the Update subs
-    ''' show their own messages and do not stop the loop. Each step commits on its own, so nodes
+    ''' Returns False only when an exception reaches this Catch. The Update subs show their own
+    ''' messages and do not stop the loop. DeletePerson passes its error on, which stops the loop.
+    ''' Each step commits on its own, so nodes
     ''' handled before a failure stay saved.
     ''' </summary>
     Public Function SaveRueckgabe()
@@ -121,7 +122,7 @@ Public Class SMSchluesselRueck
                     sqlbuilder_zuweisung = "select   isnull(convert(nvarchar(50),firmenid),convert(nvarchar(50)," & _
                  "personal_id)) as personal_id,SCHLUESSEL_UNTERNR,ANLAGEN_ID " & _
                  " from T_SCHLM_ZUWEISUNG_PERSONAL " & _
-                 " where id=" & SingleNode.Tag
+                 " where id=" & SingleNode.Name
 
                     ' This lookup must run before DeletePerson removes the row, because every
                     ' later step reads from this table.
@@ -285,7 +286,7 @@ Public Class SMSchluesselRueck
             m_datasource.CloseConnection()
 
         Catch ex As Exception
-            MsgBox("Update der Zuweisung war nicht erfolgreich", MsgBoxStyle.Information, "Schlüssel Zurückgeben")
+            Throw
         Finally
             If Not m_datasource Is Nothing Then
                 m_datasource.CloseConnection()
@@ -316,7 +317,7 @@ Public Class SMSchluesselRueck
                 If SingleNode.Checked Then
                     If SingleNode.Tag Is Nothing Then
                         'hier nix anhängen 
-                    ElseIf anzahl_key.Contains(SingleNode.Tag.ToString) Then
+                    ElseIf anzahl_key.Contains("'" & SingleNode.Tag.ToString & "'") Then
                         'hier wird nix angehängt weil doppelt...
                     Else
                         ' Builds a list of quoted tags, e.g. 12 and 15 give "'12','15',". The

@@ -259,6 +259,12 @@ Public Class PersonKeyTests
             Assert.Equal(1, Count("select schl_defekt from t_schlm_schluessel where id = 1"))
             Assert.Equal({"2"}, DbFixture.Ds.RunQuery("select id from t_schlm_zuweisung_personal where anlagen_id = 1").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
             Assert.Equal(1, Count("select count(*) from t_schlm_historie_erweitert where pnr = '5' and aktion2 = 'Rückgabe/Defekt'"))
+            ' a holder who is no longer in the person table comes back under the assignment's id
+            DbFixture.Exec("insert into t_schlm_zuweisung_personal (id, anlagen_id, schluessel_nr, personal_id, datum, reservierung) values (5, 1, 'S1', '0009999', '01-02-2026', false)")
+            ui.Add(Ui.Dlg(Of Form)(Sub(f) ReturnKeys(f, "TVKeyRueckgabe", "radKeyNormal", False, "Person ist nicht mehr")))
+            ClickCell(dg, "colKeyRueckgabe", RowOf(dg, "schluessel_nr", "S1"))
+            Assert.Equal(0, Count("select count(*) from t_schlm_zuweisung_personal where id = 5"))
+            Assert.Equal(1, Count("select count(*) from t_schlm_historie where schluesselautoid = 5 and art = 'Rückgabe' and pnr = '0009999'"))
         End Using
     End Sub
 
