@@ -10,8 +10,8 @@ Public Class SMSchluesselZylinder
     Private m_AktuelleSAId As String
     Private m_AktuellerZName As String
     ''' <summary>
-    ''' Key numbers assigned when the panel loaded. SaveZuweisung compares the checkboxes against
-    ''' this list and is the only thing that reads it.
+    ''' Key numbers assigned when the panel loaded, kept current as inserts and deletes succeed.
+    ''' SaveZuweisung compares the checkboxes against this list and is the only thing that reads it.
     ''' </summary>
     Private m_ZugewieseneSchluessel As New List(Of String)
 
@@ -70,8 +70,10 @@ Public Class SMSchluesselZylinder
             Dim Keynames As New List(Of String)
             For Each dr In ZylSchluesseldt.Rows
                 ' Nodes are looked up by key number. An assigned key with no node in this list
-                ' throws, so loading stops and nothing counts as assigned.
-                TVKeyList.Nodes(dr.Item("schluessel_nr")).Checked = True
+                ' is still counted as assigned, but has no checkbox to tick.
+                If TVKeyList.Nodes.ContainsKey(dr.Item("schluessel_nr").ToString) Then
+                    TVKeyList.Nodes(dr.Item("schluessel_nr").ToString).Checked = True
+                End If
                 Keynames.Add(dr.Item("schluessel_nr"))
             Next
             m_ZugewieseneSchluessel = Keynames
@@ -93,7 +95,7 @@ Public Class SMSchluesselZylinder
 
 
     ''' <summary>
-    ''' Keys whose checkbox matches their state at load time are not touched. Only ticked unassigned
+    ''' Keys whose checkbox matches their state at load time or last save are not touched. Only ticked unassigned
     ''' keys are inserted and cleared assigned keys deleted.
     ''' </summary>
     Public Sub SaveZuweisung()
@@ -102,7 +104,7 @@ Public Class SMSchluesselZylinder
 
 
                 'Unterscheidung zwischen NEUZUWEISUNG und ENTFERNEN einer Zuweisung
-                'aufgrund der erstellten Node-Liste  (m_ZugewieseneSchluessel) aus der Dialogöffnungszeit
+                'aufgrund der erstellten Node-Liste  (m_ZugewieseneSchluessel) aus der Dialogöffnungszeit bzw. letzten Speicherung
                 'Geprüft wird zunächst ob Node angeklickt ist, wenn ja dann ob sie bereits in Liste enthalten, wenn nein zuweisen. 
                 'Wenn Node nicht angeklickt, Prüfung ob Nodename in List enthalten, falls ja löschen.
 
@@ -135,6 +137,7 @@ Public Class SMSchluesselZylinder
                 "insert into t_schlm_zuweisung_zylinder(schluessel_nr,zylinder_nr,anlagen_id) values"
             strInsertKeyQuery += "('" & Replace(KeyName, "'", "''") & "','" & Replace(m_AktuelleZNr, "'", "''") & "'," & m_AktuelleSAId & ")"
             m_datasource.ExcecuteNonQuery(strInsertKeyQuery)
+            m_ZugewieseneSchluessel.Add(KeyName)
             ' The history entry is written only after the insert succeeds. A failed insert leaves
             ' no history.
             DBLayer.InsertHistorieErweitert(m_datasource, m_AktuelleSAId, "Zylinder/Schlüssel", "Zuweisung",
@@ -155,6 +158,7 @@ Public Class SMSchluesselZylinder
                 m_AktuelleSAId & " and schluessel_nr='" & Replace(keynr, "'", "''") & "'"
 
             m_datasource.ExcecuteNonQuery(strPopulateSQLStatement)
+            m_ZugewieseneSchluessel.Remove(keynr)
             DBLayer.InsertHistorieErweitert(m_datasource, m_AktuelleSAId, "Zylinder/Schlüssel",
                                                 "ZylSchlZuw Entfernt",
                                                 m_AktuelleZNr, keynr, "", "")
