@@ -232,7 +232,7 @@ Public Class SMZylinderEdit
             ' Reached when no maker was chosen or the user declined the maker warning.
             Return False
         Catch ex As Exception
-
+            LogHandler.ShowError(GetType(SMZylinderEdit), "Fehler beim Speichern des Zylinders " & ex.Message, ex)
         Finally
             ' Also closes the connection after SaveNeueZylinder, which does not close it itself.
             If Not m_datasource Is Nothing Then
@@ -334,7 +334,7 @@ Public Class SMZylinderEdit
             'Parameter10: bearbeiter(Inhalt vom Feld Anwender)
             'Parameter11: Information(ist im Report das Feld Information. Wert 12 für Feld anwender)
             DBLayer.InsertHistorie("", "", m_datasource, tbZylinderNr.Text, m_AktuelleSAId,
-                                   "Zylinder Neu", Now(), 0, maxAutoID + 1, "", "", "Neuer Zylinder")
+                                   "Zylinder Neu", Now(), 0, maxAutoID, "", "", "Neuer Zylinder")
             'Neuen Historieneintrag mit allen Spalten
             DBLayer.InsertHistorieErweitert(m_datasource, m_AktuelleSAId, "Zylinder", "Neu", tbZylinderNr.Text, "", "", "")
 
@@ -502,7 +502,7 @@ Public Class SMZylinderEdit
             cbZylinderSystem.DataSource = dt
             m_datasource.CloseConnection()
         Catch ex As Exception
-
+            LogHandler.ShowError(GetType(SMZylinderEdit), "Fehler beim Laden der Zylindersysteme " & ex.Message, ex)
         Finally
             If Not m_datasource Is Nothing Then
                 m_datasource.CloseConnection()
@@ -524,7 +524,7 @@ Public Class SMZylinderEdit
             cbZylinderArt.DataSource = dt
             m_datasource.CloseConnection()
         Catch ex As Exception
-
+            LogHandler.ShowError(GetType(SMZylinderEdit), "Fehler beim Laden der Zylinderarten " & ex.Message, ex)
         Finally
             If Not m_datasource Is Nothing Then
                 m_datasource.CloseConnection()
@@ -548,7 +548,7 @@ Public Class SMZylinderEdit
             cbZylinderFarbe.DataSource = dt
             m_datasource.CloseConnection()
         Catch ex As Exception
-
+            LogHandler.ShowError(GetType(SMZylinderEdit), "Fehler beim Laden der Zylinderfarben " & ex.Message, ex)
         Finally
             If Not m_datasource Is Nothing Then
                 m_datasource.CloseConnection()
@@ -570,7 +570,7 @@ Public Class SMZylinderEdit
             cbZylinderLaenge.DataSource = dt
             m_datasource.CloseConnection()
         Catch ex As Exception
-
+            LogHandler.ShowError(GetType(SMZylinderEdit), "Fehler beim Laden der Zylinderlängen " & ex.Message, ex)
         Finally
             If Not m_datasource Is Nothing Then
                 m_datasource.CloseConnection()
@@ -754,6 +754,7 @@ Public Class SMZylinderEdit
             frmAuswahl.ShowDialog()
 
             cbZylinderLaenge.SelectedValue = frmAuswahl.AuswahlString
+            frmAuswahl.Dispose()
         Catch ex As Exception
             LogHandler.ShowError(GetType(SMZylinderEdit), "Fehler bei der Auswahl " & ex.Message, ex)
         End Try
@@ -776,6 +777,7 @@ Public Class SMZylinderEdit
             frmAuswahl.ShowDialog()
 
             cbZylinderSystem.SelectedValue = frmAuswahl.AuswahlString
+            frmAuswahl.Dispose()
         Catch ex As Exception
             LogHandler.ShowError(GetType(SMZylinderEdit), "Fehler bei der Auswahl " & ex.Message, ex)
         End Try
@@ -798,6 +800,7 @@ Public Class SMZylinderEdit
             frmAuswahl.ShowDialog()
 
             cbZylinderArt.SelectedValue = frmAuswahl.AuswahlString
+            frmAuswahl.Dispose()
         Catch ex As Exception
             LogHandler.ShowError(GetType(SMZylinderEdit), "Fehler bei der Auswahl " & ex.Message, ex)
         End Try
@@ -822,6 +825,7 @@ Public Class SMZylinderEdit
             frmAuswahl.ShowDialog()
 
             cbZylinderFarbe.SelectedValue = frmAuswahl.AuswahlString
+            frmAuswahl.Dispose()
         Catch ex As Exception
             LogHandler.ShowError(GetType(SMZylinderEdit), "Fehler bei der Auswahl " & ex.Message, ex)
         End Try
