@@ -10,6 +10,7 @@ Public Class SMZylinderSchluessel
     Private m_AktuelleSAId As String
     Private m_AktuellerKName As String
     Private m_ZugewieseneZylinder As New List(Of String)
+    Private m_SpeichernFehlgeschlagen As Boolean
 
     Sub New(ByVal Datasource As TORTERIODataSource, ByVal SelectedKautoId As String, ByVal AktuelleSAId As String, ByVal KeyName As String, ByVal KeyID As String)
 
@@ -57,7 +58,9 @@ Public Class SMZylinderSchluessel
             dt = m_datasource.RunQuery(sql2)
             Dim ZugewieseneZylinder As New List(Of String)
             For Each row As DataRow In dt.Rows
-                TVZylList.Nodes(row!zylinder_nr).Checked = True
+                If TVZylList.Nodes.ContainsKey(row("zylinder_nr").ToString) Then
+                    TVZylList.Nodes(row("zylinder_nr").ToString).Checked = True
+                End If
                 ZugewieseneZylinder.Add(row("zylinder_nr"))
             Next
             ' Snapshot of the assignments as loaded. SaveZuweisung compares the checkboxes against
@@ -86,6 +89,7 @@ Public Class SMZylinderSchluessel
 
     Public Sub SaveZuweisung()
 
+        m_SpeichernFehlgeschlagen = False
         Try
             m_datasource.OpenConnection()
             For Each Node As TreeNode In TVZylList.Nodes
@@ -105,6 +109,8 @@ Public Class SMZylinderSchluessel
             m_datasource.CloseConnection()
 
         Catch ex As Exception
+            m_SpeichernFehlgeschlagen = True
+            MsgBox("Fehler beim Speichern der Zuweisungen", MsgBoxStyle.Critical)
         Finally
             If m_datasource IsNot Nothing Then
                 m_datasource.CloseConnection()
@@ -157,6 +163,10 @@ Public Class SMZylinderSchluessel
     ''' </summary>
     Private Sub cmdEnd_Click(sender As Object, e As EventArgs) Handles cmdEnd.Click
         SaveZuweisung()
+        If m_SpeichernFehlgeschlagen Then
+            Me.ParentForm.DialogResult = DialogResult.None
+            Return
+        End If
         Me.ParentForm.Close()
     End Sub
 
