@@ -87,11 +87,14 @@ Public Class SMZylinderTuerDelete
 
             m_datasource.ExcecuteNonQuery(nonquery)
 
+            ' The node with this key shows the door id as its text.
+            Dim tuerNr As String = TVTueren.Nodes(tuerID).Text
+
             'Datenbank-Tb_Historie
-            DBLayer.InsertHistorie("", "", m_datasource, "", m_AktuelleSAId, "Löschen Zuweisung zu Tür/Fenster", Now(), False, 0, "", "Zylindernr.:" & m_AktuelleZylNr, "Zuweisung zu RKV_ID:" & tuerID & " entfernt")
+            DBLayer.InsertHistorie("", "", m_datasource, "", m_AktuelleSAId, "Löschen Zuweisung zu Tür/Fenster", Now(), False, 0, "", "Zylindernr.:" & m_AktuelleZylNr, "Zuweisung zu RKV_ID:" & tuerNr & " entfernt")
 
             'Neuer Historienträger für Zylinder integriert 12.01.2016
-            DBLayer.InsertHistorieErweitert(m_datasource, m_AktuelleSAId, "Zylinder/Tür", "Zylinder entfernt", m_AktuelleZylNr, "", tuerID, "")
+            DBLayer.InsertHistorieErweitert(m_datasource, m_AktuelleSAId, "Zylinder/Tür", "Zylinder entfernt", m_AktuelleZylNr, "", tuerNr, "")
 
         Catch ex As Exception
             ' A failed deletion is only reported, so the loop goes on with the remaining nodes and

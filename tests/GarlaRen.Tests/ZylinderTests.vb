@@ -311,6 +311,9 @@ Public Class ZylinderTests
             Assert.Equal({T1}, Doors("Z1"))
             Assert.Equal(1, Count("t_schlm_historie where art = 'Löschen Zuweisung zu Tür/Fenster' and newvalue = 'Zylindernr.:Z1'"))
             Assert.Equal(1, Count("t_schlm_historie_erweitert where aktion2 = 'Zylinder entfernt' and zylindernr = 'Z1'"))
+            ' both history rows name the window, not the assignment row
+            Assert.Equal(1, Count("t_schlm_historie where aenderungstyp = @p0", "Zuweisung zu RKV_ID:" & F1 & " entfernt"))
+            Assert.Equal(1, Count("t_schlm_historie_erweitert where aktion2 = 'Zylinder entfernt' and rkvid = @p0", F1))
         End Using
     End Sub
 
