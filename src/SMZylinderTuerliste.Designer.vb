@@ -82,6 +82,10 @@ Partial Class SMZylinderTuerliste
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgTuerliste.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
+        Me.dgTuerliste.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
+        Me.dgTuerliste.DefaultCellStyle = DataGridViewCellStyle3
+        Me.dgTuerliste.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
         Me.dgTuerliste.RowHeadersWidth = 25
         Me.dgTuerliste.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgTuerliste.ShowEditingIcon = False
