@@ -73,7 +73,7 @@ Public Class SMZylinderTuerliste
                     For Each col As DataColumn In m_dt.Columns
                         If col.DataType.FullName = GetType(String).FullName Then
                             ' String columns match anywhere in the text, and quotes are doubled.
-                            strFilter &= col.ColumnName & " Like '*" & Filter.Replace("'", "''") & "*' OR "
+                            strFilter &= col.ColumnName & " Like '*" & EscapeLikeValue(Filter) & "*' OR "
                         ElseIf col.DataType.FullName <> GetType(DateTime).FullName AndAlso IsNumeric(Filter) Then
                             ' Numeric columns are compared only when the text is numeric. DataView
                             ' expressions need a decimal point, so "1,5" becomes "=1.5".
@@ -101,6 +101,21 @@ Public Class SMZylinderTuerliste
             MsgBox("Fehler beim befüllen. " & ex.Message)
         End Try
     End Sub
+
+    Private Shared Function EscapeLikeValue(ByVal value As String) As String
+        Dim sb As New System.Text.StringBuilder()
+        For Each c As Char In value
+            Select Case c
+                Case "*"c, "%"c, "["c, "]"c
+                    sb.Append("[").Append(c).Append("]")
+                Case "'"c
+                    sb.Append("''")
+                Case Else
+                    sb.Append(c)
+            End Select
+        Next
+        Return sb.ToString()
+    End Function
 
 
     Private Sub dgTuerliste_CellContentClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgTuerliste.CellContentClick
