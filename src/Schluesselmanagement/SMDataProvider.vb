@@ -165,11 +165,6 @@ Public Class SMDataProvider
 
                 CurrTuernr = CType(r("tuer_id"), String)
 
-                ' The category carries the anlagenname of the current row. Property names are
-                ' built from it, so the same door can hold entries from several systems without
-                ' key clashes.
-                SMCategoryAnlage = m_SMCategory & "_Anlagenname_" & r("anlagenname").ToString
-
                 ' Rows must arrive grouped by tuer_id. The collected properties are flushed only
                 ' when tuer_id changes, and the last group is flushed after the loop, so a door
                 ' whose rows are not contiguous is published once for each run of its rows.
@@ -182,6 +177,11 @@ Public Class SMDataProvider
                     i = 1
                     J = 1
                 End If
+
+                ' The category carries the anlagenname of the current row. Property names are
+                ' built from it, so the same door can hold entries from several systems without
+                ' key clashes.
+                SMCategoryAnlage = m_SMCategory & "_Anlagenname_" & r("anlagenname").ToString
 
                 ' Keyed by the plain tuer_id, so room data and SMZylZugew = "Ja" are added only
                 ' once per door. The later "Nein" pass compares these keys with RKVId and with the
