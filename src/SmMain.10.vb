@@ -25,7 +25,13 @@ Partial Public Class SmMain
         Try
             tHistorie = New FRaumhistorie(m_datasource)
             ' The form icon is built from the plug-in bitmap resource through a window handle.
-            tHistorie.Icon = System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon())
+            Using bmpIcon As System.Drawing.Bitmap = My.Resources.PlugInIcon
+                Dim hIcon As IntPtr = bmpIcon.GetHicon()
+                Using icoTemp As System.Drawing.Icon = System.Drawing.Icon.FromHandle(hIcon)
+                    tHistorie.Icon = CType(icoTemp.Clone(), System.Drawing.Icon)
+                End Using
+                DestroyIcon(hIcon)
+            End Using
             tHistorie.Show()
         Catch ex As Exception
             LogHandler.ShowError(GetType(SmMain), "Fehler beim Öffnen des Fenster " & vbNewLine & ex.Message, ex)
@@ -53,6 +59,7 @@ Partial Public Class SmMain
             AWahl.ShowDialog()
 
             Dim strPNR As String = AWahl.AuswahlString
+            AWahl.Dispose()
 
             ' An empty selection ends here without opening any further window.
             If strPNR = String.Empty Then Return
@@ -63,6 +70,7 @@ Partial Public Class SmMain
                 Dim nView As New FKeysToPerson(m_datasource, dtPerson.Rows(0)("ident"), strPNR, cbSchliessanlage.SelectedValue, m_SecPolicy, True, 0)
                 nView.StartPosition = FormStartPosition.CenterParent
                 nView.ShowDialog(Me)
+                nView.Dispose()
                 ' After the modal dialog closes, both lists are reloaded and the selected lock
                 ' system is published again, so they show the keys just issued.
                 FillSMSchluesselliste()
@@ -101,6 +109,7 @@ Partial Public Class SmMain
             AWahl.ShowDialog()
 
             Dim strPNR As String = AWahl.AuswahlString
+            AWahl.Dispose()
 
             If strPNR = String.Empty Then Return
             Dim dtPerson As DataTable = FMPerson.GetPersonByPNRSchl(m_datasource, strPNR)
@@ -117,6 +126,7 @@ Partial Public Class SmMain
                 With SMPersonRueck
                     Dim Frm As Form = CreateForm4UserControl("RKV-View Schlüsselmanagement", My.Resources.Alsavex_24, SMPersonRueck, FormBorderStyle.FixedDialog)
                     Frm.ShowDialog(Me)
+                    Frm.Dispose()
                     ' Same refresh and publish as after issuing, run once the return dialog
                     ' closes.
                     FillSMSchluesselliste()
@@ -149,6 +159,7 @@ Partial Public Class SmMain
             AWahl.ShowDialog()
 
             Dim strPNR As String = AWahl.AuswahlString
+            AWahl.Dispose()
 
             If strPNR = String.Empty Then Return
 
@@ -162,7 +173,7 @@ Partial Public Class SmMain
             AddHandler frmReport.UpdateReportDataSetEvent, AddressOf UpdateReportDataset
             ' The report reads the chosen number through @PNR, and it must be added before
             ' RunReport.
-            frmReport.SQLParameters.Add("@PNR", AWahl.AuswahlString)
+            frmReport.SQLParameters.Add("@PNR", strPNR)
 
             frmReport.SelectedReport = "PersonSchluesselHistorie"
             ' Locks the report choice to the one set above.
@@ -190,6 +201,7 @@ Partial Public Class SmMain
             AWahl.ShowDialog()
 
             Dim strPNR As String = AWahl.AuswahlString
+            AWahl.Dispose()
 
             If strPNR = String.Empty Then Return
 
@@ -198,7 +210,7 @@ Partial Public Class SmMain
             Dim frmReport As FReports = New FReports(strLayoutPath, "SMDirekt", arrNumbers, m_datasource.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, ReportWindowStyle.All, EnumReportAusgabe.PDF)
 
             AddHandler frmReport.UpdateReportDataSetEvent, AddressOf UpdateReportDataset
-            frmReport.SQLParameters.Add("@PNR", AWahl.AuswahlString)
+            frmReport.SQLParameters.Add("@PNR", strPNR)
 
             ' Same picker and parameters as the history report; only the report name differs.
             frmReport.SelectedReport = "PersonSchluesselinBesitz"
@@ -214,6 +226,7 @@ Partial Public Class SmMain
         Try
             Dim frmS As New FSchliessanlageSuche(m_datasource, m_SecPolicy)
             frmS.ShowDialog()
+            frmS.Dispose()
         Catch ex As Exception
             LogHandler.ShowError(GetType(SmMain), "Fehler bei der Ausgabe " & vbNewLine & ex.Message, ex)
         End Try
@@ -285,7 +298,7 @@ Partial Public Class SmMain
                     If dtCheckze.Rows.Count > 0 Then
                         ' The cylinder number followed by "___" limits the search to suffixed
                         ' copies of this number within the same lock system.
-                        Dim strSQLCheck As String = "select zylinder_nr from T_SCHLM_ZUWEISUNG_TUER_SONST where zylinder_nr  like '" & strSN.Replace("'", "''") & strZKChar & "%' and anlagen_id=" & lngAnlageId & " order by id desc "
+                        Dim strSQLCheck As String = "select zylinder_nr from T_SCHLM_ZUWEISUNG_TUER_SONST where zylinder_nr  like '" & strSN.Replace("'", "''") & strZKChar.Replace("_", "[_]") & "%' and anlagen_id=" & lngAnlageId & " order by id desc "
                         Dim dtCheck As DataTable = m_datasource.RunQuery(strSQLCheck)
                         If dtCheck.Rows.Count > 0 Then
                             ' Only the newest suffixed entry by id is read, not the one with the
@@ -375,10 +388,10 @@ Partial Public Class SmMain
                     sSQL = sSQL + "and rkv.GetAttValue(ATTRIBUTES,'TUERNUMMER:') = '" + strTuernr.ToString.Replace("'", "''") + "'" & vbNewLine
                     sSQL = sSQL + "and ATTRIBUTES is not null" & vbNewLine
                     Dim roomInfo As DataTable = m_datasource.RunQuery(sSQL)
-                    If roomInfo.Rows.Count > 0 Then
+                    If roomInfo.Rows.Count > 0 AndAlso xlValues(nRowCounter, 7) IsNot Nothing Then
 
-                        ' Column 7 supplies the cylinder number. An empty cell there throws, and
-                        ' the Catch ends the whole import at this row.
+                        ' Column 7 supplies the cylinder number. A row with an empty cell there
+                        ' is skipped.
                         Dim strSN As String = xlValues(nRowCounter, 7).ToString.Trim(" ")
                         Dim strZKChar As String = "___"
                         Dim lngAnlageId As Integer = cbSchliessanlage.SelectedValue
@@ -387,7 +400,7 @@ Partial Public Class SmMain
                         Dim strSQLCheckZylnr As String = "select zylinder_nr from T_SCHLM_ZUWEISUNG_TUER_SONST where zylinder_nr='" & strSN.Replace("'", "''") & "' and anlagen_Id=" & lngAnlageId
                         Dim dtCheckze As DataTable = m_datasource.RunQuery(strSQLCheckZylnr)
                         If dtCheckze.Rows.Count > 0 Then
-                            Dim strSQLCheck As String = "select zylinder_nr from T_SCHLM_ZUWEISUNG_TUER_SONST where zylinder_nr  like '" & strSN.Replace("'", "''") & strZKChar & "%' and anlagen_id=" & lngAnlageId & " order by id desc "
+                            Dim strSQLCheck As String = "select zylinder_nr from T_SCHLM_ZUWEISUNG_TUER_SONST where zylinder_nr  like '" & strSN.Replace("'", "''") & strZKChar.Replace("_", "[_]") & "%' and anlagen_id=" & lngAnlageId & " order by id desc "
                             Dim dtCheck As DataTable = m_datasource.RunQuery(strSQLCheck)
                             If dtCheck.Rows.Count > 0 Then
                                 Dim arr() As String = dtCheck.Rows(0)("zylinder_nr").ToString.Split(strZKChar)
@@ -406,6 +419,7 @@ Partial Public Class SmMain
                     End If
                 End If
             Next
+            xlApp.Quit()
         Catch ex As Exception
             If xlApp IsNot Nothing Then xlApp.Quit()
             LogHandler.ShowError(GetType(SmMain), "Fehler beim Import " & ex.Message, ex)
