@@ -61,9 +61,8 @@ Partial Public Class SmMain
                             sselzu &= "and rkv.GetAttValue(ATTRIBUTES,'TUERNUMMER:') = '" & TuerNr.Replace("'", "''") & "'" & vbCrLf
                             sselzu &= "and ATTRIBUTES is not null" & vbCrLf
                             Dim dttuer = m_datasource.RunQuery(sselzu)
-                            If dttuer.Rows.Count > 0 Then
-                                ' An empty cell in column G makes ToString throw. The catch then
-                                ' ends the whole import, and rows inserted so far remain.
+                            If dttuer.Rows.Count > 0 AndAlso Lus1(i, 7) IsNot Nothing Then
+                                ' Rows with an empty cell in column G are skipped.
                                 Dim zylnr = Lus1(i, 7).ToString()
                                 zylnr = zylnr.Trim(" "c)
                                 Dim duppmuster = "___"
@@ -75,10 +74,10 @@ Partial Public Class SmMain
                                 If dtexists.Rows.Count > 0 Then
                                     ' A row whose cylinder number already exists for this locking
                                     ' system gets a suffix of "___" plus a counter. The newest
-                                    ' matching row by id is taken, not the highest counter. In
-                                    ' LIKE an underscore matches any single character, so "___"
-                                    ' matches any three characters.
-                                    sselzu = "select zylinder_nr from T_SCHLM_ZUWEISUNG_TUER_SONST where zylinder_nr  like '" & zylnr.Replace("'", "''") & duppmuster & "%' and anlagen_id=" & anlageid & " order by id desc "
+                                    ' matching row by id is taken, not the highest counter. The
+                                    ' characters [, _ and % are bracketed so LIKE matches them
+                                    ' literally.
+                                    sselzu = "select zylinder_nr from T_SCHLM_ZUWEISUNG_TUER_SONST where zylinder_nr  like '" & zylnr.Replace("'", "''").Replace("[", "[[]").Replace("_", "[_]").Replace("%", "[%]") & "[_][_][_]%' and anlagen_id=" & anlageid & " order by id desc "
                                     dtexists = m_datasource.RunQuery(sselzu)
                                     If dtexists.Rows.Count > 0 Then
                                         ' Under late binding, the string separator is passed as
@@ -107,14 +106,14 @@ Partial Public Class SmMain
                             End If
                         End If
                     Next
+                    xlapp.Quit()
 
                 Else
                     MsgBox("Importfile nicht vorhanden" & vbCrLf & defaultPath, MsgBoxStyle.Information)
                 End If
             End If
         Catch ex As Exception
-            ' Excel is quit only on an error. After a successful run the workbook stays open and
-            ' visible.
+            ' Excel is quit on an error too, so the instance opened above does not stay open.
             If xlapp IsNot Nothing Then xlapp.Quit()
             LogHandler.ShowError(GetType(SmMain), "Fehler beim Import " & ex.Message, ex)
         End Try
@@ -295,10 +294,16 @@ Partial Public Class SmMain
 
     Private Sub cmnuZylnrAendern_Click(sender As Object, e As System.EventArgs) Handles cmnuZylnrAendern.Click
         Try
-            Dim zylnr = New FZylSchlNrAendern(m_datasource, CType(cbSchliessanlage.SelectedValue, Integer))
-            zylnr.StartPosition = FormStartPosition.CenterParent
-            zylnr.Icon = System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
-            zylnr.ShowDialog()
+            Dim hIcon = My.Resources.PlugInIcon.GetHicon
+            Try
+                Using zylnr = New FZylSchlNrAendern(m_datasource, CType(cbSchliessanlage.SelectedValue, Integer))
+                    zylnr.StartPosition = FormStartPosition.CenterParent
+                    zylnr.Icon = System.Drawing.Icon.FromHandle(hIcon)
+                    zylnr.ShowDialog()
+                End Using
+            Finally
+                DestroyIcon(hIcon)
+            End Try
             ' The grid is reloaded whatever the dialog returned.
             cmdReload_Click(Me, Nothing)
         Catch ex As Exception
@@ -386,9 +391,9 @@ Partial Public Class SmMain
 
     Private Sub cmdVerwaltungAnzahlPublish_TextChanged(sender As System.Object, e As System.EventArgs) Handles cmdVerwaltungAnzahlPublish.TextChanged
         ' Non-numeric text keeps the previous value. IsNumeric also accepts "2.5" or "1e3", which
-        ' CInt turns into 2 and 1000 (ties round to even). Numbers outside the Integer range pass
-        ' IsNumeric and make CInt throw.
-        If IsNumeric(cmdVerwaltungAnzahlPublish.Text) Then
+        ' CInt turns into 2 and 1000 (ties round to even). Numbers outside the Integer range also
+        ' keep the previous value.
+        If IsNumeric(cmdVerwaltungAnzahlPublish.Text) AndAlso CDbl(cmdVerwaltungAnzahlPublish.Text) >= Integer.MinValue AndAlso CDbl(cmdVerwaltungAnzahlPublish.Text) <= Integer.MaxValue Then
             m_PublishMaxAnzahl = CInt(cmdVerwaltungAnzahlPublish.Text)
         End If
     End Sub
