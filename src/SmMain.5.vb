@@ -21,7 +21,7 @@ Partial Public Class SmMain
 
         Try
             ' Only the first 14 characters of the door's RKV ID are used to look up the drawing
-            ' path; a shorter ID throws, and the empty Catch ends the click silently.
+            ' path; a shorter ID throws, and the Catch logs it and ends the click.
             Dim pDw_pfad As String = CType(TORTERIO.PlugInLib.PlugInManager.QueryInformation("rkvid:" & m_RkvIDTuer.Substring(0, 14), "FMS Baum", "Schluesselmanagement"), String)
             If pDw_pfad <> String.Empty Then
                 If FMCommon.GetDWFPath(XMLDoc.CurrentXMLDoc.XMLPath) <> pDw_pfad Then
@@ -46,6 +46,7 @@ Partial Public Class SmMain
                 Next
             End If
         Catch ex As Exception
+            LogError(GetType(SmMain), "Fehler beim Zoomen", ex)
         End Try
 
 
@@ -69,8 +70,8 @@ Partial Public Class SmMain
                 m_UnterscheidungZoom = "Tuer"
                 m_FormTuerliste = New SMZylinderTuerliste(m_datasource, m_rkvid)
 
-                m_FormTuerliste.Show()
                 m_FormTuerliste.StartPosition = FormStartPosition.CenterParent
+                m_FormTuerliste.Show()
                 ' The SetTuerID event routes to the parameterless ZoomToRKVID, which reads pTuerID
                 ' from the form.
                 AddHandler m_FormTuerliste.SetTuerID, AddressOf ZoomToRKVID
@@ -79,6 +80,7 @@ Partial Public Class SmMain
             End If
             
         Catch ex As Exception
+            LogError(GetType(SmMain), "Fehler beim Öffnen der Türliste", ex)
         End Try
 
     End Sub
