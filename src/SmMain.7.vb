@@ -75,10 +75,10 @@ Partial Public Class SmMain
                 End Select
             End If
         Catch ex As Exception
-            ' Nothing to do
+            LogHandler.ShowError(GetType(SmMain), "Fehler beim Öffnen des Fensters " & vbCrLf & ex.Message, ex)
         Finally
             ' Runs after every click, including clicks outside any handled column. Errors
-            ' above are swallowed, so the connection is closed either way.
+            ' above are reported, and the connection is closed either way.
             If m_datasource IsNot Nothing Then
                 m_datasource.CloseConnection()
             End If
@@ -269,19 +269,19 @@ Partial Public Class SmMain
         For Each row As DataGridViewRow In dgPersonal.Rows
             ' Every row takes the header box's state, so a checked or unchecked header
             ' overwrites any single-row choice.
-            row.Cells("colCkAusgabe").Value = ckAusgabe.CheckState
+            row.Cells("colCkAusgabe").Value = ckAusgabe.Checked
         Next
     End Sub
 
     Private Sub ckRueckgabe_CheckedChanged(sender As Object, e As EventArgs) Handles ckRueckgabe.CheckedChanged
         For Each row As DataGridViewRow In dgPersonal.Rows
-            row.Cells("colCkRueckgabe").Value = ckRueckgabe.CheckState
+            row.Cells("colCkRueckgabe").Value = ckRueckgabe.Checked
         Next
     End Sub
 
     Private Sub ckDefekt_CheckedChanged(sender As Object, e As EventArgs) Handles ckDefekt.CheckedChanged
         For Each row As DataGridViewRow In dgPersonal.Rows
-            row.Cells("colCkDefekt").Value = ckDefekt.CheckState
+            row.Cells("colCkDefekt").Value = ckDefekt.Checked
         Next
     End Sub
 
