@@ -74,7 +74,7 @@ Partial Public Class SmMain
 
                     ' Builds a quoted SQL list, e.g. IDs a, b, c give 'a','b','c'.
                     idListe = "'" & Join(alleIds.ToArray(), "','") & "'"
-                    If raumIds IsNot Nothing Then
+                    If raumIds IsNot Nothing AndAlso raumIds.Length > 0 Then
                         '' Nur Türen, die innen oder außen an einen ausgewählten Raum grenzen
                         Dim innenAussen As Dictionary(Of String, DataRow) = TORTERIO.BLL.FMSchluessel.SelectInnenAussenRkvIdDict(m_datasource, "'" & Join(flaechenIds.ToArray(), "','") & "'")
                         ' Once any room is selected, the combined list is thrown away. Only doors
@@ -101,9 +101,9 @@ Partial Public Class SmMain
                     If idListe <> String.Empty Then
                         m_TuerIDSReport = idListe
                         Dim dt As DataTable = TORTERIO.BLL.FMSchluessel.SelectSchluesselZuRaum(m_datasource, CInt(cbSchliessanlage.SelectedValue), idListe, "'" & Join(flaechenIds.ToArray(), "','") & "'", False)
-                        ' A non-Nothing raumIds always means the room-filtered list above was
+                        ' A non-empty raumIds always means the room-filtered list above was
                         ' used, so the room variant is published.
-                        If raumIds Is Nothing Then
+                        If raumIds Is Nothing OrElse raumIds.Length = 0 Then
                             m_DataProvider.PublishInfo(dt, idListe, m_PublishMaxAnzahl)
                         Else
                             m_DataProvider.PublishInfoRaum(dt, idListe, m_PublishMaxAnzahl)
@@ -165,6 +165,7 @@ Partial Public Class SmMain
                 End If
             End If
         Catch ex As Exception
+            TORTERIO.LogHandler.LogError(GetType(SmMain), "Fehler beim Auswählen der Schließanlage", ex)
         End Try
     End Sub
 
@@ -289,15 +290,16 @@ Partial Public Class SmMain
 
     Private Sub cmdImpExp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdImpExp.Click
 
-        Dim Form As New SMImpExp(m_datasource, cbSchliessanlage.SelectedValue, cbSchliessanlage.Text) With {
+        Using Form As New SMImpExp(m_datasource, cbSchliessanlage.SelectedValue, cbSchliessanlage.Text) With {
             .Text = "Schließanlagen Import / Export ..."
         }
-        ' Only the cylinder, key and person lists are refilled here.
-        If Form.ShowDialog(Me) = DialogResult.OK Then
-            Me.FillSMZylinderliste()
-            Me.FillSMSchluesselliste()
-            Me.FillSMPersonenliste()
-        End If
+            ' Only the cylinder, key and person lists are refilled here.
+            If Form.ShowDialog(Me) = DialogResult.OK Then
+                Me.FillSMZylinderliste()
+                Me.FillSMSchluesselliste()
+                Me.FillSMPersonenliste()
+            End If
+        End Using
     End Sub
 
 
