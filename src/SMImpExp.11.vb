@@ -132,7 +132,7 @@ Partial Public Class SMImpExp
                             ' variant yet, "A12-1". A non-numeric suffix makes CDbl throw.
                             If dt.Rows.Count > 0 AndAlso chkDoppelteZylinder.Checked = True Then
                                 Dim di As String
-                                di = "select zylinder_nr from t_schlm_zylinder where zylinder_nr  like '" & zylindernummer.Replace("'", "''") & m_ZylinderTrennzeichen & "%' and anlagen_id=" & m_SAId & " order by id desc"
+                                di = "select zylinder_nr from t_schlm_zylinder where zylinder_nr  like '" & zylindernummer.Replace("'", "''") & m_ZylinderTrennzeichen.Replace("_", "[_]") & "%' and anlagen_id=" & m_SAId & " order by id desc"
                                 Dim dtDoppelteZyl As System.Data.DataTable = m_ds.RunQuery(di)
                                 If dtDoppelteZyl.Rows.Count > 0 Then
                                     Dim cols = dtDoppelteZyl.Rows(0).Item("zylinder_nr").ToString.Split(m_ZylinderTrennzeichen)

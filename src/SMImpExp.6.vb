@@ -116,7 +116,7 @@ Partial Public Class SMImpExp
                                 ' row is only logged and no cylinder is inserted.
                                 If drZyl.Rows.Count > 0 AndAlso chkDoppelteZylinder.Checked Then
                                     ' neue Nummer suchen
-                                    Dim sqlSuchMaxNr As String = "select zylinder_nr from t_schlm_zylinder where zylinder_nr  like '" & Zylinder.Replace("'", "''") & m_ZylinderTrennzeichen & "%' and anlagen_id=" & m_SAId & " order by id desc"
+                                    Dim sqlSuchMaxNr As String = "select zylinder_nr from t_schlm_zylinder where zylinder_nr  like '" & Zylinder.Replace("'", "''") & m_ZylinderTrennzeichen.Replace("_", "[_]") & "%' and anlagen_id=" & m_SAId & " order by id desc"
                                     Dim dtMaxNr As DataTable = m_ds.RunQuery(sqlSuchMaxNr)
                                     If dtMaxNr.Rows.Count > 0 Then
                                         ' The next suffix comes from the most recently inserted

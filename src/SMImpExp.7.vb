@@ -116,7 +116,7 @@ Partial Public Class SMImpExp
                                 Dim dtz As DataTable = m_ds.RunQuery(queryz)
                                 Dim isonbutok As Boolean = False
                                 If dtz.Rows.Count > 0 AndAlso chkDoppelteZylinder.Checked Then
-                                    Dim queryz1 As String = "select zylinder_nr from t_schlm_zylinder where zylinder_nr " & " like '" & (zylindernr & m_ZylinderTrennzeichen).Replace("'", "''") & "%' and anlagen_id=" & m_SAId & " order by id desc "
+                                    Dim queryz1 As String = "select zylinder_nr from t_schlm_zylinder where zylinder_nr " & " like '" & (zylindernr & m_ZylinderTrennzeichen.Replace("_", "[_]")).Replace("'", "''") & "%' and anlagen_id=" & m_SAId & " order by id desc "
                                     Dim dtz1 As DataTable = m_ds.RunQuery(queryz1)
                                     If dtz1.Rows.Count > 0 Then
                                         Dim st As String = dtz1.Rows(0)("zylinder_nr").ToString

@@ -431,7 +431,7 @@ Partial Public Class SmMain
 
 
                                 'schauen ob zylinder vorkommt ist das der fall überprüfen ob schon mit "___" getrennt vorkommt
-                                Dim itemsql2 As String = "select zylinder_nr from T_SCHLM_ZUWEISUNG_TUER_SONST where zylinder_nr  like '" & Replace(Zylinder, "'", "''") & suffix & "%' and anlagen_id=" & anlagenid & " order by id desc "
+                                Dim itemsql2 As String = "select zylinder_nr from T_SCHLM_ZUWEISUNG_TUER_SONST where zylinder_nr  like '" & Replace(Zylinder, "'", "''") & suffix.Replace("_", "[_]") & "%' and anlagen_id=" & anlagenid & " order by id desc "
                                 ' order by id desc puts the most recently inserted suffixed entry
                                 ' first.
                                 Dim dti2 As DataTable = m_datasource.RunQuery(itemsql2)

@@ -257,7 +257,7 @@ Partial Public Class SmMain
                     sselzu = "select zylinder_nr from T_SCHLM_ZUWEISUNG_TUER_SONST where zylinder_nr='" & zylnr.Replace("'", "''") & "' and anlagen_Id=" & anlageid
                     Dim dtexists = m_datasource.RunQuery(sselzu)
                     If dtexists.Rows.Count > 0 Then
-                        sselzu = "select zylinder_nr from T_SCHLM_ZUWEISUNG_TUER_SONST where zylinder_nr  like '" & zylnr.Replace("'", "''") & duppmuster & "%' and anlagen_id=" & anlageid & " order by id desc "
+                        sselzu = "select zylinder_nr from T_SCHLM_ZUWEISUNG_TUER_SONST where zylinder_nr  like '" & zylnr.Replace("'", "''") & duppmuster.Replace("_", "[_]") & "%' and anlagen_id=" & anlageid & " order by id desc "
                         dtexists = m_datasource.RunQuery(sselzu)
                         If dtexists.Rows.Count > 0 Then
                             Dim items = dtexists.Rows(0).Item("zylinder_nr").ToString().Split(duppmuster)

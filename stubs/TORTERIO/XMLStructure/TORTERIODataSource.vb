@@ -177,6 +177,10 @@ Namespace TORTERIO.XMLStructure
                 "\bselect\s+(distinct\s+)?((?:(?!\bselect\b).)*?)\s+as\s+\[text\(\)\]((?:(?!\bselect\b).)*?)\s*\bfor\s+xml\s+path\s*\(\s*''\s*\)",
                 "select string_agg($1($2)::text, '')$3", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
             sql = RewriteConvert(sql)
+            ' like '..[_]..' -> like '..\_..': T-SQL escapes a wildcard by a bracket class, PostgreSQL by a backslash.
+            sql = Regex.Replace(sql, Lit & "|\blike\s+(" & Lit & ")",
+                Function(m) If(m.Groups(1).Success, m.Value.Substring(0, m.Groups(1).Index - m.Index) &
+                    m.Groups(1).Value.Replace("\", "\\").Replace("[_]", "\_").Replace("[%]", "\%").Replace("[[]", "["), m.Value), RegexOptions.IgnoreCase)
             ' as 'Alias' -> as "Alias"
             sql = Regex.Replace(sql, Lit & "|\bas\s+'([^']*)'",
                 Function(m) If(m.Groups(1).Success, "as """ & m.Groups(1).Value & """", m.Value), RegexOptions.IgnoreCase)
