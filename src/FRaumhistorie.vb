@@ -57,7 +57,7 @@ Public Class FRaumhistorie
                 m_SelRaumIDS
 
             ' With no selection the label says so and the grid keeps whatever it last showed.
-            If Not sal Is Nothing Then
+            If Not sal Is Nothing AndAlso sal.Length > 0 Then
 
 
                 ' Only the first selected room id is shown and used in the queries.
