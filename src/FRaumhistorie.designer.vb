@@ -57,6 +57,7 @@ Partial Class FRaumhistorie
         Me.dgZuweisungen.AllowUserToDeleteRows = False
         Me.dgZuweisungen.AllowUserToResizeRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgZuweisungen.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgZuweisungen.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
@@ -69,6 +70,7 @@ Partial Class FRaumhistorie
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgZuweisungen.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgZuweisungen.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle3.BackColor = System.Drawing.SystemColors.Window
@@ -77,6 +79,7 @@ Partial Class FRaumhistorie
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgZuweisungen.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgZuweisungen.EnableHeadersVisualStyles = False
         Me.dgZuweisungen.Location = New System.Drawing.Point(15, 48)
         Me.dgZuweisungen.Margin = New System.Windows.Forms.Padding(6, 0, 6, 0)
@@ -89,6 +92,7 @@ Partial Class FRaumhistorie
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgZuweisungen.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
         Me.dgZuweisungen.RowHeadersWidth = 25
         Me.dgZuweisungen.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.dgZuweisungen.ShowEditingIcon = False

@@ -167,6 +167,7 @@ Partial Class FUnterschluesselEdit
         Me.dgUnterschluessel.AllowUserToAddRows = False
         Me.dgUnterschluessel.AllowUserToDeleteRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgUnterschluessel.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgUnterschluessel.AutoSizeRowsMode = System.Windows.Forms.DataGridViewAutoSizeRowsMode.DisplayedCells
         Me.dgUnterschluessel.BackgroundColor = System.Drawing.Color.White
         Me.dgUnterschluessel.BorderStyle = System.Windows.Forms.BorderStyle.None
@@ -177,6 +178,7 @@ Partial Class FUnterschluesselEdit
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgUnterschluessel.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgUnterschluessel.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle3.BackColor = System.Drawing.SystemColors.Window
@@ -185,6 +187,7 @@ Partial Class FUnterschluesselEdit
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgUnterschluessel.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgUnterschluessel.EnableHeadersVisualStyles = False
         Me.dgUnterschluessel.Location = New System.Drawing.Point(9, 134)
         Me.dgUnterschluessel.Margin = New System.Windows.Forms.Padding(0)
@@ -197,6 +200,7 @@ Partial Class FUnterschluesselEdit
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgUnterschluessel.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
         Me.dgUnterschluessel.RowHeadersWidth = 25
         Me.dgUnterschluessel.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgUnterschluessel.ShowEditingIcon = False

@@ -206,6 +206,7 @@ Partial Class SMKeyAnzeige
         Me.dgKeyTuer.AllowUserToDeleteRows = False
         Me.dgKeyTuer.AllowUserToResizeRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgKeyTuer.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgKeyTuer.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -218,6 +219,7 @@ Partial Class SMKeyAnzeige
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgKeyTuer.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgKeyTuer.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgKeyTuer.ContextMenuStrip = Me.ContextMenuStrip1
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -227,6 +229,7 @@ Partial Class SMKeyAnzeige
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgKeyTuer.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgKeyTuer.EnableHeadersVisualStyles = False
         Me.dgKeyTuer.Location = New System.Drawing.Point(10, 41)
         Me.dgKeyTuer.Margin = New System.Windows.Forms.Padding(6, 0, 6, 0)
@@ -329,6 +332,7 @@ Partial Class SMKeyAnzeige
         Me.dgPersKey.AllowUserToDeleteRows = False
         Me.dgPersKey.AllowUserToResizeRows = False
         DataGridViewCellStyle4.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgPersKey.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle4
         Me.dgPersKey.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -341,6 +345,7 @@ Partial Class SMKeyAnzeige
         DataGridViewCellStyle5.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle5.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle5.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgPersKey.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle5
         Me.dgPersKey.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         DataGridViewCellStyle9.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle9.BackColor = System.Drawing.SystemColors.Window
@@ -349,6 +354,7 @@ Partial Class SMKeyAnzeige
         DataGridViewCellStyle9.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle9.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle9.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgPersKey.DefaultCellStyle = DataGridViewCellStyle9
         Me.dgPersKey.EnableHeadersVisualStyles = False
         Me.dgPersKey.Location = New System.Drawing.Point(9, 41)
         Me.dgPersKey.Margin = New System.Windows.Forms.Padding(6, 0, 6, 0)
@@ -439,6 +445,7 @@ Partial Class SMKeyAnzeige
         Me.dgZylKey.AllowUserToDeleteRows = False
         Me.dgZylKey.AllowUserToResizeRows = False
         DataGridViewCellStyle6.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgZylKey.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle6
         Me.dgZylKey.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -451,6 +458,7 @@ Partial Class SMKeyAnzeige
         DataGridViewCellStyle7.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle7.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle7.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgZylKey.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle7
         Me.dgZylKey.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         DataGridViewCellStyle8.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle8.BackColor = System.Drawing.SystemColors.Window
@@ -459,6 +467,7 @@ Partial Class SMKeyAnzeige
         DataGridViewCellStyle8.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle8.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle8.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgZylKey.DefaultCellStyle = DataGridViewCellStyle8
         Me.dgZylKey.EnableHeadersVisualStyles = False
         Me.dgZylKey.Location = New System.Drawing.Point(7, 41)
         Me.dgZylKey.Margin = New System.Windows.Forms.Padding(6, 0, 6, 0)

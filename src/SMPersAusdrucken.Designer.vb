@@ -100,6 +100,7 @@ Partial Class SMPersAusdrucken
         Me.dgPersonal.AllowUserToDeleteRows = False
         Me.dgPersonal.AllowUserToResizeRows = False
         DataGridViewCellStyle14.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgPersonal.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle14
         Me.dgPersonal.BackgroundColor = System.Drawing.Color.White
         Me.dgPersonal.BorderStyle = System.Windows.Forms.BorderStyle.None
         DataGridViewCellStyle15.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -109,6 +110,7 @@ Partial Class SMPersAusdrucken
         DataGridViewCellStyle15.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle15.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle15.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgPersonal.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle15
         Me.dgPersonal.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgPersonal.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colSAnr, Me.colSA, Me.colUnterscheidung, Me.colPNR, Me.colIdent, Me.colKeyNr, Me.colCkKey, Me.colUkey, Me.colAutoID})
         Me.TableLayoutPanel1.SetColumnSpan(Me.dgPersonal, 2)
@@ -120,6 +122,7 @@ Partial Class SMPersAusdrucken
         DataGridViewCellStyle16.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle16.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle16.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgPersonal.DefaultCellStyle = DataGridViewCellStyle16
         Me.dgPersonal.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgPersonal.EnableHeadersVisualStyles = False
         Me.dgPersonal.Location = New System.Drawing.Point(0, 43)
@@ -133,6 +136,7 @@ Partial Class SMPersAusdrucken
         DataGridViewCellStyle17.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle17.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle17.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgPersonal.RowHeadersDefaultCellStyle = DataGridViewCellStyle17
         Me.dgPersonal.RowHeadersWidth = 25
         Me.dgPersonal.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgPersonal.ShowEditingIcon = False

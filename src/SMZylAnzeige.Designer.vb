@@ -198,6 +198,7 @@ Partial Class SMZylAnzeige
         Me.dgTuerZyl.AllowUserToDeleteRows = False
         Me.dgTuerZyl.AllowUserToResizeRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgTuerZyl.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgTuerZyl.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -210,6 +211,7 @@ Partial Class SMZylAnzeige
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgTuerZyl.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgTuerZyl.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgTuerZyl.ContextMenuStrip = Me.ContextMenuStrip1
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -219,6 +221,7 @@ Partial Class SMZylAnzeige
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgTuerZyl.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgTuerZyl.EnableHeadersVisualStyles = False
         Me.dgTuerZyl.Location = New System.Drawing.Point(10, 42)
         Me.dgTuerZyl.Margin = New System.Windows.Forms.Padding(6, 0, 6, 0)
@@ -294,6 +297,7 @@ Partial Class SMZylAnzeige
         Me.dgKeyZyl.AllowUserToDeleteRows = False
         Me.dgKeyZyl.AllowUserToResizeRows = False
         DataGridViewCellStyle4.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgKeyZyl.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle4
         Me.dgKeyZyl.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -306,6 +310,7 @@ Partial Class SMZylAnzeige
         DataGridViewCellStyle5.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle5.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle5.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgKeyZyl.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle5
         Me.dgKeyZyl.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         DataGridViewCellStyle6.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle6.BackColor = System.Drawing.SystemColors.Window
@@ -314,6 +319,7 @@ Partial Class SMZylAnzeige
         DataGridViewCellStyle6.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle6.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle6.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgKeyZyl.DefaultCellStyle = DataGridViewCellStyle6
         Me.dgKeyZyl.EnableHeadersVisualStyles = False
         Me.dgKeyZyl.Location = New System.Drawing.Point(8, 42)
         Me.dgKeyZyl.Margin = New System.Windows.Forms.Padding(6, 0, 6, 0)
@@ -416,6 +422,7 @@ Partial Class SMZylAnzeige
         Me.dgPersZyl.AllowUserToDeleteRows = False
         Me.dgPersZyl.AllowUserToResizeRows = False
         DataGridViewCellStyle7.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgPersZyl.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle7
         Me.dgPersZyl.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -428,6 +435,7 @@ Partial Class SMZylAnzeige
         DataGridViewCellStyle8.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle8.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle8.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgPersZyl.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle8
         Me.dgPersZyl.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         DataGridViewCellStyle9.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle9.BackColor = System.Drawing.SystemColors.Window
@@ -436,6 +444,7 @@ Partial Class SMZylAnzeige
         DataGridViewCellStyle9.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle9.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle9.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgPersZyl.DefaultCellStyle = DataGridViewCellStyle9
         Me.dgPersZyl.EnableHeadersVisualStyles = False
         Me.dgPersZyl.Location = New System.Drawing.Point(8, 42)
         Me.dgPersZyl.Margin = New System.Windows.Forms.Padding(6, 0, 6, 0)
