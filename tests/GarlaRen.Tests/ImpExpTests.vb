@@ -207,7 +207,7 @@ Public Class ImpExpTests
 
     <Fact>
     Public Sub Kaba_imports_the_checked_sheets_with_numbered_duplicates()
-        Dim path = Book(Kaba(), {"B9", "Nachbau", "C9", "1", "G9", "Z1", "H9", "X", "H8", "S1", "H5", "Haupt", "H4", "3"})
+        Dim path = Book(Kaba("B11", "Lager", "C11", "1", "G11", "Z1XYZ9"), {"B9", "Nachbau", "C9", "1", "G9", "Z1", "H9", "X", "H8", "S1", "H5", "Haupt", "H4", "3"})
         Dim msgs As List(Of String) = Nothing, log As String = Nothing
         Run(Sub(f)
                 Choose(f, "cmdKabaImport", path)
@@ -218,7 +218,7 @@ Public Class ImpExpTests
             End Sub).Dispose()
         Assert.Equal("Import war erfolgreich.", msgs.Last)
         Assert.Contains("Schlüssel bereits vorhanden S1", log)
-        Assert.Equal({"Z1|Eingang|2", "Z1___1|Nachbau|1", "Z2|Keller|1"}, Cylinders())
+        Assert.Equal({"Z1|Eingang|2", "Z1___1|Nachbau|1", "Z1XYZ9|Lager|1", "Z2|Keller|1"}, Cylinders())
         Assert.Equal({"S1|Haupt|3", "S2|Neben|1"}, Keys())
         Assert.Equal({"Z1___1|S1", "Z1|S1", "Z2|S1", "Z2|S2"}, Pairs().OrderBy(Function(x) x, StringComparer.Ordinal))
     End Sub
@@ -239,6 +239,13 @@ Public Class ImpExpTests
         Assert.Equal("Import war erfolgreich.", msgs(1))
         Assert.StartsWith("Fehler beim Schließplanimport", msgs.Last)
         Assert.Equal(afterKeine, Cylinders())
+        ' a key answered Yes on the first row keeps that count for the crossings of later rows
+        Dim afterJa As String() = Nothing
+        Run(Sub(f)
+                Import(f, "cmdKabaImport", Book(Kaba("I4", "0")), "llbKabaImport", DialogResult.Yes, Ask("cmdJa"), DialogResult.OK)
+                afterJa = Keys().Concat(Pairs()).ToArray
+            End Sub).Dispose()
+        Assert.Equal({"S1|Haupt|3", "S2|Neben|1", "Z1|S1", "Z2|S1", "Z2|S2"}, afterJa)
     End Sub
 
     <Fact>
