@@ -4,7 +4,7 @@ Imports GarlaRen
 Imports Secure.Interface
 Imports TORTERIO.BLL.Persons
 
-''' <summary>Part B: locking systems (SM-18..22, AN-*), companies (SM-62..65, FI-*), lookups (LU-*), key search (SU-01).</summary>
+''' <summary>Locking systems, companies, lookups and the key search.</summary>
 <Collection("ui")>
 Public Class AnlageFirmaTests
     Implements IDisposable

@@ -4,7 +4,7 @@ Imports System.Reflection
 Imports GarlaRen
 Imports OfficeOpenXml
 
-''' <summary>Part G: "Import / Export" (SMImpExp) IE-01..06, IE-08, MsgBoxJaAlleNeinKeine, FProgress; IE-11/12.</summary>
+''' <summary>"Import / Export" (SMImpExp), MsgBoxJaAlleNeinKeine and FProgress.</summary>
 <Collection("ui")>
 Public Class ImpExpTests
     Implements IDisposable

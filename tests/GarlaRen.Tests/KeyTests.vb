@@ -3,7 +3,7 @@ Imports DRARALIOSecure
 Imports Secure.Interface
 Imports GarlaRen
 
-''' <summary>SM-37/SE-*, SM-38, SM-42..SM-45, SM-47, SM-48/US-*: the Schlüssel tab's links and dialogs.</summary>
+''' <summary>The Schlüssel tab's links and dialogs.</summary>
 <Collection("ui")>
 Public Class KeyTests
     Implements IDisposable

@@ -5,7 +5,7 @@ Imports TORTERIO
 Imports TORTERIO.BLL
 Imports TORTERIO.BLL.Persons
 
-''' <summary>Part E: issue, return and loss of keys for persons and companies (SM-39, 40, 51..58, 15, 16).</summary>
+''' <summary>Issue, return and loss of keys for persons and companies.</summary>
 <Collection("ui")>
 Public Class PersonKeyTests
 
@@ -96,7 +96,7 @@ Public Class PersonKeyTests
         Return f.Controls.OfType(Of Panel).SelectMany(Function(p) p.Controls.OfType(Of Button)).First(Function(b) b.Text = text)
     End Function
 
-    ' ---- SM-39 Schlüssel ausgeben ----
+    ' ---- Schlüssel ausgeben ----
 
     <Fact>
     Public Sub Issue_key_to_a_person_with_sub_key_and_reminder()
@@ -208,7 +208,7 @@ Public Class PersonKeyTests
         End Using
     End Sub
 
-    ' ---- SM-40, SM-51, SM-15 Rückgabe ----
+    ' ---- Rückgabe ----
 
     Private Shared Sub Holders()
         DbFixture.Exec("insert into t_schlm_zuweisung_personal (id, anlagen_id, schluessel_nr, schluessel_unternr, personal_id, firmenid, datum, reservierung) values (1, 1, 'S1', '1', '0001001', null, '01-02-2026', false), (2, 1, 'S1', null, '0001002', null, '01-02-2026', false), (3, 1, 'S1', null, null, 5, '01-02-2026', false), (4, 2, 'T1', null, '0001001', null, '01-02-2026', false)")
@@ -294,7 +294,7 @@ Public Class PersonKeyTests
         End Using
     End Sub
 
-    ' ---- SM-52 Welche Tür(en) ----
+    ' ---- Welche Tür(en) ----
 
     <Fact>
     Public Sub Which_doors_the_person_can_lock_and_go_to_door()
@@ -322,7 +322,7 @@ Public Class PersonKeyTests
         End Using
     End Sub
 
-    ' ---- SM-53, SM-16 FKeysToPerson ----
+    ' ---- FKeysToPerson ----
 
     ''' <summary>Ticks the key's row in FKeysToPerson (with a sub-key from the combo and a copy count).</summary>
     Private Shared Sub TickKey(ByVal f As FKeysToPerson, ByVal keyNr As String, Optional ByVal subKey As String = Nothing, Optional ByVal copies As Integer = 1)
@@ -396,7 +396,7 @@ Public Class PersonKeyTests
             Assert.Equal({"Es wurde kein Schlüssel ausgewählt", "Speichern erfolgreich"}, ui.Messages)
             Assert.Equal(2, Count("select count(*) from t_schlm_zuweisung_personal where personal_id = '0001001' and reservierung"))
             Assert.Equal(2, Count("select count(*) from t_fm_termine where erinnerungsdt::date = '2027-03-01' and schluessel = '1-S1-0001001' and beschreibung like '%Müller, Hans%'"))
-            ' SM-57/58 on the person tab: the reserved row's context menu issues, then removes the reservation
+            ' on the person tab: the reserved row's context menu issues, then removes the reservation
             Dim dg = Grid(host.Main, "dgPersonal")
             Dim menu = Function(name As String) dg.ContextMenuStrip.Items(name)
             dg.Rows(RowOf(dg, "ident", "Müller, Hans")).Selected = True
@@ -415,7 +415,7 @@ Public Class PersonKeyTests
         End Using
     End Sub
 
-    ' ---- SM-55 row colours ----
+    ' ---- row colours ----
 
     <Fact>
     Public Sub Person_rows_are_coloured_by_kind_exit_and_absence()
@@ -437,7 +437,7 @@ Public Class PersonKeyTests
         End Using
     End Sub
 
-    ' ---- SM-54 Bestätigungen ausdrucken / Unterschlüssel / Erinnerungsdatum ----
+    ' ---- Bestätigungen ausdrucken / Unterschlüssel / Erinnerungsdatum ----
 
     <Fact>
     Public Sub Confirmations_list_persons_and_companies_print_and_save_edits()

@@ -5,7 +5,7 @@ Imports TORTERIO
 Imports TORTERIO.PlugInLib
 Imports TORTERIO.Search
 
-''' <summary>SM-03, SM-04, SM-05, SM-12, SM-50, SM-56: plan selection, drawing change, data provider, highlighting and
+''' <summary>Plan selection, drawing change, data provider, highlighting and
 ''' search, driven through the start program's plan list, drawing combo and search box.</summary>
 <Collection("ui")>
 Public Class PlanTests

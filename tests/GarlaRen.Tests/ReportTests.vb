@@ -7,8 +7,7 @@ Imports TORTERIO.BLL.DRARALIO
 Imports TORTERIO.PlugInLib
 Imports GarlaRen
 
-''' <summary>Part F: confirmations (RP-01..07), the report overview (RP-08) and the host's reports (SM-06, SM-14, SM-46,
-''' SM-59/60), each opened from SmMain as the user does.</summary>
+''' <summary>Confirmations, the report overview and the host's reports, each opened from SmMain as the user does.</summary>
 <Collection("ui")>
 Public Class ReportTests
     Implements IDisposable
@@ -82,7 +81,7 @@ Public Class ReportTests
         Return texts.Single
     End Function
 
-    ' ---- RP-01..05 Bestaetigung ----
+    ' ---- Bestaetigung ----
 
     <Fact>
     Public Sub Customer_setting_chooses_the_layout_and_its_parameters()
@@ -217,7 +216,7 @@ Public Class ReportTests
         Assert.Equal(1, CInt(DbFixture.Value("select schl_defekt from t_schlm_schluessel")))
     End Sub
 
-    ' ---- RP-08 ----
+    ' ---- report overview ----
 
     <Fact>
     Public Sub Overview_shows_each_of_its_eight_reports_for_the_selected_system()
@@ -257,7 +256,7 @@ Public Class ReportTests
         End Using
     End Sub
 
-    ' ---- SM-06, SM-14, SM-46, SM-59/60: the host's report window ----
+    ' ---- the host's report window ----
 
     <Fact>
     Public Sub Host_reports_get_their_report_and_parameters()
@@ -304,7 +303,7 @@ Public Class ReportTests
         End Using
     End Sub
 
-    ' ---- SM-14e Raumhistorie; mend: "ZylSchlZuw Entfernt" ends a key-cylinder link ----
+    ' ---- Raumhistorie; "ZylSchlZuw Entfernt" ends a key-cylinder link ----
 
     <Fact>
     Public Sub Room_history_lists_who_could_open_the_room_until_the_link_is_removed()

@@ -2,7 +2,7 @@ Imports DRARALIOSecure
 Imports Secure.Interface
 Imports GarlaRen
 
-''' <summary>SM-01, SM-02, SM-07..SM-10, SM-23: SmMain opens on the start program's host with its lists, follows the
+''' <summary>SmMain opens on the start program's host with its lists, follows the
 ''' system combo and the inactive-systems box, reloads, shows assignments, searches a column; rights by level.</summary>
 <Collection("ui")>
 Public Class StartTests

@@ -1,7 +1,7 @@
 Imports System.Reflection
 Imports GarlaRen
 
-''' <summary>Part C: cylinders and doors (SM-24..SM-36, ZE-*, ZK-01, NR-*), driven from the start program.</summary>
+''' <summary>Cylinders and doors, driven from the start program.</summary>
 <Collection("ui")>
 Public Class ZylinderTests
     Private Const Plan As String = "plaene/eg.xml"
@@ -88,7 +88,7 @@ Public Class ZylinderTests
         Ui.Find(Of TextBox)(f, "tbZylinderAnzahl").Text = anzahl
     End Sub
 
-    ' ---- SM-24 / ZE-*: SMZylinderEdit ----
+    ' ---- SMZylinderEdit ----
 
     Private Shared Sub ContextZyl(ByVal host As Start.HostForm, ByVal text As String)
         Dim menu = Member(Of ContextMenuStrip)(host.Main, "cmnuSMZ")
@@ -187,7 +187,7 @@ Public Class ZylinderTests
             Assert.Equal(2, CInt(DbFixture.Value("select zyl_anzahl from t_schlm_zylinder where zylinder_nr = 'Z1'")))
         End Using
     End Sub
-    ' ---- SM-27 "Zylinder - Plan", SM-36 door panel ----
+    ' ---- "Zylinder - Plan", door panel ----
 
     <Fact>
     Public Sub Plan_assigns_a_door_a_window_and_furniture_and_the_panel_shows_them()
@@ -290,7 +290,7 @@ Public Class ZylinderTests
         End Using
     End Sub
 
-    ' ---- SM-28 SMZylinderTuerDelete, SM-29 delete, SM-30 copy ----
+    ' ---- SMZylinderTuerDelete, delete, copy ----
 
     <Fact>
     Public Sub TuerDelete_removes_the_ticked_doors()
@@ -357,7 +357,7 @@ Public Class ZylinderTests
         End Using
     End Sub
 
-    ' ---- SM-26 SMSchluesselZylinder, SM-25 SMZylAnzeige, SM-31 documents ----
+    ' ---- SMSchluesselZylinder, SMZylAnzeige, documents ----
 
     <Fact>
     Public Sub Keys_are_ticked_for_the_cylinder()
@@ -420,7 +420,7 @@ Public Class ZylinderTests
         End Using
     End Sub
 
-    ' ---- SM-33 context menu, SM-34 Türliste ----
+    ' ---- context menu, Türliste ----
 
     <Fact>
     Public Sub Context_menu_lists_up_to_nine_doors_and_zooms()
@@ -470,7 +470,7 @@ Public Class ZylinderTests
         End Using
     End Sub
 
-    ' ---- NR-01..04 FZylSchlNrAendern ----
+    ' ---- FZylSchlNrAendern ----
 
     <Fact>
     Public Sub Numbers_of_a_cylinder_and_a_key_are_renamed_everywhere()
