@@ -9,8 +9,6 @@ Imports OfficeOpenXml
 Partial Public Class SMImpExp
     Inherits System.Windows.Forms.Form
 
-    Private Declare Function DestroyIconHandle Lib "user32.dll" Alias "DestroyIcon" (ByVal hIcon As IntPtr) As Boolean
-
     Private Sub llbKabaImport_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles llbKabaImport.LinkClicked
         If AskImport("Wollen Sie wirklich einen Kaba Import dürchführen?" & vbCrLf & "Alle bereits vorhandenen Daten dieser Anlage werden gelöscht!") <> MsgBoxResult.No Then
             Try
@@ -176,7 +174,7 @@ Partial Public Class SMImpExp
                                                 Msg.StartPosition = FormStartPosition.CenterParent
                                                 Msg.Text = "Anzahl ändern..."
                                                 Msg.ShowDialog(Me)
-                                                DestroyIconHandle(hMsgIcon)
+                                                DestroyIcon(hMsgIcon)
                                                 ' Yes means count 1 for this row, OK means count 1 for
                                                 ' every later zero row, No means count 0 for this row,
                                                 ' Ignore means leave zero rows at 0 without asking
@@ -262,7 +260,7 @@ Partial Public Class SMImpExp
                                                 Msg.Text = "Anzahl ändern..."
                                                 Msg.ShowDialog(Me)
                                                 Msg.Dispose()
-                                                DestroyIconHandle(hMsgIcon)
+                                                DestroyIcon(hMsgIcon)
                                                 If Msg.DialogResult = System.Windows.Forms.DialogResult.Yes Then
                                                     AlleKopieren_anzahl_schluessel = "Ja"
                                                     iSnr = 1

@@ -184,7 +184,7 @@ Partial Public Class SMImpExp
                                             frmFrage.Text = "Anzahl ändern..."
                                             frmFrage.ShowDialog(Me)
                                             frmFrage.Dispose()
-                                            ImpDestroyIcon(hFrageIcon)
+                                            DestroyIcon(hFrageIcon)
                                             If frmFrage.DialogResult = DialogResult.Yes Then
                                                 question_zyl = "Ja"
                                                 Zyl_Anz = 1
@@ -265,7 +265,7 @@ Partial Public Class SMImpExp
                                                 frmFrage.Text = "Anzahl ändern..."
                                                 frmFrage.ShowDialog(Me)
                                                 frmFrage.Dispose()
-                                                ImpDestroyIcon(hFrageIcon)
+                                                DestroyIcon(hFrageIcon)
                                                 If frmFrage.DialogResult = DialogResult.Yes Then
                                                     question_schl = "Ja"
                                                     iKeys = 1
@@ -369,10 +369,6 @@ Partial Public Class SMImpExp
         End Try
 
     End Sub
-
-    <DllImport("user32.dll", EntryPoint:="DestroyIcon")>
-    Private Shared Function ImpDestroyIcon(ByVal hIcon As IntPtr) As Boolean
-    End Function
 
     Private Sub ImpExcelSchliessen()
         If Not Exl Is Nothing Then

@@ -206,7 +206,7 @@ Partial Public Class SMImpExp
                                                     mKey.Text = "Anzahl ändern..."
                                                     mKey.ShowDialog(Me)
                                                     mKey.Dispose()
-                                                    DestroyIconHandle(hIcon)
+                                                    DestroyIcon(hIcon)
                                                     If mKey.DialogResult = DialogResult.Yes Then
                                                         'Return-Werte hier, nicht in der MsgBox!!!
                                                         MehrfachSNeu = "Ja"
