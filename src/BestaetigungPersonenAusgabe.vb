@@ -306,10 +306,10 @@ Public Class BestaetigungPersonenAusgabe
 
             If Texte = "OBSARIA" OrElse Texte = "VELDALIX" Then
                 ' Needs at least one key row; an empty dt throws here.
-                Dim doit = dt.Rows(0)
-                parameters.Add(New ReportParameter("Schluesselnummer", doit("NummerOhneAnzahl").ToString))
-                parameters.Add(New ReportParameter("NameAusgabe", doit("ident").ToString))
-                parameters.Add(New ReportParameter("Funktion", doit("dstnrk").ToString))
+                Dim ersteZeile = dt.Rows(0)
+                parameters.Add(New ReportParameter("Schluesselnummer", ersteZeile("NummerOhneAnzahl").ToString))
+                parameters.Add(New ReportParameter("NameAusgabe", ersteZeile("ident").ToString))
+                parameters.Add(New ReportParameter("Funktion", ersteZeile("dstnrk").ToString))
             End If
 
             ' Takes the first file named LogoSMKopf with any extension; the Logos folder must

@@ -93,40 +93,40 @@ Public Class FRaumhistorie
                     "where aktion2  ='Ausgabe'" & vbCrLf
 
 
-                Dim dsss As DataTable = m_ds.RunQuery(sql)
+                Dim dtAusgaben As DataTable = m_ds.RunQuery(sql)
                 Dim schluesselquery As String = ""
                 Dim AlreadySeen As New List(Of String)
 
                 ' Each row is one distinct person and locking system pair with a key issue
                 ' ("Ausgabe") recorded.
-                For Each schluessel As DataRow In dsss.Rows
+                For Each schluessel As DataRow In dtAusgaben.Rows
                     schluesselquery =
                         "select * from t_schlm_schluessel where anlagen_id=" & schluessel("anlagen_id") & vbCrLf
                     schluesselquery &=
                         "and SCHLUESSEL_NR in (select SCHLUESSELNR  from T_SCHLM_HISTORIE_ERWEITERT zuw where zuw.pnr='" &
                         SqlText(schluessel("personal_id")) & "' and aktion='Schlüssel' and aktion2='Ausgabe')" & vbCrLf
 
-                    Dim dspn As DataTable = m_ds.RunQuery(schluesselquery)
+                    Dim dtSchluessel As DataTable = m_ds.RunQuery(schluesselquery)
 
                     ' This narrows the keys to those valid at the picker time. The time is passed
                     ' as text in the current culture's format.
-                    dspn =
-                        DBLayer.WelcheSchluesselSindGueltig(m_ds, schluessel("anlagen_id"), dspn,
+                    dtSchluessel =
+                        DBLayer.WelcheSchluesselSindGueltig(m_ds, schluessel("anlagen_id"), dtSchluessel,
                                                             schluessel("personal_id").ToString,
                                                             dtp.Value.ToString)
 
-                    For Each schl As DataRow In dspn.Rows
+                    For Each schl As DataRow In dtSchluessel.Rows
 
                         Dim zyluebergeordnetquery As String =
                             " select distinct zylindernr,schluesselnr from T_SCHLM_HISTORIE_ERWEITERT where ANLAGENID=" &
                             schluessel("anlagen_id") & " and SCHLUESSELNR='" & SqlText(schl("schluessel_nr")) & "'" & vbCrLf
                         zyluebergeordnetquery &=
                             "and aktion ='Zylinder/Schlüssel' and aktion2='Zuweisung'" & vbCrLf
-                        Dim dspne As DataTable = m_ds.RunQuery(zyluebergeordnetquery)
+                        Dim dtZylinder As DataTable = m_ds.RunQuery(zyluebergeordnetquery)
                         ' Likewise only cylinder assignments valid at the picker time are kept.
-                        dspne = DBLayer.WelcheZylinderSindGueltig(m_ds, schluessel("anlagen_id"), dspne, dtp.Value.ToString)
+                        dtZylinder = DBLayer.WelcheZylinderSindGueltig(m_ds, schluessel("anlagen_id"), dtZylinder, dtp.Value.ToString)
 
-                        For Each zyl As DataRow In dspne.Rows
+                        For Each zyl As DataRow In dtZylinder.Rows
 
                             ' The key joins locking system, cylinder, key number and personal id,
                             ' e.g. "3-Z12-S7-1001". A combination already listed skips the door
@@ -144,9 +144,9 @@ Public Class FRaumhistorie
                             zylindertuerquery &=
                                 "and aktion='Zylinder/Tür' and aktion2='Zuweisung'"
 
-                            Dim dspnee As DataTable = m_ds.RunQuery(zylindertuerquery)
+                            Dim dtTueren As DataTable = m_ds.RunQuery(zylindertuerquery)
 
-                            For Each tuer As DataRow In dspnee.Rows
+                            For Each tuer As DataRow In dtTueren.Rows
                                 Dim detailzuweisung As String
 
                                 detailzuweisung = ""
@@ -167,10 +167,10 @@ Public Class FRaumhistorie
                                     "and  rkv.GetAttValue(attributes,'ZU_RAUM_INNEN:')='" & SqlText(sal(0)) &
                                     "'" & vbCrLf
 
-                                Dim dspneee As DataTable = m_ds.RunQuery(detailzuweisung)
+                                Dim dtDetails As DataTable = m_ds.RunQuery(detailzuweisung)
 
 
-                                For Each ii As DataRow In dspneee.Rows
+                                For Each ii As DataRow In dtDetails.Rows
 
                                     Dim row As DataRow = dt.NewRow
                                     row("schliessanlage") = FMSchluessel.GetSchliessanlage(m_ds, schluessel("anlagen_id"))("Name")

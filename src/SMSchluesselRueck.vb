@@ -341,9 +341,9 @@ Public Class SMSchluesselRueck
             If anzahl_key <> String.Empty Then
                 ' The split items keep their quotes, e.g. "'12'". Each one is passed to
                 ' Bestaetigung as a ready SQL literal.
-                Dim foo As String() = anzahl_key.Split(New [Char]() {","c})
+                Dim quotedTags As String() = anzahl_key.Split(New [Char]() {","c})
                 ' One slip is shown per distinct tag. Its title follows the chosen return type.
-                For Each aktueller_key As String In foo
+                For Each aktueller_key As String In quotedTags
                     If radKeyNormal.Checked = True Then
                         '-------------------NORMALE RÜCKGABE
                         Dim form As New Bestaetigung("Rückgabebestätigung", aktueller_key, m_AktuelleKNr_fuer_ausdrucken, m_datasource, m_AktuelleSAId, DateTimePicker1.Value, m_AnzahlKey, m_AktuelleKNr_fuer_ausdrucken, 0, Nothing, False, False)

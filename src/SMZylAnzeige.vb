@@ -69,7 +69,7 @@ Public Class SMZylAnzeige
                 lbZyl.Text = "Zylinder: " & m_aktuelleZylNr & "  /  " & DBLayer.GetZylNameByZylnr(m_datasource, CInt(m_aktuelleSAId), m_aktuelleZylNr)
 
 
-                Dim TuerHey As New DataTable
+                Dim dtTueren As New DataTable
                 Dim sqlStr As String
                 sqlStr = "select tuer_id, TUER.AUSSEN,RAUM_AUSSEN.RAUMBUCHNUMMER as AussenRBNR,RAUM_AUSSEN.TUERSNR as AussenTRSNR,TUER.INNEN,RAUM_INNEN.RAUMBUCHNUMMER as InnenRBNR," & vbNewLine
                 ' The empty Tuer_IDAnzeige column is only a slot that the loop below fills for
@@ -91,9 +91,9 @@ Public Class SMZylAnzeige
                 ' The cylinder number has its quotes doubled and the SA id passes through CInt, so
                 ' a non-numeric SA id throws here and lands in the inner Catch.
                 sqlStr = sqlStr & " where anlagen_id=" & CInt(m_aktuelleSAId) & " and zylinder_nr='" & Replace(m_aktuelleZylNr, "'", "''") & "'"
-                TuerHey = m_datasource.RunQuery(sqlStr)
+                dtTueren = m_datasource.RunQuery(sqlStr)
 
-                For Each HoldersRow As DataRow In TuerHey.Rows
+                For Each HoldersRow As DataRow In dtTueren.Rows
                     HoldersRow("innen") = DBLayer.FestlegenZURaumIDs(m_datasource, HoldersRow, "innen")
                     HoldersRow("aussen") = DBLayer.FestlegenZURaumIDs(m_datasource, HoldersRow, "aussen")
                     ' The door number is shown when present; windows and furniture have none, so
@@ -122,7 +122,7 @@ Public Class SMZylAnzeige
                 Next
 
 
-                Call TORTERIO.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider.Fill(dgTuerZyl, TuerHey)
+                Call TORTERIO.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider.Fill(dgTuerZyl, dtTueren)
 
 
                 Dim KeyTab As New DataTable

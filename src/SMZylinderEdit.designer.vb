@@ -67,7 +67,7 @@ Partial Class SMZylinderEdit
         Me.tbZylinderAnzahl = New System.Windows.Forms.TextBox()
         Me.Label12 = New System.Windows.Forms.Label()
         Me.Label13 = New System.Windows.Forms.Label()
-        Me.asdasd = New System.Windows.Forms.Label()
+        Me.lbStandort = New System.Windows.Forms.Label()
         Me.tbStandort = New System.Windows.Forms.TextBox()
         Me.tbEinbauort = New System.Windows.Forms.TextBox()
         Me.tbZylinderDetails = New System.Windows.Forms.TextBox()
@@ -128,7 +128,7 @@ Partial Class SMZylinderEdit
         Me.TableLayoutPanel1.Controls.Add(Me.tbZylinderAnzahl, 1, 13)
         Me.TableLayoutPanel1.Controls.Add(Me.Label12, 0, 12)
         Me.TableLayoutPanel1.Controls.Add(Me.Label13, 0, 11)
-        Me.TableLayoutPanel1.Controls.Add(Me.asdasd, 0, 10)
+        Me.TableLayoutPanel1.Controls.Add(Me.lbStandort, 0, 10)
         Me.TableLayoutPanel1.Controls.Add(Me.tbStandort, 1, 10)
         Me.TableLayoutPanel1.Controls.Add(Me.tbEinbauort, 1, 11)
         Me.TableLayoutPanel1.Controls.Add(Me.tbZylinderDetails, 1, 12)
@@ -619,15 +619,15 @@ Partial Class SMZylinderEdit
         Me.Label13.TabIndex = 41
         Me.Label13.Text = "Einbauort"
         '
-        'asdasd
+        'lbStandort
         '
-        Me.asdasd.AutoSize = True
-        Me.asdasd.Location = New System.Drawing.Point(3, 245)
-        Me.asdasd.Margin = New System.Windows.Forms.Padding(3, 5, 3, 3)
-        Me.asdasd.Name = "asdasd"
-        Me.asdasd.Size = New System.Drawing.Size(47, 13)
-        Me.asdasd.TabIndex = 42
-        Me.asdasd.Text = "Standort"
+        Me.lbStandort.AutoSize = True
+        Me.lbStandort.Location = New System.Drawing.Point(3, 245)
+        Me.lbStandort.Margin = New System.Windows.Forms.Padding(3, 5, 3, 3)
+        Me.lbStandort.Name = "lbStandort"
+        Me.lbStandort.Size = New System.Drawing.Size(47, 13)
+        Me.lbStandort.TabIndex = 42
+        Me.lbStandort.Text = "Standort"
         '
         'tbStandort
         '
@@ -727,7 +727,7 @@ Partial Class SMZylinderEdit
     Friend WithEvents hlp As TORTERIO.BLL.TORTERIOHelpProvider
     Friend WithEvents Label12 As System.Windows.Forms.Label
     Friend WithEvents Label13 As System.Windows.Forms.Label
-    Friend WithEvents asdasd As System.Windows.Forms.Label
+    Friend WithEvents lbStandort As System.Windows.Forms.Label
     Friend WithEvents tbStandort As System.Windows.Forms.TextBox
     Friend WithEvents tbEinbauort As System.Windows.Forms.TextBox
     Friend WithEvents tbZylinderDetails As System.Windows.Forms.TextBox
