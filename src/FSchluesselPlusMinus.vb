@@ -48,7 +48,7 @@ Public Class FSchluesselPlusMinus
                 tbAnzahl.Minimum = Val(r("schl_verlust").ToString) + Val(r("schl_defekt").ToString) + Val(r("ver_key").ToString)
                 ' Set before Value because the designer leaves the maximum at 0 and Value must lie
                 ' within the range; Int32.MaxValue also keeps the later CInt from overflowing.
-                tbAnzahl.Maximum = 2147483647
+                tbAnzahl.Maximum = Integer.MaxValue
                 ' A stored count below the minimum makes this throw, which the handler below
                 ' reports.
                 tbAnzahl.Value = Val(r("schl_anzahl").ToString)
