@@ -322,8 +322,8 @@ Partial Public Class SMImpExp
                                         iSnr = keyanzahl(jcol)
                                     Else
 
-                                        ' After the first row, a zero key count becomes 1 only
-                                        ' under "Alle" and otherwise stays 0.
+                                        ' Only for a key column without a count from the first
+                                        ' row: a zero count becomes 1 under "Alle", otherwise 0.
                                         If ws.Cells(startAnzZylinder, jcol).Value = 0 Or AlleKopieren_anzahl_schluessel = "Keine" Then
                                             If AlleKopieren_anzahl_schluessel = "Keine" AndAlso Trim(ws.Cells(startAnzZylinder, jcol).Value) <> "" Then
                                                 iSnr = ws.Cells(startAnzZylinder, jcol).Value

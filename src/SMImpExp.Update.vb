@@ -132,8 +132,8 @@ Partial Public Class SMImpExp
                                 ' answer) or the user chose to set it to 1. After "Nein" the count
                                 ' is 0 and the row is skipped.
                                 If strZmehrfach = "Ja" Or strZmehrfach = "Alle" Or iSanzahl >= 1 Or strZmehrfach = "" Then
-                                    ' The update runs only when no cylinder of this plan already
-                                    ' has exactly these values, so unchanged rows cause no write.
+                                    ' The update runs only when this cylinder does not already have
+                                    ' exactly these values, so unchanged rows cause no write.
                                     Dim myds3 As DataTable = m_ds.RunQuery("select zylinder_nr from t_schlm_zylinder where zylinder_nr='" & SqlText(strZnr) & "' and zyl_anzahl=" & iSanzahl & " and zylinderart='" & SqlText(strZart) & "' and zylindersystem='" & SqlText(strZSystem) & "' and zylinderlaenge='" & SqlText(strZlaenge) & "' and zylinderfarbe='" & SqlText(strZfarbe) & "' and zyl_name='" & SqlText(strZname) & "' and anlagen_id=" & m_SAId)
                                     If myds3.Rows.Count = 0 Then
                                         Dim sqlstring As String = "update t_schlm_zylinder set zyl_anzahl=" & iSanzahl & ", zylinderart='" & SqlText(strZart) & "',zylindersystem='" & SqlText(strZSystem) & "', zylinderlaenge='" & SqlText(strZlaenge) & "', zylinderfarbe='" & SqlText(strZfarbe) & "', zyl_name='" & SqlText(strZname) & "' where zylinder_nr ='" & SqlText(strZnr) & "' and anlagen_id=" & m_SAId
@@ -256,7 +256,7 @@ Partial Public Class SMImpExp
                                     ' empty. Anything else stops the import.
                                     If UCase(strSmehrfach) = "JA" Or UCase(strSmehrfach) = "NEIN" Or strSmehrfach = "" Then
                                         If myds.Rows.Count > 0 Then
-                                            ' Update only when no key of this plan already holds
+                                            ' Update only when this key does not already hold
                                             ' exactly these values.
                                             Dim myds3 As DataTable = m_ds.RunQuery("select schluessel_nr from t_schlm_schluessel where schl_anzahl=" & iSverloren & " and art='" & SqlText(strSart) & "' and schluessel_nr='" & SqlText(strSnr) & "' and mehrfach='" & SqlText(strSmehrfach) & "' and schl_name='" & SqlText(strSname) & "' and schl_verlust=" & iB & " and anlagen_id=" & m_SAId)
                                             If myds3.Rows.Count = 0 Then

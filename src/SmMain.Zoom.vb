@@ -57,8 +57,8 @@ Partial Public Class SmMain
         Try
             Dim sSQL As String = " select lieg_id from t_schlm_anlage where id=" & cbSchliessanlage.SelectedValue
             Dim dtAnlage As DataTable = m_datasource.RunQuery(sSQL)
-            ' Uses the first row only; a locking system with no row throws and the click does
-            ' nothing.
+            ' Uses the first row only; a locking system with no row throws, and the Catch logs it
+            ' and ends the click.
             m_rkvid = CStr(dtAnlage.Rows(0)("lieg_id"))
 
             If TORTERIO.BLL.Common.ObjectKeyProvider.GetFloorIds_FromROOMs_Arr() Is Nothing = False Then
