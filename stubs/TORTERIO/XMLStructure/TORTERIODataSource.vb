@@ -240,8 +240,7 @@ Namespace TORTERIO.XMLStructure
                     repl = "cast(" & x & " as timestamp)"    ' the session reads dates day-first
                 ElseIf Regex.IsMatch(type, "^n?(var)?char\b") Then
                     Select Case If(args.Count > 2, args(2).Trim(), "")
-                        ' In a UNION, SQL Server turns the date text back into the datetime of the other branch.
-                        Case "104" : repl = If(Regex.IsMatch(sql, "\bunion\b", RegexOptions.IgnoreCase), "cast(" & x & " as date)", "to_char(" & x & ", 'DD.MM.YYYY')")
+                        Case "104" : repl = "to_char(" & x & ", 'DD.MM.YYYY')"
                         Case "103" : repl = "to_char(" & x & ", 'DD/MM/YYYY')"
                         Case Else : repl = "cast(" & x & " as citext)"
                     End Select
