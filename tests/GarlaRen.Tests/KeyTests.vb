@@ -187,7 +187,7 @@ Public Class KeyTests
         Assert.StartsWith("Hersteller des Zylinders ist ein unterschiedlich", m_ui.Messages(9))
         Assert.Equal("Speicherung erfolgreich", m_ui.Messages.Last)
         Assert.Equal("Garage|GS|2|1", Value("select schl_name || '|' || art || '|' || schl_anzahl || '|' || hersteller_id from t_schlm_schluessel where schluessel_nr = 'S3'"))
-        Assert.Equal("1", Value("select count(*) from t_schlm_historie where schluessel_nr = 'S3' and aenderungstyp = 'neuer Schlüssel angelegt (S3)'"))
+        Assert.Equal("1", Value("select count(*) from t_schlm_historie h join t_schlm_schluessel s on s.id = h.schluesselautoid where h.schluessel_nr = 'S3' and s.schluessel_nr = 'S3' and aenderungstyp = 'neuer Schlüssel angelegt (S3)'"))
         Assert.Equal("Neu", Value("select aktion2 from t_schlm_historie_erweitert where schluesselnr = 'S3'"))
         Assert.Contains(Keys.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("colKeyNr").Value) = "S3")
     End Sub
@@ -329,6 +329,8 @@ Public Class KeyTests
         Assert.Equal("Z1", Value("select zylinder_nr from t_schlm_zuweisung_zylinder where schluessel_nr = 'S9'"))
         Assert.Equal("0001001|1", Value("select personal_id || '|' || schluessel_unternr from t_schlm_zuweisung_personal where schluessel_nr = 'S9'"))
         Assert.Equal("3", Value("select count(*) from t_schlm_historie where schluessel_nr = 'S9'"))
+        ' the copy's history rows name the new key's id
+        Assert.Equal("2", Value("select count(*) from t_schlm_historie h join t_schlm_schluessel s on s.id = h.schluesselautoid where h.schluessel_nr = 'S9' and s.schluessel_nr = 'S9'"))
         Assert.Contains(Keys.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("colKeyNr").Value) = "S9")
     End Sub
 

@@ -119,7 +119,7 @@ Public Class ZylinderTests
             ContextZyl(host, "Hinzufügen")
             Assert.Equal({"Speicherung erfolgreich", "Speicherung erfolgreich"}, ui.Messages)
             Assert.Equal(1, Count("t_schlm_zylinder where zylinder_nr = 'Z3' and zyl_name = 'Lager' and zyl_anzahl = 2 and hersteller_id = 1 and zylinderfarbe = 'NI - Nickel' and zylindersystem = 'KABA'"))
-            Assert.Equal(1, Count("t_schlm_historie where schluessel_nr = 'Z3' and art = 'Zylinder Neu'"))
+            Assert.Equal(1, Count("t_schlm_historie h join t_schlm_zylinder z on z.id = h.schluesselautoid where h.schluessel_nr = 'Z3' and z.zylinder_nr = 'Z3' and art = 'Zylinder Neu'"))
             Assert.Equal(1, Count("t_schlm_historie_erweitert where zylindernr = 'Z3' and aktion = 'Zylinder' and aktion2 = 'Neu'"))
             Assert.Contains(Zyl(host).Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.DataBoundItem("zylinder_nr")) = "Z3")
 
