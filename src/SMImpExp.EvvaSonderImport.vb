@@ -309,13 +309,7 @@ Partial Public Class SMImpExp
                 End If
                 Exl = Nothing
             Finally
-                If Not Exl Is Nothing Then
-                    If Not Exl.ActiveWorkbook Is Nothing Then
-                        Exl.ActiveWorkbook.Close(SaveChanges:=False)
-                    End If
-                    Exl.Quit()
-                    Exl = Nothing
-                End If
+                ImpExcelSchliessen()
                 If m_ds Is Nothing = False Then
                     m_ds.CloseConnection()
                 End If

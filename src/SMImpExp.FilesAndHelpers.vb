@@ -58,10 +58,7 @@ Partial Public Class SMImpExp
                 Exl = Nothing
             End If
         Catch ex As Exception
-            If Exl IsNot Nothing Then
-                Exl.Quit()
-                Exl = Nothing
-            End If
+            ImpExcelSchliessen()
             tbImport.Text = ""
             MsgBox("Fehler beim Laden der Excel-Datei. " & ex.Message, MsgBoxStyle.Critical)
         End Try
@@ -198,10 +195,7 @@ Partial Public Class SMImpExp
 
             End If
         Catch ex As Exception
-            If Exl IsNot Nothing Then
-                Exl.Quit()
-                Exl = Nothing
-            End If
+            ImpExcelSchliessen()
             MsgBox("Fehler beim Import der Daten. " & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
@@ -238,10 +232,7 @@ Partial Public Class SMImpExp
 
             End If
         Catch ex As Exception
-            If Exl IsNot Nothing Then
-                Exl.Quit()
-                Exl = Nothing
-            End If
+            ImpExcelSchliessen()
             MsgBox("Fehler beim Import der Daten. " & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
@@ -277,10 +268,7 @@ Partial Public Class SMImpExp
 
             End If
         Catch ex As Exception
-            If Exl IsNot Nothing Then
-                Exl.Quit()
-                Exl = Nothing
-            End If
+            ImpExcelSchliessen()
             MsgBox("Fehler beim Import der Daten. " & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub

@@ -381,11 +381,7 @@ Partial Public Class SMImpExp
             ' Runs on every exit path, including the Exit Sub calls inside the loops; Excel is
             ' still open only after those.
             If Not m_ds Is Nothing Then m_ds.CloseConnection()
-            If Exl IsNot Nothing Then
-                If Exl.ActiveWorkbook IsNot Nothing Then Exl.ActiveWorkbook.Close()
-                Exl.Quit()
-                Exl = Nothing
-            End If
+            ImpExcelSchliessen()
         End Try
     End Sub
 

@@ -418,10 +418,7 @@ Partial Public Class SMImpExp
             If m_ds IsNot Nothing Then
                 m_ds.CloseConnection()
             End If
-            If Exl IsNot Nothing Then
-                Exl.Quit()
-                Exl = Nothing
-            End If
+            ImpExcelSchliessen()
         End Try
 
     End Sub

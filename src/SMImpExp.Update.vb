@@ -319,10 +319,7 @@ Partial Public Class SMImpExp
                 ' Runs on every path, including the early Exit Sub on abort or failed checks, so
                 ' the connection is always closed.
                 If m_ds IsNot Nothing Then m_ds.CloseConnection()
-                If Exl IsNot Nothing Then
-                    Exl.Quit()
-                    Exl = Nothing
-                End If
+                ImpExcelSchliessen()
             End Try
         End If
     End Sub

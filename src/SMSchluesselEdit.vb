@@ -15,7 +15,7 @@ Public Class SMSchluesselEdit
     Private m_SAHersteller As String
     Private m_schluessel_nr_alt As String
     Private m_dr As DataRow
-    Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
+    Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
 
 
     Public Sub New(ByVal Datasource As TORTERIODataSource, ByVal Mode As ModeEnum, ByVal SelectedKautoId As String, ByVal AktuelleSAId As String)
