@@ -388,6 +388,8 @@ Partial Public Class SmMain
                     Catch ex As Exception
                         'LieglId nicht leer
                         TORTERIO.LogHandler.LogError(GetType(SmMain), "Prüfung Rechte", ex)
+                        ' A row whose rights cannot be checked is not shown.
+                        liDeleteIds.Add(row)
                     End Try
                 Next
                 ' Rows are collected first and removed after the loop, because removing from

@@ -367,6 +367,12 @@ Public Class AnlageFirmaTests
             Assert.Equal({False, False, False, False}, locked)
             Assert.Empty(ui.Messages)
         End Using
+        ' Above level 500 a room id too short to name a property hides every system.
+        DRARALIOSecurityProvider.DefaultPolicy = New DRARALIOSecurityPolicy(600, True, True)
+        DbFixture.Exec("insert into t_fm_belegung (pnr, rkv_id) values (@p0, '1000')", DRARALIOSecurityProvider.CurrentUser.PNR)
+        Using ui As New Ui(), host = Ui.OpenMain()
+            Assert.Equal(0, Ui.Find(Of DataGridView)(host.Main, "dgAnlagen").Rows.Count)
+        End Using
     End Sub
 
 End Class
