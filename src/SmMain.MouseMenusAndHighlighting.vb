@@ -95,16 +95,18 @@ Partial Public Class SmMain
     ''' <param name="tpvals"></param>
     ''' <remarks></remarks>
     Private Sub HervorhebungenLoeschen(ByRef tpvals As Dictionary(Of String, PropertyValue))
-        ' Publishes every door in the selected system and its inner and outer room with no property
+        ' Publishes every door or window in the selected system and its inner and outer room with no property
         ' values, which clears earlier highlighting.
         Try
             Dim sql As String = ""
             sql &= "select sonst.*,SCHLUESSEL_NR " & vbNewLine
-            sql &= ",qrr_tuer.ZU_RAUM_INNEN as INNEN" & vbNewLine
-            sql &= ",QRR_TUER.ZU_RAUM_AUSSEN as AUSSEN" & vbNewLine
+            ' The rooms come from QRR_TUER or, for a window, from QRR_FENSTER, as in Hervorheben.
+            sql &= ",isnull(qrr_tuer.ZU_RAUM_INNEN,fenster.ZU_RAUM_INNEN) as INNEN" & vbNewLine
+            sql &= ",isnull(QRR_TUER.ZU_RAUM_AUSSEN,fenster.ZU_RAUM_AUSSEN) as AUSSEN" & vbNewLine
             sql &= "from T_SCHLM_ZUWEISUNG_TUER_SONST sonst" & vbNewLine
             sql &= "left join  T_SCHLM_ZUWEISUNG_ZYLINDER schl on sonst.ZYLINDER_NR = schl.ZYLINDER_NR and sonst.ANLAGEN_ID = schl.ANLAGEN_ID" & vbNewLine
             sql &= "left join QRR_TUER on qrr_tuer.RKV_ID = sonst.TUER_ID " & vbNewLine
+            sql &= "left join QRR_FENSTER fenster on fenster.RKV_ID = sonst.TUER_ID" & vbNewLine
 
             sql &= " where sonst.anlagen_id=" & Me.cbSchliessanlage.SelectedValue & vbNewLine
             Dim dt As DataTable = m_datasource.RunQuery(sql)
@@ -379,7 +381,8 @@ Partial Public Class SmMain
                             Exit Do
                         End If
 
-                        Dim raumnr As String = b(zeile, 76)
+                        ' An empty room cell reads as an empty room number.
+                        Dim raumnr As String = b(zeile, 76) & ""
                         ' "098" and "099" are shortened to "98" and "99" wherever they occur, e.g.
                         ' "1.098" becomes "1.98", before the value is compared in the query.
                         If raumnr.Contains("098") Then

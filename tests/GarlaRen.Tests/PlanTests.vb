@@ -190,12 +190,19 @@ Public Class PlanTests
 
     <Fact>
     Public Sub Person_highlight_colours_rooms_or_doors()
+        ' a window of Z1 to a room of its own
+        DbFixture.Exec("insert into t_items_area (rkv_id, gewerk_id, name, attributes, dwg_pfad) values (@p0 || 'R004', 49, 'Raum 0.04', 'RAUMBUCHNUMMER:0.04\n', @p1), " &
+                       "(@p0 || 'F001', 46, 'Fenster 0.01', 'ZU_RAUM_INNEN:' || @p0 || 'R004\n', @p1)", F, Dwg)
+        DbFixture.Exec("insert into t_schlm_zuweisung_tuer_sonst (anlagen_id, zylinder_nr, tuer_id) values (1, 'Z1', @p0 || 'F001')", F)
         Using ui As New Ui(), host = Opened()
             SelectPerson(host, "Müller, Hans")
             Item(host, "PersonHervorhebenToolStripMenuItem").PerformClick()
             Assert.Contains("Schlüsselzugang (innen): Zugang(innen)", Props("R001"))
             Assert.Contains("Schlüsselzugang (aussen): Zugang(aussen)", Props("R002"))
+            Assert.Contains("Schlüsselzugang (innen): Zugang(innen)", Props("R004"))
             Item(host, "PersonHervorhebenTürenToolStripMenuItem").PerformClick()
+            ' the door highlight clears the rooms first, the window's room too
+            Assert.DoesNotContain(Props("R004"), Function(p) p.StartsWith("Schlüsselzugang"))
             Assert.Contains("Schlüsselzugang Tür: ZugangTür", Props("T001"))
             Assert.Contains("Schlüsselzugang Tür: ZugangTür", Props("T003"))
             Assert.DoesNotContain(Props("T002"), Function(p) p.StartsWith("Schlüsselzugang"))
