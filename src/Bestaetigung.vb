@@ -504,7 +504,8 @@ Public Class Bestaetigung
 
                     If CustomerCodeBottom = "VELDALIX" Then
                         ReportViewer1.LocalReport.ReportEmbeddedResource = "GarlaRen.ReportAusgabe_VELDALIX.rdlc"
-                        Dim ZylinderDataRow As DataRow = ZylinderData.Rows(0)
+                        ' A key without a cylinder gives an empty cylinder number.
+                        Dim ZylinderDataRow As DataRow = If(ZylinderData.Rows.Count > 0, ZylinderData.Rows(0), ZylinderData.NewRow)
                         ListOfReportPars.Add(New Microsoft.Reporting.WinForms.ReportParameter("Zylindernummer", ZylinderDataRow("Zylinder_NR").ToString))
                     ElseIf CustomerCodeBottom = "JALLERIX" Then
                         ReportViewer1.LocalReport.ReportEmbeddedResource = "GarlaRen.ReportAusgabe_JALLERIX.rdlc"
@@ -590,7 +591,7 @@ Public Class Bestaetigung
                 Throw New Exception("Fehler beim Signieren!")
             End If
         Catch ex As Exception
-            LogHandler.LogError(GetType(SMSchluesselPerson), "Fehler beim Ausgeben.", ex)
+            LogHandler.ShowError(GetType(SMSchluesselPerson), "Fehler beim Ausgeben. " & ex.Message, ex)
         Finally
             Me.Enabled = True
         End Try

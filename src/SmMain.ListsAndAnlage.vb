@@ -350,8 +350,8 @@ Partial Public Class SmMain
             Next
 
 
-        ElseIf e.ClickedItem.Name = "LeeresFormularRückgabe" Then
-            ' Only the first selected row is used for the blank return form.
+        ElseIf e.ClickedItem.Name = "LeeresFormularRückgabe" AndAlso dgAnlagen.SelectedRows.Count > 0 Then
+            ' Only the first selected row is used for the blank return form; with none selected nothing opens.
             Dim f As New Bestaetigung("LeereRückgabe", "0000", "0000", m_datasource, dgAnlagen.SelectedRows(0).DataBoundItem("ID"), Now, Nothing, "", 1, Nothing, False, False)
             Dim frm As Form = CreateForm4UserControl("RKV-View Schlüsselmanagement", My.Resources.alsavex_24, f, FormBorderStyle.FixedDialog)
             cmnuSM.Close()

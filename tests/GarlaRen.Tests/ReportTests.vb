@@ -85,7 +85,7 @@ Public Class ReportTests
 
     <Fact>
     Public Sub Customer_setting_chooses_the_layout_and_its_parameters()
-        DbFixture.Exec("insert into t_schlm_zuweisung_personal (anlagen_id, schluessel_nr, personal_id, datum) select anlagen_id, schluessel_nr, personal_id, datum from t_schlm_zuweisung_personal, generate_series(1, 3)")
+        DbFixture.Exec("insert into t_schlm_zuweisung_personal (anlagen_id, schluessel_nr, personal_id, datum) select anlagen_id, schluessel_nr, personal_id, datum from t_schlm_zuweisung_personal, generate_series(1, 4)")
         Using host = Ui.OpenMain()
             Dim t = ReturnKey(host.Main, "radKeyNormal")
             Assert.Contains("Bericht: GarlaRen.ReportAusgabe.rdlc", t)
@@ -107,6 +107,11 @@ Public Class ReportTests
             Assert.Contains("Bericht: GarlaRen.ReportAusgabe_VELDALIX.rdlc", t)
             Assert.Contains("Zylindernummer = Z1", t)
             Assert.Contains("NameAusgabe = Müller, Hans", t)
+            ' a key that opens no cylinder: the slip is shown without a cylinder number
+            DbFixture.Exec("delete from t_schlm_zuweisung_zylinder")
+            t = ReturnKey(host.Main, "radKeyNormal")
+            Assert.Contains("Bericht: GarlaRen.ReportAusgabe_VELDALIX.rdlc", t)
+            Assert.DoesNotContain("Zylindernummer = Z1", t)
             PropertyService.Set("RKVView.Costumer", "OBSARIA")
             t = ReturnKey(host.Main, "radKeyNormal")
             Assert.Contains("Bericht: GarlaRen.ReportAusgabe_OBSARIA.rdlc", t)
@@ -133,6 +138,11 @@ Public Class ReportTests
             End Using
             ui.Add(Ui.Report(texts))
             click.Invoke(menu, {New ToolStripItemClickedEventArgs(Item(host.Main, "LeeresFormularRückgabe"))})
+            ' no system selected: the blank return form opens nothing
+            dg.ClearSelection()
+            Assert.Empty(dg.SelectedRows)
+            click.Invoke(menu, {New ToolStripItemClickedEventArgs(Item(host.Main, "LeeresFormularRückgabe"))})
+            Assert.Equal(2, texts.Count)
         End Using
         Assert.Contains("Bericht: GarlaRen.LeeresFormular.rdlc", texts(0))
         Assert.Contains("Bestaetigung = Ausgabebestätigung", texts(0))
