@@ -106,6 +106,8 @@ Public Class FZylSchlNrAendern
                     Dim m_dt As DataTable = m_ds.RunQuery(DSQuery)
                     If m_dt.Rows.Count = 0 Then
                         Dim SQLString As String = "update t_schlm_zylinder set zylinder_nr='" & ZylNeu & "' where zylinder_nr='" & ZylAlt & "' and anlagen_id=" & cmbSA.SelectedValue
+                        ' One transaction: an error in a later update undoes the earlier ones.
+                        m_ds.BeginTransaction()
                         m_ds.ExcecuteNonQuery(SQLString)
                         'In allen anderen Tabellen auch updaten, da nur so Referenzielle Integrität gewährleistet ist
                         SQLString = "update T_SCHLM_ZUWEISUNG_ZYLINDER set zylinder_nr='" & ZylNeu & "' where zylinder_nr='" & ZylAlt & "' and anlagen_id=" & cmbSA.SelectedValue
@@ -114,6 +116,7 @@ Public Class FZylSchlNrAendern
                         m_ds.ExcecuteNonQuery(SQLString)
                         SQLString = "update T_SCHLM_HISTORIE_ERWEITERT set zylindernr='" & ZylNeu & "' where zylindernr='" & ZylAlt & "' and  anlagenid=" & cmbSA.SelectedValue
                         m_ds.ExcecuteNonQuery(SQLString)
+                        m_ds.CommitTransaction()
                         MsgBox("Zylindernummer wurde geändert", MsgBoxStyle.Information)
                     Else
                         MsgBox("Neue Zylindernummer ist in dieser Anlage bereits vorhanden." & vbNewLine & "Bitte geben Sie eine andere Zylindernummer ein", MsgBoxStyle.Exclamation)
@@ -122,6 +125,7 @@ Public Class FZylSchlNrAendern
                 End If
             End If
         Catch ex As Exception
+            m_ds.RollbackTransaction()
             LogHandler.ShowError(GetType(FZylSchlNrAendern), "Fehler beim Ändern der Zylindernummer " & vbNewLine & ex.Message, ex)
         End Try
     End Sub
@@ -136,6 +140,7 @@ Public Class FZylSchlNrAendern
                     Dim m_dt As DataTable = m_ds.RunQuery(DSQuery)
                     If m_dt.Rows.Count = 0 Then
                         Dim SQLString As String = "update t_schlm_schluessel set schluessel_nr='" & SchlNeu & "' where schluessel_nr='" & SchlAlt & "' and  anlagen_id=" & cmbSA.SelectedValue
+                        m_ds.BeginTransaction()
                         m_ds.ExcecuteNonQuery(SQLString)
                         'In allen anderen Tabellen auch updaten, da nur so Referenzielle Integrität gewährleistet ist
                         SQLString = "update T_SCHLM_ZUWEISUNG_ZYLINDER set schluessel_nr='" & SchlNeu & "' where schluessel_nr='" & SchlAlt & "' and  anlagen_id=" & cmbSA.SelectedValue
@@ -144,6 +149,7 @@ Public Class FZylSchlNrAendern
                         m_ds.ExcecuteNonQuery(SQLString)
                         SQLString = "update T_SCHLM_HISTORIE_ERWEITERT set schluesselnr='" & SchlNeu & "' where schluesselnr='" & SchlAlt & "' and  anlagenid=" & cmbSA.SelectedValue
                         m_ds.ExcecuteNonQuery(SQLString)
+                        m_ds.CommitTransaction()
                         MsgBox("Schlüsselnummer wurde geändert" & vbNewLine & "Bitte beachten Sie, das die Ausgabescheine(für bereits ausgegebene) nochmals ausgeführt werden müssen", MsgBoxStyle.Information)
                     Else
                         MsgBox("Neue Schlüsselnummer ist in dieser Anlage bereits vorhanden." & vbNewLine & "Bitte geben Sie eine andere Schlüsselnummer ein", MsgBoxStyle.Exclamation)
@@ -152,6 +158,7 @@ Public Class FZylSchlNrAendern
                 End If
             End If
         Catch ex As Exception
+            m_ds.RollbackTransaction()
             LogHandler.ShowError(GetType(FZylSchlNrAendern), "Fehler beim Ändern der Zylindernummer " & vbNewLine & ex.Message, ex)
         End Try
     End Sub

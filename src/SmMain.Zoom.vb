@@ -27,8 +27,9 @@ Partial Public Class SmMain
                 If FMCommon.GetDWFPath(XMLDoc.CurrentXMLDoc.XMLPath) <> pDw_pfad Then
                     PlugInManager.OpenDrawing(pDw_pfad)
                     ' Polls every 50 ms and pumps messages with DoEvents so the drawing can finish
-                    ' opening before its graph objects are searched.
-                    While FMCommon.GetDWFPath(XMLDoc.CurrentXMLDoc.XMLPath) <> pDw_pfad
+                    ' opening before its graph objects are searched; after 30 seconds it stops waiting.
+                    Dim wartenBis As Date = Now.AddSeconds(30)
+                    While FMCommon.GetDWFPath(XMLDoc.CurrentXMLDoc.XMLPath) <> pDw_pfad AndAlso Now < wartenBis
                         Application.DoEvents()
                         Thread.Sleep(50)
                     End While
@@ -92,7 +93,8 @@ Partial Public Class SmMain
             If Not (pDw_pfad = String.Empty) Then
                 If FMCommon.GetDWFPath(XMLDoc.CurrentXMLDoc.XMLPath) <> pDw_pfad Then
                     PlugInManager.OpenDrawing(pDw_pfad)
-                    While FMCommon.GetDWFPath(XMLDoc.CurrentXMLDoc.XMLPath) <> pDw_pfad
+                    Dim wartenBis As Date = Now.AddSeconds(30)
+                    While FMCommon.GetDWFPath(XMLDoc.CurrentXMLDoc.XMLPath) <> pDw_pfad AndAlso Now < wartenBis
                         Application.DoEvents()
                         Thread.Sleep(50)
                     End While

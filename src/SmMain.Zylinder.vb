@@ -282,10 +282,11 @@ Partial Public Class SmMain
             Dim tdr As DataRow
             Dim tAnzTueren As Object = AnzSelTueren(tStrSelectedRKVIds)
             tdr = m_datasource.RunQuery("select zyl_anzahl from t_schlm_zylinder where zylinder_nr='" & ZylinderNr.Replace("'", "''") & "' and anlagen_id =" & cbSchliessanlage.SelectedValue).Rows(0)
+            Dim tAnzZugeordnet As Object = m_datasource.RunQuery("select count(zylinder_nr) as cnt from t_schlm_zuweisung_tuer_sonst where zylinder_nr=@zylnr and anlagen_id=@anlagenid", m_datasource.GetNewParameter("@zylnr", ZylinderNr), m_datasource.GetNewParameter("@anlagenid", cbSchliessanlage.SelectedValue)).Rows(0)("cnt")
             ' The comma count plus one is the number of selected ids, e.g. three ids give two
-            ' commas, so 3 is checked against zyl_anzahl. A selection above that number is
-            ' rejected before any insert.
-            If tAnzTueren + 1 > tdr("zyl_anzahl").ToString Then
+            ' commas, so 3 plus the doors already assigned is checked against zyl_anzahl. A
+            ' selection above that number is rejected before any insert.
+            If tAnzTueren + 1 + tAnzZugeordnet > tdr("zyl_anzahl").ToString Then
                 MsgBox("Sie haben zuviele Türen ausgewählt!", MsgBoxStyle.Critical)
                 Exit Sub
             End If

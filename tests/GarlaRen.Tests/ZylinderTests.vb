@@ -68,6 +68,28 @@ Public Class ZylinderTests
         Return host.lbPlan.SelectedItems.Cast(Of TORTERIO.TORTERIO2DEngine.TORTERIOGraphObjects.TORTERIOGBase).Select(Function(g) g.RKVId).ToArray
     End Function
 
+    ''' <summary>Runs act with no drawing open while the host opens none; True when the wait had to be ended from
+    ''' outside, by opening the drawing after a minute.</summary>
+    Private Shared Function HangsWithoutDrawing(ByVal host As Start.HostForm, ByVal act As Action) As Boolean
+        Dim hung = False
+        Dim watchdog As New System.Windows.Forms.Timer With {.Interval = 60000}
+        AddHandler watchdog.Tick, Sub()
+                                      watchdog.Stop()
+                                      hung = True
+                                      host.OpenDrawing(Plan)
+                                  End Sub
+        TORTERIO.XMLStructure.XMLDocument.XMLDoc.CurrentXMLDoc = New TORTERIO.XMLStructure.XMLDocument.XMLDoc
+        RemoveHandler TORTERIO.PlugInLib.PlugInManager.DrawingRequested, AddressOf host.OpenDrawing
+        Try
+            watchdog.Start()
+            act()
+        Finally
+            watchdog.Dispose()
+            AddHandler TORTERIO.PlugInLib.PlugInManager.DrawingRequested, AddressOf host.OpenDrawing
+        End Try
+        Return hung
+    End Function
+
     Private Shared Function Doors(ByVal zylNr As String) As String()
         Return DbFixture.Ds.RunQuery("select tuer_id from t_schlm_zuweisung_tuer_sonst where zylinder_nr = @p order by tuer_id", DbFixture.Ds.GetNewParameter("@p", zylNr)).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray
     End Function
@@ -215,16 +237,20 @@ Public Class ZylinderTests
     Public Sub Plan_refuses_no_selection_full_cylinder_too_many_and_asks_before_a_second_assignment()
         DbFixture.Exec("insert into t_schlm_zuweisung_tuer_sonst (anlagen_id, zylinder_nr, tuer_id) values (1, 'Z1', @p0)", T1)
         Using ui As New Ui(), host = OpenWithPlan()
-            Answers(ui, DialogResult.OK, DialogResult.OK, DialogResult.Yes, DialogResult.OK, DialogResult.Yes, DialogResult.No)
+            Answers(ui, DialogResult.OK, DialogResult.OK, DialogResult.Yes, DialogResult.OK, DialogResult.Yes, DialogResult.OK, DialogResult.Yes, DialogResult.No)
             ClickZyl(host, "Z2", "colZylTuer")
             DbFixture.Exec("update t_schlm_zylinder set zyl_anzahl = 1 where zylinder_nr = 'Z1'")
             ClickZyl(host, "Z1", "colZylTuer")
             SelectInPlan(host, T2, M1)
             ClickZyl(host, "Z2", "colZylTuer")
+            ' two more doors for Z1, which has room for two and one door already
+            DbFixture.Exec("update t_schlm_zylinder set zyl_anzahl = 2 where zylinder_nr = 'Z1'")
+            ClickZyl(host, "Z1", "colZylTuer")
             DbFixture.Exec("update t_schlm_zylinder set zyl_anzahl = 3 where zylinder_nr = 'Z1'")
             SelectInPlan(host, T1)
             ClickZyl(host, "Z1", "colZylTuer")
             Assert.Equal({"Keine Zuweisung möglich, da keine Türen/Fenster ausgewählt wurden!", "Es könne keine Zylinder mehr vergeben werden!",
+                          "Wollen Sie die ausgewählten Türen/Fenster/versperrbare Möbel wirklich dem Zylinder zuweisen?", "Sie haben zuviele Türen ausgewählt!",
                           "Wollen Sie die ausgewählten Türen/Fenster/versperrbare Möbel wirklich dem Zylinder zuweisen?", "Sie haben zuviele Türen ausgewählt!",
                           "Wollen Sie die ausgewählten Türen/Fenster/versperrbare Möbel wirklich dem Zylinder zuweisen?",
                           "Der Tür('" & T1 & "') oder dem Fenster wurde der Zylinder(Z1) bereits zugeordnet!" & vbCrLf & "Wollen Sie den Zylinder trotzdem zuordnen? "}, ui.Messages)
@@ -258,6 +284,8 @@ Public Class ZylinderTests
             Assert.Empty(Doors("Z2"))
             Assert.Equal(0, tz.Rows.Count)
             Assert.Equal(1, Count("t_schlm_historie_erweitert where aktion2 = 'Zylinder entfernt' and zylindernr = 'Z2'"))
+            ' a drawing that does not open: the zoom stops waiting for it
+            Assert.False(HangsWithoutDrawing(host, Sub() Member(Of ToolStripMenuItem)(host.Main, "ZoomZurTuerFensterToolStripMenuItem").PerformClick()))
         End Using
     End Sub
 
@@ -398,6 +426,8 @@ Public Class ZylinderTests
             ' the door's drawing was not open: the host opens it and selects the door
             Assert.Equal(Plan, host.cbZeichnung.SelectedItem)
             Assert.Equal({T1}, Selected(host))
+            ' a drawing that does not open: going to the door stops waiting for it
+            Assert.False(HangsWithoutDrawing(host, Sub() Member(Of ToolStripMenuItem)(f, "GeheZumTuerFensterToolStripMenuItem").PerformClick()))
             f.Close()
             Assert.Empty(ui.Messages)
         End Using
@@ -510,6 +540,33 @@ Public Class ZylinderTests
             Assert.Equal(1, Count("t_schlm_schluessel where schluessel_nr = 'S1-neu'"))
             Assert.Contains(Zyl(host).Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.DataBoundItem("zylinder_nr")) = "Z1-neu")
         End Using
+        ' An update that fails on the history table leaves both numbers as they were everywhere.
+        DbFixture.Exec("alter table t_schlm_historie_erweitert add constraint nr_test check (zylindernr <> 'Z9' and schluesselnr <> 'S9')")
+        Try
+            Using ui As New Ui(), host = Ui.OpenMain()
+                ui.Add(Later(Of FZylSchlNrAendern)(Sub(f)
+                                                       Ui.Find(Of ComboBox)(f, "cmbZylinderVon").SelectedValue = "Z1-neu"
+                                                       Ui.Find(Of TextBox)(f, "tbZylinderAuf").Text = "Z9"
+                                                       Ui.Find(Of Button)(f, "cmdZylAendern").PerformClick()
+                                                       Ui.Find(Of ComboBox)(f, "cmbSchluesselnrVon").SelectedValue = "S1-neu"
+                                                       Ui.Find(Of TextBox)(f, "tbSchluesselnrAuf").Text = "S9"
+                                                       Ui.Find(Of Button)(f, "cmdSchluesselAendern").PerformClick()
+                                                       f.Close()
+                                                   End Sub))
+                Answers(ui, DialogResult.Yes, DialogResult.OK, DialogResult.Yes, DialogResult.OK)
+                Member(Of ToolStripMenuItem)(host.Main, "cmnuZylnrAendern").PerformClick()
+                Ui.Pump()
+                Assert.StartsWith("Fehler beim Ändern der Zylindernummer", ui.Messages(1))
+                Assert.StartsWith("Fehler beim Ändern der Zylindernummer", ui.Messages(3))
+            End Using
+        Finally
+            DbFixture.Exec("alter table t_schlm_historie_erweitert drop constraint nr_test")
+        End Try
+        Assert.Equal({T1}, Doors("Z1-neu"))
+        Assert.Equal(1, Count("t_schlm_zylinder where zylinder_nr = 'Z1-neu'"))
+        Assert.Equal(1, Count("t_schlm_zuweisung_zylinder where zylinder_nr = 'Z1-neu' and schluessel_nr = 'S1-neu'"))
+        Assert.Equal(1, Count("t_schlm_schluessel where schluessel_nr = 'S1-neu'"))
+        Assert.Equal(1, Count("t_schlm_zuweisung_personal where schluessel_nr = 'S1-neu'"))
     End Sub
 
     Private Shared Sub Answers(ByVal ui As Ui, ByVal ParamArray results As DialogResult())
