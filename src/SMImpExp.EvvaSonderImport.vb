@@ -20,8 +20,9 @@ Partial Public Class SMImpExp
                         Dim command As System.Data.Common.DbCommand
                         command = m_ds.Connection.CreateCommand()
 
-                        ' All data of this plan is cleared before any sheet is read. An abort or
-                        ' error later leaves the plan only partly imported.
+                        ' All data of this plan is cleared before any sheet is read, inside the
+                        ' transaction: an abort or error later rolls the plan back.
+                        m_ds.BeginTransaction()
                         delete_SA()
 
                         For Each Blatt2 As String In CheckedListBox1.CheckedItems
@@ -285,6 +286,7 @@ Partial Public Class SMImpExp
                             Next
                         Next
 
+                        m_ds.CommitTransaction()
                         command.Dispose()
                         command = Nothing
                         m_ds.CloseConnection()
@@ -309,6 +311,7 @@ Partial Public Class SMImpExp
                 End If
                 Exl = Nothing
             Finally
+                m_ds.RollbackTransaction()
                 ImpExcelSchliessen()
                 If m_ds Is Nothing = False Then
                     m_ds.CloseConnection()

@@ -59,8 +59,9 @@ Partial Public Class SMImpExp
                     m_ds.OpenConnection()
                     Dim cmd As Common.DbCommand = m_ds.Connection.CreateCommand
 
-                    ' Runs once, before any sheet is read, so the deletion applies even if a later
-                    ' sheet fails.
+                    ' Runs once, before any sheet is read, inside the transaction: a later sheet that
+                    ' fails or an abort rolls the deletion back.
+                    m_ds.BeginTransaction()
                     delete_SA()
 
                     For Each a As String In CheckedListBox1.CheckedItems
@@ -181,7 +182,7 @@ Partial Public Class SMImpExp
                                         ' Yes = 1 for this row, OK = 1 for all further rows, No =
                                         ' 0 for this row, Ignore = keep 0 for all further rows,
                                         ' Abort = leave the import at once. The Finally block
-                                        ' still closes the connection.
+                                        ' still rolls back and closes the connection.
                                         If msg.DialogResult = DialogResult.Yes Then
                                             FragenMehrereSchluessel = "Ja"
                                             Zylinderanzahl = 1
@@ -354,6 +355,7 @@ Partial Public Class SMImpExp
                             Next
                         Next
                     Next
+                    m_ds.CommitTransaction()
                     cmd.Dispose()
                     cmd = Nothing
 
@@ -378,8 +380,9 @@ Partial Public Class SMImpExp
                 Exl = Nothing
             End If
         Finally
-            ' Runs on every exit path, including the Exit Sub calls inside the loops; Excel is
-            ' still open only after those.
+            ' Runs on every exit path, including the Exit Sub calls inside the loops, which are
+            ' rolled back; Excel is still open only after those.
+            m_ds.RollbackTransaction()
             If Not m_ds Is Nothing Then m_ds.CloseConnection()
             ImpExcelSchliessen()
         End Try

@@ -44,8 +44,9 @@ Partial Public Class SMImpExp
 
                     If Exl IsNot Nothing Then
 
-                        ' Runs before any row is read. An abort further down leaves the rows
-                        ' inserted so far, and the earlier deletion is not undone here.
+                        ' Runs before any row is read, inside the transaction: an error or an abort
+                        ' further down rolls back the deletion and the rows inserted so far.
+                        m_ds.BeginTransaction()
                         delete_SA()
 
                         Exl.Workbooks.Open(tbImport.Text)
@@ -377,6 +378,7 @@ Partial Public Class SMImpExp
                             Next spalte
 
                         Next zeile
+                        m_ds.CommitTransaction()
 
                         command.Dispose()
                         command = Nothing
@@ -413,8 +415,9 @@ Partial Public Class SMImpExp
             End If
 
         Finally
-            ' Also runs after each Exit Sub inside the Try block, so every abort path closes the
-            ' connection and Excel.
+            ' Also runs after each Exit Sub inside the Try block, so every abort path rolls back,
+            ' closes the connection and Excel.
+            m_ds.RollbackTransaction()
             If m_ds IsNot Nothing Then
                 m_ds.CloseConnection()
             End If

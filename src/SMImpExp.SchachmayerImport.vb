@@ -44,7 +44,8 @@ Partial Public Class SMImpExp
 
                     m_ds.OpenConnection()
                     Dim command As DbCommand = m_ds.Connection.CreateCommand()
-                    'Schließplan löschen
+                    'Schließplan löschen; an error or abort later rolls the deletion back
+                    m_ds.BeginTransaction()
                     delete_SA()
                     For Each Blatt As String In CheckedListBox1.CheckedItems
                         ' Items are named like "Blatt3", giving sheet index 3. Any other text
@@ -174,8 +175,8 @@ Partial Public Class SMImpExp
                                             ' "Alle", count 1 now and for later zero counts. No
                                             ' sets "Nein" and the cylinder is not inserted. Ignore
                                             ' sets "Keine", inserts with 0 and stops asking. Abort
-                                            ' stops the import, Finally closes the connection, and
-                                            ' rows already written stay.
+                                            ' stops the import, and Finally rolls back the rows already
+                                            ' written and closes the connection.
                                             Dim frmFrage As Form = New MsgBoxJaAlleNeinKeine(m_ds, "Die Anzahl der Zylinder darf nicht 0 sein(Zylindername:" & Zyl_Bez & " (" & Zylinder & "))!")
                                             frmFrage.TopMost = True
                                             Dim hFrageIcon As IntPtr = My.Resources.PlugInIcon.GetHicon
@@ -340,6 +341,7 @@ Partial Public Class SMImpExp
                             End If
                         Next i
                     Next
+                    m_ds.CommitTransaction()
                     command.Dispose()
                     command = Nothing
                     m_ds.CloseConnection()
@@ -362,7 +364,9 @@ Partial Public Class SMImpExp
                 Exl = Nothing
             End If
         Finally
-            ' Also runs after Return on the abort paths and after the close on success.
+            ' Also runs after Return on the abort paths, which are rolled back, and after the
+            ' close on success.
+            m_ds.RollbackTransaction()
             If Not m_ds Is Nothing Then
                 m_ds.CloseConnection()
             End If

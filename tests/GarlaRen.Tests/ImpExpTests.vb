@@ -151,7 +151,8 @@ Public Class ImpExpTests
         Assert.Equal({"Bitte wählen sie ein File aus!", "Bitte wählen Sie ein Arbeitsblatt aus!", "Import war erfolgreich.", "Z1|Eingang|2;S1|Haupt|3", "Import war erfolgreich.",
                       "Anzahl der Verlorenen kann nicht größer als deren Anzahl sein('S2')!"}, msgs.Where(Function(m) Not m.StartsWith("Wollen")))
         Assert.Equal({"Z1|Eingang|2", "Z2|Keller|1"}, afterAlle)
-        Assert.Equal({"Z1|Eingang|2"}, Cylinders())
+        ' the stopped import is rolled back: the system keeps what the import before it wrote
+        Assert.Equal(afterAlle, Cylinders())
     End Sub
 
     <Fact>
@@ -269,9 +270,14 @@ Public Class ImpExpTests
     Public Sub Schachmayer_imports_the_plan_sheets()
         Dim path = Book({"A1", "Schachmayer", "D6", "Z1", "F6", "Eingang", "E6", "2", "H6", "X", "D7", "Z2", "F7", "Keller", "E7", "1",
                          "D8", "Z3", "F8", "Tor", "E8", "1", "I8", "X", "H3", "S1", "H2", "2", "H1", "Haupt", "I3", "S2", "I2", "1", "I1", "Neben"})
-        Dim msgs As List(Of String) = Nothing
-        Run(Sub(f) msgs = Import(f, "cmdSchachmayer", path, "lbSchachmayer", DialogResult.Yes, DialogResult.OK)).Dispose()
+        Dim msgs As List(Of String) = Nothing, stopped As List(Of String) = Nothing
+        Run(Sub(f)
+                msgs = Import(f, "cmdSchachmayer", path, "lbSchachmayer", DialogResult.Yes, DialogResult.OK)
+                ' a second plan stops at a name with an apostrophe on its second row and is rolled back
+                stopped = Import(f, "cmdSchachmayer", Book({"A1", "Schachmayer", "D6", "Z5", "F6", "Neu", "E6", "1", "D7", "Z6", "F7", "Kel'ler", "E7", "1"}), "lbSchachmayer", DialogResult.Yes, DialogResult.OK, DialogResult.OK)
+            End Sub).Dispose()
         Assert.Equal("Import war erfolgreich.", msgs.Last)
+        Assert.Equal("Abbruch aufgrund von Sonderzeichen im Zylindernamen oder in der Zylindernummer", stopped.Last)
         Assert.Equal({"Z1|Eingang|2", "Z2|Keller|1", "Z3|Tor|1"}, Cylinders())
         Assert.Equal({"S1|Haupt|2", "S2|Neben|1"}, Keys())
         Assert.Equal({"Z1|S1", "Z3|S2"}, Pairs())
@@ -291,9 +297,14 @@ Public Class ImpExpTests
                                                                                                                          Ui.Find(Of ComboBox)(d, "cmbZylindernr").Text = "G"
                                                                                                                          Ui.Find(Of Button)(d, "cmdWeiter").PerformClick()
                                                                                                                      End Sub), DialogResult.OK))
+                ' a key name with an apostrophe stops the next import, which is rolled back
+                msgs.AddRange(Import(f, "cmdFreierImport", Book(Kaba("I5", "Ne'ben")), "lbFreierImport", DialogResult.Yes, Ui.Dlg(Of FImpStartrowStartcol)(Sub(d)
+                                                                                                                                                              Ui.Find(Of ComboBox)(d, "cmbZylindernr").Text = "G"
+                                                                                                                                                              Ui.Find(Of Button)(d, "cmdWeiter").PerformClick()
+                                                                                                                                                          End Sub), DialogResult.OK))
             End Sub).Dispose()
         Assert.Equal({"ALT|Alt|1"}, afterAbort)
-        Assert.Equal("Import war erfolgreich.", msgs.Last)
+        Assert.Equal({"Import war erfolgreich.", "Schlüsselname darf keine Sonderzeichen beinhalten!"}, msgs.Where(Function(m) Not m.StartsWith("Wollen")))
         Assert.Equal({"Z1|Eingang|2", "Z2|Keller|1"}, Cylinders())
         Assert.Equal({"S1|Haupt|3", "S2|Neben|1"}, Keys())
         Assert.Equal({"Z1|S1", "Z2|S1", "Z2|S2"}, Pairs())
