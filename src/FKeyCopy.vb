@@ -77,9 +77,9 @@ Public Class FKeyCopy
                             'Für den neuen Schlüssel neue Zuweisung aufnehmen
                             Dim str_sqlInsZylZU As String = "insert into T_SCHLM_ZUWEISUNG_PERSONAL  (schluessel_nr,personal_id,anlagen_id,datum,meldung,schluessel_unternr)" & vbNewLine
                             ' Date, message and sub-number are copied unchanged from the old
-                            ' assignment. Only the key number is replaced.
-                            str_sqlInsZylZU &= (" values('" & SqlText(Me.tbKeyNrNeu.Text) & "','" & SqlText(dr_Pers("personal_id")) & "'," & m_AnlagenId & ",'" & dr_Pers("datum") & "','" & SqlText(dr_Pers("meldung")) & "','" & SqlText(dr_Pers("schluessel_unternr")) & "') ")
-                            m_ds.ExcecuteNonQuery(str_sqlInsZylZU)
+                            ' assignment (the date as a parameter). Only the key number is replaced.
+                            str_sqlInsZylZU &= (" values('" & SqlText(Me.tbKeyNrNeu.Text) & "','" & SqlText(dr_Pers("personal_id")) & "'," & m_AnlagenId & ",@datum,'" & SqlText(dr_Pers("meldung")) & "','" & SqlText(dr_Pers("schluessel_unternr")) & "') ")
+                            m_ds.ExcecuteNonQuery(str_sqlInsZylZU, m_ds.GetNewParameter("@datum", dr_Pers("datum")))
                             DBLayer.InsertHistorie(dr_Pers("personal_id"), "", m_ds, tbKeyNrNeu.Text, m_AnlagenId, "Schlüssel/Person Zuweisung", Now, False, 0, "", "", "Schlüsselausgabe")
                             DBLayer.InsertHistorieErweitert(m_ds, m_AnlagenId, "Schlüssel", "Ausgabe", "", tbKeyNrNeu.Text, "", dr_Pers("personal_id"))
                         Next
