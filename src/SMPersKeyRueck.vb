@@ -202,6 +202,9 @@ Public Class SMPersKeyRueck
     ''' </summary>
     Private Sub cmdSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdSave.Click
         Try
+            ' Each click builds the lists anew; a failed save leaves the form open for another click.
+            m_AktuelleKnr = ""
+            m_AnzahlKey.Clear()
             For Each node As TreeNode In TVPersKeyRueck.Nodes
                 If node.Checked Then
                     ' Only nodes of the lock system currently shown are counted here. Ticks from
